@@ -1,0 +1,56 @@
+Partial Class MR440AU_DULoadSlct
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Set_REGU_Num18 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGU_Num17 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGU_Num16 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGU_Num15 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGU_Num14 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGU_Num13 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGU_Num12 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGU_Num11 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGU_Num10 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGU_Num9 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGU_Num8 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGU_Num7 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGU_Num6 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGU_Num5 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGU_Num4 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGU_Num3 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGU_Num2 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGU_Num1 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGU_Num19 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGU_Num0 As System.Windows.Forms.Button
+    Friend WithEvents Disp_EndREG_U As System.Windows.Forms.TextBox
+    Friend WithEvents Disp_StartREG_U As System.Windows.Forms.TextBox
+    Friend WithEvents Slct_TransKindU_None As System.Windows.Forms.RadioButton
+    Friend WithEvents Slct_TransKindU_Select As System.Windows.Forms.RadioButton
+    Friend WithEvents Slct_TransKindU_All As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Set_REGALL_Num18 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGALL_Num17 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGALL_Num16 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGALL_Num15 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGALL_Num14 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGALL_Num13 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGALL_Num12 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGALL_Num11 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGALL_Num10 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGALL_Num9 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGALL_Num8 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGALL_Num7 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGALL_Num6 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGALL_Num5 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGALL_Num4 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGALL_Num3 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGALL_Num2 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGALL_Num1 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGALL_Num19 As System.Windows.Forms.Button
+    Friend WithEvents Set_REGALL_Num0 As System.Windows.Forms.Button
+    Friend WithEvents Disp_EndREG_ALL As System.Windows.Forms.TextBox
+    Friend WithEvents Disp_StartREG_ALL As System.Windows.Forms.TextBox
+    Friend WithEvents Slct_TransKindALL_None As System.Windows.Forms.RadioButton
+    Friend WithEvents Slct_TransKindALL_Select As System.Windows.Forms.RadioButton
+    Friend WithEvents Slct_TransKindALL_All As System.Windows.Forms.RadioButton
+End Class

@@ -1,0 +1,53 @@
+Partial Class MR440AU_IO
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PARALLEL_U As System.Windows.Forms.Label
+    Friend WithEvents PARALLEL_Z As System.Windows.Forms.Label
+    Friend WithEvents PARALLEL_Y As System.Windows.Forms.Label
+    Friend WithEvents PARALLEL_X As System.Windows.Forms.Label
+    Friend WithEvents PARALLEL_STROBE As System.Windows.Forms.Label
+    Friend WithEvents PARALLEL_HOME As System.Windows.Forms.Label
+    Friend WithEvents PARALLEL_REG5 As System.Windows.Forms.Label
+    Friend WithEvents PARALLEL_REG4 As System.Windows.Forms.Label
+    Friend WithEvents PARALLEL_REG3 As System.Windows.Forms.Label
+    Friend WithEvents PARALLEL_REG2 As System.Windows.Forms.Label
+    Friend WithEvents PARALLEL_REG1 As System.Windows.Forms.Label
+    Friend WithEvents PARALLEL_REG0 As System.Windows.Forms.Label
+    Friend WithEvents PARALLEL_ERR2 As System.Windows.Forms.Label
+    Friend WithEvents PARALLEL_ERR1 As System.Windows.Forms.Label
+    Friend WithEvents PARALLEL_ERR0 As System.Windows.Forms.Label
+    Friend WithEvents PARALLEL_URUN As System.Windows.Forms.Label
+    Friend WithEvents PARALLEL_ZRUN As System.Windows.Forms.Label
+    Friend WithEvents PARALLEL_YRUN As System.Windows.Forms.Label
+    Friend WithEvents PARALLEL_XRUN As System.Windows.Forms.Label
+    Friend WithEvents PARALLEL_ACK As System.Windows.Forms.Label
+    Friend WithEvents PARALLEL_MODE1 As System.Windows.Forms.Label
+    Friend WithEvents PARALLEL_MODE0 As System.Windows.Forms.Label
+    Friend WithEvents PARALLEL_STOP0 As System.Windows.Forms.Label
+    Friend WithEvents PARALLEL_REG6 As System.Windows.Forms.Label
+    Friend WithEvents EX_INP0 As System.Windows.Forms.Label
+    Friend WithEvents EX_INP7 As System.Windows.Forms.Label
+    Friend WithEvents EX_INP6 As System.Windows.Forms.Label
+    Friend WithEvents EX_INP5 As System.Windows.Forms.Label
+    Friend WithEvents EX_INP4 As System.Windows.Forms.Label
+    Friend WithEvents EX_INP3 As System.Windows.Forms.Label
+    Friend WithEvents EX_INP2 As System.Windows.Forms.Label
+    Friend WithEvents EX_INP1 As System.Windows.Forms.Label
+    Friend WithEvents EX_INP15 As System.Windows.Forms.Label
+    Friend WithEvents EX_INP14 As System.Windows.Forms.Label
+    Friend WithEvents EX_INP13 As System.Windows.Forms.Label
+    Friend WithEvents EX_INP12 As System.Windows.Forms.Label
+    Friend WithEvents EX_INP11 As System.Windows.Forms.Label
+    Friend WithEvents EX_INP10 As System.Windows.Forms.Label
+    Friend WithEvents EX_INP9 As System.Windows.Forms.Label
+    Friend WithEvents EX_INP8 As System.Windows.Forms.Label
+    Friend WithEvents EX_OUTP15 As System.Windows.Forms.Label
+    Friend WithEvents EX_OUTP14 As System.Windows.Forms.Label
+    Friend WithEvents EX_OUTP13 As System.Windows.Forms.Label
+    Friend WithEvents EX_OUTP12 As System.Windows.Forms.Label
+    Friend WithEvents EX_OUTP11 As System.Windows.Forms.Label
+    Friend WithEvents EX_OUTP10 As System.Windows.Forms.Label
+    Friend WithEvents EX_OUTP9 As System.Windows.Forms.Label
+    Friend WithEvents EX_OUTP8 As System.Windows.Forms.Label
+    Friend WithEvents EX_OUTP7 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,52 @@
+Partial Class MR440AU_Main
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Slct_JogMode_Preset As System.Windows.Forms.RadioButton
+    Friend WithEvents Slct_JogMode_Continuous As System.Windows.Forms.RadioButton
+    Friend WithEvents Slct_JogMode_Scan As System.Windows.Forms.RadioButton
+    Public WithEvents Set_Pos_U As System.Windows.Forms.TextBox
+    Public WithEvents Clr_Pos_U As System.Windows.Forms.Button
+    Public WithEvents Clr_Pos_Z As System.Windows.Forms.Button
+    Public WithEvents Clr_Pos_Y As System.Windows.Forms.Button
+    Public WithEvents Clr_Pos_X As System.Windows.Forms.Button
+    Public WithEvents Set_Preset_U As System.Windows.Forms.TextBox
+    Public WithEvents Set_Preset_Z As System.Windows.Forms.TextBox
+    Public WithEvents Set_Preset_Y As System.Windows.Forms.TextBox
+    Public WithEvents Set_Preset_X As System.Windows.Forms.TextBox
+    Public WithEvents Run_DriveP_U As System.Windows.Forms.Button
+    Public WithEvents Run_DriveP_Z As System.Windows.Forms.Button
+    Public WithEvents Run_DriveP_Y As System.Windows.Forms.Button
+    Public WithEvents Run_DriveP_X As System.Windows.Forms.Button
+    Public WithEvents Stop_Drive_U As System.Windows.Forms.Button
+    Public WithEvents Stop_Drive_Z As System.Windows.Forms.Button
+    Public WithEvents Stop_Drive_Y As System.Windows.Forms.Button
+    Public WithEvents Stop_Drive_X As System.Windows.Forms.Button
+    Public WithEvents Run_DriveM_U As System.Windows.Forms.Button
+    Public WithEvents Run_DriveM_Z As System.Windows.Forms.Button
+    Public WithEvents Run_DriveM_Y As System.Windows.Forms.Button
+    Public WithEvents Run_DriveM_X As System.Windows.Forms.Button
+    Public WithEvents Set_CSpeed_U As System.Windows.Forms.TextBox
+    Public WithEvents Set_CSpeed_Z As System.Windows.Forms.TextBox
+    Public WithEvents Set_CSpeed_Y As System.Windows.Forms.TextBox
+    Public WithEvents Set_CSpeed_X As System.Windows.Forms.TextBox
+    Public WithEvents Set_Pos_Z As System.Windows.Forms.TextBox
+    Public WithEvents Set_Pos_Y As System.Windows.Forms.TextBox
+    Public WithEvents Set_Pos_X As System.Windows.Forms.TextBox
+    Public WithEvents Unit_Preset_U As System.Windows.Forms.Label
+    Public WithEvents Unit_Preset_Z As System.Windows.Forms.Label
+    Public WithEvents Unit_Preset_Y As System.Windows.Forms.Label
+    Public WithEvents Unit_Preset_X As System.Windows.Forms.Label
+    Public WithEvents Unit_Pos_U As System.Windows.Forms.Label
+    Public WithEvents Unit_Pos_Z As System.Windows.Forms.Label
+    Public WithEvents Unit_Pos_Y As System.Windows.Forms.Label
+    Public WithEvents Unit_Pos_X As System.Windows.Forms.Label
+    Public WithEvents Label15 As System.Windows.Forms.Label
+    Public WithEvents Lbl_Speed As System.Windows.Forms.Label
+    Public WithEvents Lbl_Position As System.Windows.Forms.Label
+    Public WithEvents Lbl_PosU As System.Windows.Forms.Label
+    Public WithEvents Lbl_PosZ As System.Windows.Forms.Label
+    Public WithEvents Lbl_PosY As System.Windows.Forms.Label
+    Public WithEvents Lbl_PosX As System.Windows.Forms.Label
+    Public WithEvents Label5 As System.Windows.Forms.Label
+End Class

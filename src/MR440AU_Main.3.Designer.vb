@@ -1,0 +1,52 @@
+Partial Class MR440AU_Main
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents Label6 As System.Windows.Forms.Label
+    Public WithEvents Label7 As System.Windows.Forms.Label
+    Public WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents ReadReq_Timer As System.Windows.Forms.Timer
+    Public WithEvents Lbl_PosClear As System.Windows.Forms.Label
+    Public WithEvents Lbl_Drive As System.Windows.Forms.Label
+    Friend WithEvents State_DriveStop_X As System.Windows.Forms.Label
+    Friend WithEvents State_DriveStop_Y As System.Windows.Forms.Label
+    Friend WithEvents State_DriveStop_Z As System.Windows.Forms.Label
+    Friend WithEvents State_DriveStop_U As System.Windows.Forms.Label
+    Friend WithEvents Slct_SpeedAxis_X As System.Windows.Forms.CheckBox
+    Friend WithEvents Slct_SpeedAxis_Y As System.Windows.Forms.CheckBox
+    Friend WithEvents Slct_SpeedAxis_Z As System.Windows.Forms.CheckBox
+    Friend WithEvents Slct_SpeedAxis_U As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents Slct_SpeedMode_5 As System.Windows.Forms.CheckBox
+    Friend WithEvents Slct_SpeedMode_4 As System.Windows.Forms.CheckBox
+    Friend WithEvents Slct_SpeedMode_3 As System.Windows.Forms.CheckBox
+    Friend WithEvents Slct_SpeedMode_2 As System.Windows.Forms.CheckBox
+    Friend WithEvents Slct_SpeedMode_1 As System.Windows.Forms.CheckBox
+    Friend WithEvents Slct_SpeedUpDown_Rate As System.Windows.Forms.ComboBox
+    Friend WithEvents Set_DriveSpeed_X As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Set_DriveSpeed_Y As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Set_DriveSpeed_Z As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Set_DriveSpeed_U As System.Windows.Forms.NumericUpDown
+    Public WithEvents Label1 As System.Windows.Forms.Label
+    Public WithEvents Label9 As System.Windows.Forms.Label
+    Public WithEvents Label4 As System.Windows.Forms.Label
+    Public WithEvents Label3 As System.Windows.Forms.Label
+    Public WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Public WithEvents Stop_HomeSearch As System.Windows.Forms.Button
+    Public WithEvents Run_HomeSearch As System.Windows.Forms.Button
+    Friend WithEvents Slct_HomeSearchAxis_X As System.Windows.Forms.CheckBox
+    Friend WithEvents Slct_HomeSearchAxis_U As System.Windows.Forms.CheckBox
+    Friend WithEvents Slct_HomeSearchAxis_Z As System.Windows.Forms.CheckBox
+    Friend WithEvents Slct_HomeSearchAxis_Y As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents Slct_PrgMode_Index As System.Windows.Forms.RadioButton
+    Friend WithEvents Slct_PrgMode_Program As System.Windows.Forms.RadioButton
+    Friend WithEvents Set_ProgIndx_REG As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Slct_ProgIndxAxis_U As System.Windows.Forms.CheckBox
+    Friend WithEvents Slct_ProgIndxAxis_Z As System.Windows.Forms.CheckBox
+    Friend WithEvents Slct_ProgIndxAxis_Y As System.Windows.Forms.CheckBox
+    Friend WithEvents Slct_ProgIndxAxis_X As System.Windows.Forms.CheckBox
+    Public WithEvents Stop_ProgIndx As System.Windows.Forms.Button
+    Public WithEvents Step_ProgIndx As System.Windows.Forms.Button
+End Class

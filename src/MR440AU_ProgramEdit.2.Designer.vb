@@ -1,0 +1,50 @@
+Partial Class MR440AU_ProgramEdit
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents SaveToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents EditToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ClearToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ALLToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents XToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents YToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ZToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents UToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents DGV_Program As DataGridView
+    Friend WithEvents GroupBox1 As GroupBox
+    Friend WithEvents Btn_Edit_Check As Button
+    Friend WithEvents Btn_Edit_LineDel As Button
+    Friend WithEvents Btn_Edit_LineIns As Button
+    Friend WithEvents Btn_Edit_Undo As Button
+    Friend WithEvents Btn_Edit_Copy As Button
+    Friend WithEvents Btn_Edit_Cut As Button
+    Friend WithEvents Btn_Edit_Paste As Button
+    Friend WithEvents GroupBox2 As GroupBox
+    Friend WithEvents Button8 As Button
+    Friend WithEvents Label1 As Label
+    Friend WithEvents TextBox1 As TextBox
+    Friend WithEvents RadioButton4 As RadioButton
+    Friend WithEvents RadioButton3 As RadioButton
+    Friend WithEvents RadioButton2 As RadioButton
+    Friend WithEvents RadioButton1 As RadioButton
+    Friend WithEvents GroupBox3 As GroupBox
+    Friend WithEvents Label3 As Label
+    Friend WithEvents Label2 As Label
+    Friend WithEvents Button11 As Button
+    Friend WithEvents Button10 As Button
+    Friend WithEvents Button9 As Button
+    Friend WithEvents TextBox2 As TextBox
+    Friend WithEvents Label4 As Label
+    Friend WithEvents Button12 As Button
+    Friend WithEvents ComboBox1 As ComboBox
+    Friend WithEvents ComboBox2 As ComboBox
+    Friend WithEvents CutToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CopyToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents PasteToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents UndoToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents LineInsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents InsertToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents DeleteToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents DownLoadToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents UpLoadToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+End Class
