@@ -16,6 +16,12 @@ Public Class MR440AU_DULoadMng
         CANCEL = 3
         DISCONNECT = 4
     End Enum
+    ''' <summary>
+    ''' Return value of MR440AU_ProgramEdit.Get_DownLoadDataEx: 0 is an error, 1 is success.
+    ''' </summary>
+    Public Enum CommRet
+        Comm_Success = 1
+    End Enum
     Public Structure Axis_DgvColumnInfoTBL '座標とデータグリッドコラム位置の関係構造体
         Public Axis As Integer
         Public ColumnPos As Integer
@@ -99,9 +105,9 @@ Public Class MR440AU_DULoadMng
         ' ControlBox is True by default, so this hides the title-bar close box while the transfer
         ' runs.
         Me.ControlBox = Not Me.ControlBox
-        If Me.mTransKind = PrgDULoadKind.DOWNLOAD Then
+        If Me.mTransKind = MR440AU_DULoadSlct.TransKind.DownLoad Then
             Me.Text = "MR440AU Program  DownLoad"
-        ElseIf Me.mTransKind = PrgDULoadKind.UPLOAD Then
+        ElseIf Me.mTransKind = MR440AU_DULoadSlct.TransKind.UpLoad Then
             Me.Text = "MR440AU Program  UpLoad"
         End If
 
@@ -148,7 +154,7 @@ Public Class MR440AU_DULoadMng
     ''' </summary>
     Private Sub Init_mng()
         mTransAllNum = 0
-        For cntAxis As Integer = MR440AU_CommDef.gMR440AU_Axis.Xaxis To MR440AU_CommDef.gMR440AU_Axis.Uaxis
+        For cntAxis As Integer = MR440AU_ParameterMode.Cells_Axis.X To MR440AU_ParameterMode.Cells_Axis.U
             If (MR440AU_CommDef.gPrgEditDULoadInfo(cntAxis).Run = True) Then
                 Dim snum_spare As Integer = (MR440AU_CommDef.gPrgEditDULoadInfo(cntAxis).EndREG - MR440AU_CommDef.gPrgEditDULoadInfo(cntAxis).StartREG)
                 ' A reversed range counts as one register, and EndREG is written back so the
@@ -176,9 +182,9 @@ Public Class MR440AU_DULoadMng
 
         Console.WriteLine("BackgroundWorker_PrgDownLoad_DoWork")
 
-        If Me.mTransKind = PrgDULoadKind.DOWNLOAD Then
+        If Me.mTransKind = MR440AU_DULoadSlct.TransKind.DownLoad Then
             Program_DownLoadMng(sender, e)
-        ElseIf Me.mTransKind = PrgDULoadKind.UPLOAD Then
+        ElseIf Me.mTransKind = MR440AU_DULoadSlct.TransKind.UpLoad Then
             Program_UpLoadMng(sender, e)
         End If
     End Sub
@@ -210,27 +216,27 @@ Public Class MR440AU_DULoadMng
         mErrorFlag = False
 
         snd_snum = 0
-        For cntAxis As MR440AU_CommDef.gMR440AU_Axis = MR440AU_CommDef.gMR440AU_Axis.Xaxis To MR440AU_CommDef.gMR440AU_Axis.Uaxis
+        For cntAxis As MR440AU_ParameterMode.Cells_Axis = MR440AU_ParameterMode.Cells_Axis.X To MR440AU_ParameterMode.Cells_Axis.U
             Select Case cntAxis
-                Case MR440AU_CommDef.gMR440AU_Axis.Xaxis
+                Case MR440AU_ParameterMode.Cells_Axis.X
                     sAxisName = "DownLoad Axis-X  "
                     nAxis = 1
                     sAxis = "X"
                     CommandKind = "PCX"
 
-                Case MR440AU_CommDef.gMR440AU_Axis.Yaxis
+                Case MR440AU_ParameterMode.Cells_Axis.Y
                     sAxisName = "DownLoad Axis-Y  "
                     nAxis = 2
                     sAxis = "Y"
                     CommandKind = "PCY"
 
-                Case MR440AU_CommDef.gMR440AU_Axis.Zaxis
+                Case MR440AU_ParameterMode.Cells_Axis.Z
                     sAxisName = "DownLoad Axis-Z  "
                     nAxis = 4
                     sAxis = "Z"
                     CommandKind = "PCZ"
 
-                Case MR440AU_CommDef.gMR440AU_Axis.Uaxis
+                Case MR440AU_ParameterMode.Cells_Axis.U
                     sAxisName = "DownLoad Axis-U  "
                     nAxis = 8
                     sAxis = "U"
@@ -616,27 +622,27 @@ Public Class MR440AU_DULoadMng
         mErrorFlag = False
 
         snd_snum = 0
-        For cntAxis As MR440AU_CommDef.gMR440AU_Axis = MR440AU_CommDef.gMR440AU_Axis.Xaxis To MR440AU_CommDef.gMR440AU_Axis.Uaxis
+        For cntAxis As MR440AU_ParameterMode.Cells_Axis = MR440AU_ParameterMode.Cells_Axis.X To MR440AU_ParameterMode.Cells_Axis.U
             Select Case cntAxis
-                Case MR440AU_CommDef.gMR440AU_Axis.Xaxis
+                Case MR440AU_ParameterMode.Cells_Axis.X
                     sAxisName = "UpLoad Axis-X  "
                     nAxis = 1
                     pSendStr = "PRX"
                     sAxis = "X"
                     CommandCsntKind = "PCX"
-                Case MR440AU_CommDef.gMR440AU_Axis.Yaxis
+                Case MR440AU_ParameterMode.Cells_Axis.Y
                     sAxisName = "UpLoad Axis-Y  "
                     nAxis = 2
                     pSendStr = "PRY"
                     sAxis = "Y"
                     CommandCsntKind = "PCY"
-                Case MR440AU_CommDef.gMR440AU_Axis.Zaxis
+                Case MR440AU_ParameterMode.Cells_Axis.Z
                     sAxisName = "UpLoad Axis-Z  "
                     nAxis = 4
                     pSendStr = "PRZ"
                     sAxis = "Z"
                     CommandCsntKind = "PCZ"
-                Case MR440AU_CommDef.gMR440AU_Axis.Uaxis
+                Case MR440AU_ParameterMode.Cells_Axis.U
                     sAxisName = "UpLoad Axis-U  "
                     nAxis = 8
                     pSendStr = "PRU"

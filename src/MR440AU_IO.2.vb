@@ -15,6 +15,13 @@ Partial Public Class MR440AU_IO
     Public Shared lockParallelDMng As New Object
 
     Public Shared gMR440AU_AxisOUT(4, 2) As Integer
+    ''' <summary>
+    ''' Signal kinds of Get_AxisOutSignal: 0 is OUT0, 1 is OUT1.
+    ''' </summary>
+    Public Enum eAxisOutSigKind
+        OUT0Sig = 0
+        OUT1Sig
+    End Enum
     Public Shared lockAxisOutMng As New Object
 
     ''' <summary>
@@ -22,6 +29,8 @@ Partial Public Class MR440AU_IO
     ''' </summary>
     Public Shared gMR440AU_ExpandedSigIN(16) As Integer
     Public Shared gMR440AU_ExpandedSigOUT(16) As Integer
+    Public Const MR440AU_MAX_EXSIGNAL_INPUT As Integer = 16
+    Public Const MR440AU_MAX_EXSIGNAL_OUTPUT As Integer = 16
 
     Public Shared lockAxisExpandedINMng As New Object
     Public Shared lockAxisExpandedOUTMng As New Object

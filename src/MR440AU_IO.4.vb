@@ -275,7 +275,7 @@ Partial Public Class MR440AU_IO
         ' The loop runs from row 0 so the fallback row is cleared too, and columns 0 to 2 so the
         ' fallback column is cleared too. This resets every output value each time the window
         ' loads.
-        For axis = 0 To (MR440AU_MAX_AXIS)
+        For axis = 0 To (Axis_Num)
             For output_kind = 0 To 2
                 gMR440AU_AxisOUT(axis, output_kind) = 0
             Next output_kind
@@ -301,7 +301,7 @@ Partial Public Class MR440AU_IO
 
         ' Axis name arrays are 1-based: 1 is X, 2 is Y, 3 is Z and 4 is U, matching the labels in
         ' Disp_SignalName.
-        For i = 1 To MR440AU_MAX_AXIS
+        For i = 1 To Axis_Num
             If (gOpeHisInfo_InOutInputAxis.Lmtp(i) = "") Then
                 gOpeHisInfo_InOutInputAxis.Lmtp(i) = SignalDefName_InOutInput_Lmtp(i)
             End If
@@ -325,7 +325,7 @@ Partial Public Class MR440AU_IO
             End If
         Next
 
-        For i = 1 To MR440AU_MAX_AXIS
+        For i = 1 To Axis_Num
             If (gOpeHisInfo_InOutOutputAxis.Out0(i) = "") Then
                 gOpeHisInfo_InOutOutputAxis.Out0(i) = SignalDefName_InOutOutput_Out0(i)
             End If

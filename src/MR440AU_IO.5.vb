@@ -249,12 +249,12 @@ Partial Public Class MR440AU_IO
                     Wait_FlagToFalse()
 
                     Set_Flag(True)
-                    producer.Produce(mPrgmStr, gMR440AU_Select.gSerialPort)
+                    MR440AU_CommDef.producer.Produce(mPrgmStr, gMR440AU_Select.gSerialPort)
 
                     Dim RcvData As String
                     Dim RcvCode As String
 
-                    RcvData = producer.RcvWait
+                    RcvData = MR440AU_CommDef.producer.RcvWait
 
                     ' Only the leading code of the reply is matched. The rest of the reply is
                     ' ignored.
@@ -396,12 +396,12 @@ DoubleClickEnd:
                     Wait_FlagToFalse()
 
                     Set_Flag(True)
-                    producer.Produce(mPrgmStr, gMR440AU_Select.gSerialPort)
+                    MR440AU_CommDef.producer.Produce(mPrgmStr, gMR440AU_Select.gSerialPort)
 
                     Dim RcvData As String
                     Dim RcvCode As String
 
-                    RcvData = producer.RcvWait
+                    RcvData = MR440AU_CommDef.producer.RcvWait
 
                     RcvCode = MR_VbStrings.Mid(RcvData, 1, 3)
 

@@ -2,7 +2,7 @@ Imports System.IO.Ports
 Imports MR_CommFunc.MR_VbStrings
 Imports MR_CommFunc.MR_CommClass_Send
 Imports MR_CommFunc.MR_Convert_Function
-Imports MR_CommFunc.MR_CommClass_MakeString
+Imports MR440AUApp.MR440AU_MakeCmdStr
 Imports MR_CommFunc.MR_CommClass_RcvAnalyze
 Imports MR_CommFunc.MR_CommClass_ComPort
 
@@ -658,6 +658,7 @@ Partial Public Class MR440AU_Main
         Dim SPD As Integer
         ''' <summary>　Command TIME</summary>
         Dim TIM As Integer
+        Dim Comment As String
     End Structure
 
     ''' <summary>
@@ -914,10 +915,10 @@ Partial Public Class MR440AU_Main
 
         Set_Flag(True)
 
-        producer.Produce(iSndStr, gMR440AU_Select.gSerialPort)
+        MR440AU_CommDef.producer.Produce(iSndStr, gMR440AU_Select.gSerialPort)
         ' Only the first three characters of the reply are compared, so anything after the command
         ' name is ignored.
-        iRcvCmd = Mid$(producer.RcvWait, 1, 3)
+        iRcvCmd = Mid$(MR440AU_CommDef.producer.RcvWait, 1, 3)
         If iRcvCmd <> iSndCmd Then
             If iRcvCmd = "TOE" Then
                 iRtn = -2

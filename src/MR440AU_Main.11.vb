@@ -138,7 +138,7 @@ loopEnd:
                     If Get_Flag() = True Then
 
                         'コントローラから返ってきた文字列
-                        consumer.Consume(mReceivedData)
+                        MR440AU_CommDef.consumer.Consume(mReceivedData)
                         Set_Flag(False)
                     End If
                     mReceivedData = ""
@@ -264,7 +264,7 @@ loopEnd:
                         If Get_Flag() = True Then
 
                             'コントローラから返ってきた文字列
-                            consumer.Consume(mReceivedData)
+                            MR440AU_CommDef.consumer.Consume(mReceivedData)
                             Set_Flag(False)
                         End If
                         mReceivedData = ""
@@ -348,7 +348,7 @@ loopEnd:
                         If Get_Flag() = True Then
 
                             'コントローラから返ってきた文字列
-                            consumer.Consume(mSendCommad)
+                            MR440AU_CommDef.consumer.Consume(mSendCommad)
                             Set_Flag(False)
                         End If
                         mSendCommad = ""

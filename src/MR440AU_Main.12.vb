@@ -209,8 +209,8 @@ Partial Public Class MR440AU_Main
                     Return
                 End If
                 '現在の状態を保存する
-                Set_ParallelData(Command)
-                Set_ParallelFlag(1)
+                MR440AU_IO.Set_ParallelData(Command)
+                MR440AU_IO.Set_ParallelFlag(1)
                 ' The X status byte is the two hex digits that start two characters after the
                 ' first space. ParaPos is moved one past that space so that the read at ParaPos +
                 ' 1 lands on it.
@@ -474,7 +474,7 @@ Partial Public Class MR440AU_Main
                 ' gProgramMax - 1. The wait flag uses the axis mask 1, 2, 4 or 8 and is cleared
                 ' even when the number is not valid hex.
                 If (Mid(Command, 5, 1) = "X") Then
-                    If (CHeck_HexString(Mid(Command, 6, 4)) = True) Then
+                    If (MR_VbStrings.CHeck_HexString(Mid(Command, 6, 4)) = True) Then
                         Call Set_PrgIndxReg(1, Convert.ToInt32(Mid(Command, 6, 4), 16), mMR440AU_ProgramEdit.gProgramMax - 1)
                     Else
                         System.Console.WriteLine("IDC X 受信プログラム番号エラー " + Mid(Command, 6, 4))
@@ -482,7 +482,7 @@ Partial Public Class MR440AU_Main
                     Call Set_PrgIndxRegMng(1, 0)
                 End If
                 If (Mid(Command, 5, 1) = "Y") Then
-                    If (CHeck_HexString(Mid(Command, 6, 4)) = True) Then
+                    If (MR_VbStrings.CHeck_HexString(Mid(Command, 6, 4)) = True) Then
                         Call Set_PrgIndxReg(2, Convert.ToInt32(Mid(Command, 6, 4), 16), mMR440AU_ProgramEdit.gProgramMax - 1)
                     Else
                         System.Console.WriteLine("IDC Y 受信プログラム番号エラー " + Mid(Command, 6, 4))
@@ -490,7 +490,7 @@ Partial Public Class MR440AU_Main
                     Call Set_PrgIndxRegMng(2, 0)
                 End If
                 If (Mid(Command, 5, 1) = "Z") Then
-                    If (CHeck_HexString(Mid(Command, 6, 4)) = True) Then
+                    If (MR_VbStrings.CHeck_HexString(Mid(Command, 6, 4)) = True) Then
                         Call Set_PrgIndxReg(3, Convert.ToInt32(Mid(Command, 6, 4), 16), mMR440AU_ProgramEdit.gProgramMax - 1)
                     Else
                         System.Console.WriteLine("IDC Z 受信プログラム番号エラー " + Mid(Command, 6, 4))
@@ -498,7 +498,7 @@ Partial Public Class MR440AU_Main
                     Call Set_PrgIndxRegMng(4, 0)
                 End If
                 If (Mid(Command, 5, 1) = "U") Then
-                    If (CHeck_HexString(Mid(Command, 6, 4)) = True) Then
+                    If (MR_VbStrings.CHeck_HexString(Mid(Command, 6, 4)) = True) Then
                         Call Set_PrgIndxReg(4, Convert.ToInt32(Mid(Command, 6, 4), 16), mMR440AU_ProgramEdit.gProgramMax - 1)
                     Else
                         System.Console.WriteLine("IDC U 受信プログラム番号エラー " + Mid(Command, 6, 4))
@@ -527,7 +527,7 @@ Partial Public Class MR440AU_Main
                     End If
                 Next
 
-                Set_ExpandedSignalOUTAll(SignalDat)  '出力保存
+                MR440AU_IO.Set_ExpandedSignalOUTAll(SignalDat)  '出力保存
                 ' Input signals come from columns 9 to 12 and use the opposite polarity, where a
                 ' set bit is stored as 0. The same SignalDat array is refilled, and all 16 entries
                 ' are overwritten.
@@ -541,7 +541,7 @@ Partial Public Class MR440AU_Main
                     End If
                 Next
                 '入力信号保存
-                Set_ExpandedSignalINAll(SignalDat)
+                MR440AU_IO.Set_ExpandedSignalINAll(SignalDat)
                 Call Set_INPMng(0)
                 Return
             ' An unknown reply type is only logged and changes no state.

@@ -76,16 +76,16 @@ Partial Public Class MR440AU_Main
                     ' The first argument is the axis bit used throughout this form: 1 for X, 2 for
                     ' Y, 4 for Z, 8 for U. The second is the output number 0 or 1, and the third
                     ' its state.
-                    Set_AxisOutSignal(1, 0, 1)
+                    MR440AU_IO.Set_AxisOutSignal(1, 0, 1)
                 Else
-                    Set_AxisOutSignal(1, 0, 0)
+                    MR440AU_IO.Set_AxisOutSignal(1, 0, 0)
                 End If
 
                 '   データが正常なので、2ビット目の内容を出力(実測) ＆ LED ON OFF
                 If (dTmp And 2) = 2 Then
-                    Set_AxisOutSignal(1, 1, 1)
+                    MR440AU_IO.Set_AxisOutSignal(1, 1, 1)
                 Else
-                    Set_AxisOutSignal(1, 1, 0)
+                    MR440AU_IO.Set_AxisOutSignal(1, 1, 0)
                 End If
             Else
                 '   例外発生  -- DEBUG 画面に出力
@@ -138,16 +138,16 @@ Partial Public Class MR440AU_Main
                 Dim dTmp As Integer
                 dTmp = Convert.ToInt32(Mid(strReply, 6, 2), 16)
                 If (dTmp And 1) = 1 Then
-                    Set_AxisOutSignal(2, 0, 1)
+                    MR440AU_IO.Set_AxisOutSignal(2, 0, 1)
                 Else
-                    Set_AxisOutSignal(2, 0, 0)
+                    MR440AU_IO.Set_AxisOutSignal(2, 0, 0)
                 End If
 
                 '   データが正常なので、2ビット目の内容を出力(実測) ＆ LED ON OFF
                 If (dTmp And 2) = 2 Then
-                    Set_AxisOutSignal(2, 1, 1)
+                    MR440AU_IO.Set_AxisOutSignal(2, 1, 1)
                 Else
-                    Set_AxisOutSignal(2, 1, 0)
+                    MR440AU_IO.Set_AxisOutSignal(2, 1, 0)
                 End If
             Else
                 '   例外発生  -- DEBUG 画面に出力
@@ -197,16 +197,16 @@ Partial Public Class MR440AU_Main
                 Dim dTmp As Integer
                 dTmp = Convert.ToInt32(Mid(strReply, 6, 2), 16)
                 If (dTmp And 1) = 1 Then
-                    Set_AxisOutSignal(4, 0, 1)
+                    MR440AU_IO.Set_AxisOutSignal(4, 0, 1)
                 Else
-                    Set_AxisOutSignal(4, 0, 0)
+                    MR440AU_IO.Set_AxisOutSignal(4, 0, 0)
                 End If
 
                 '   データが正常なので、2ビット目の内容を出力(実測) ＆ LED ON OFF
                 If (dTmp And 2) = 2 Then
-                    Set_AxisOutSignal(4, 1, 1)
+                    MR440AU_IO.Set_AxisOutSignal(4, 1, 1)
                 Else
-                    Set_AxisOutSignal(4, 1, 0)
+                    MR440AU_IO.Set_AxisOutSignal(4, 1, 0)
                 End If
             Else
                 '   例外発生  -- DEBUG 画面に出力
@@ -256,16 +256,16 @@ Partial Public Class MR440AU_Main
                 Dim dTmp As Integer
                 dTmp = Convert.ToInt32(Mid(strReply, 6, 2), 16)
                 If (dTmp And 1) = 1 Then
-                    Set_AxisOutSignal(8, 0, 1)
+                    MR440AU_IO.Set_AxisOutSignal(8, 0, 1)
                 Else
-                    Set_AxisOutSignal(8, 0, 0)
+                    MR440AU_IO.Set_AxisOutSignal(8, 0, 0)
                 End If
 
                 '   データが正常なので、2ビット目の内容を出力(実測) ＆ LED ON OFF
                 If (dTmp And 2) = 2 Then
-                    Set_AxisOutSignal(8, 1, 1)
+                    MR440AU_IO.Set_AxisOutSignal(8, 1, 1)
                 Else
-                    Set_AxisOutSignal(8, 1, 0)
+                    MR440AU_IO.Set_AxisOutSignal(8, 1, 0)
                 End If
             Else
                 '   例外発生  -- DEBUG 画面に出力

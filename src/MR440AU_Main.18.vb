@@ -76,19 +76,19 @@ Partial Public Class MR440AU_Main
 
                     'TAG種類別処理
                     Select Case gMR440AU_OpeHis_LargeClassInfo(i).Kind
-                        Case DEF_OPEHIS_TAG_MAIN
+                        Case OperationHistory.Main
                             rtn = Read_MainTagInfo(reader)
                             If rtn = DEF_SERACH_TAG_NONE Then
                                 Exit Do
                             End If
 
-                        Case DEF_OPEHIS_TAG_SCALE
+                        Case OperationHistory.Scale
                             rtn = Read_ScaleTagInfo(reader)
                             If rtn = DEF_SERACH_TAG_NONE Then
                                 Exit Do
                             End If
 
-                        Case DEF_OPEHIS_TAG_INTOUT
+                        Case OperationHistory.InOut
                             rtn = Read_InOutTagInfo(reader)
                             If rtn = DEF_SERACH_TAG_NONE Then
                                 Exit Do
@@ -96,7 +96,7 @@ Partial Public Class MR440AU_Main
 
                         ' A missing EOL tag does not stop the walk; the termination code falls
                         ' back to vbCrLf.
-                        Case DEF_OPEHIS_TAG_EOL
+                        Case OperationHistory.TerminationCode
                             rtn = Read_EOLTagInfo(reader)
                             If rtn = DEF_SERACH_TAG_NONE Then
                                 gOpeHisInfo_TerminationCode = vbCrLf
@@ -104,7 +104,7 @@ Partial Public Class MR440AU_Main
 
                         ' The program readers return nothing, so rtn keeps the result of this
                         ' section's tag search.
-                        Case DEF_OPEHIS_TAG_PROGRAM
+                        Case OperationHistory.Program
                             'プログラム情報を読み込む
                             'パルス数工程は数値
                             '座標値工程パルス数
@@ -429,29 +429,29 @@ Partial Public Class MR440AU_Main
             ' Current and previous selection are set alike; any unknown unit kind falls back to
             ' pulse.
             Select Case gOpeHisInfo_ScaleUnitKind.Slct(rwmode)
-                Case DEF_UNIT_KIND_PULSE
-                    gMR440AU_ScaleInfo(rwmode).Slct = DEF_SCALE_SELECT_PULSE
-                    gMR440AU_ScaleInfo(rwmode).BefSlct = DEF_SCALE_SELECT_PULSE
-                Case DEF_UNIT_KIND_MM
-                    gMR440AU_ScaleInfo(rwmode).Slct = DEF_SCALE_SELECT_MM
-                    gMR440AU_ScaleInfo(rwmode).BefSlct = DEF_SCALE_SELECT_MM
-                Case DEF_UNIT_KIND_UM
-                    gMR440AU_ScaleInfo(rwmode).Slct = DEF_SCALE_SELECT_UM
-                    gMR440AU_ScaleInfo(rwmode).BefSlct = DEF_SCALE_SELECT_UM
-                Case DEF_UNIT_KIND_INCH
-                    gMR440AU_ScaleInfo(rwmode).Slct = DEF_SCALE_SELECT_INCH
-                    gMR440AU_ScaleInfo(rwmode).BefSlct = DEF_SCALE_SELECT_INCH
+                Case UnitInfo.Pulse
+                    gMR440AU_ScaleInfo(rwmode).Slct = UnitInfo.Pulse
+                    gMR440AU_ScaleInfo(rwmode).BefSlct = UnitInfo.Pulse
+                Case UnitInfo.mm
+                    gMR440AU_ScaleInfo(rwmode).Slct = UnitInfo.mm
+                    gMR440AU_ScaleInfo(rwmode).BefSlct = UnitInfo.mm
+                Case UnitInfo.um
+                    gMR440AU_ScaleInfo(rwmode).Slct = UnitInfo.um
+                    gMR440AU_ScaleInfo(rwmode).BefSlct = UnitInfo.um
+                Case UnitInfo.inch
+                    gMR440AU_ScaleInfo(rwmode).Slct = UnitInfo.inch
+                    gMR440AU_ScaleInfo(rwmode).BefSlct = UnitInfo.inch
                 Case Else
-                    gMR440AU_ScaleInfo(rwmode).Slct = DEF_SCALE_SELECT_PULSE
-                    gMR440AU_ScaleInfo(rwmode).BefSlct = DEF_SCALE_SELECT_PULSE
+                    gMR440AU_ScaleInfo(rwmode).Slct = UnitInfo.Pulse
+                    gMR440AU_ScaleInfo(rwmode).BefSlct = UnitInfo.Pulse
             End Select
         Next rwmode
 
         For rwmode = 1 To 4
-            gMR440AU_ScaleInfo(rwmode).ValueOf1Pulse(DEF_SCALE_SELECT_PULSE) = gOpeHisInfo_ScaleUnitValue.pulse(rwmode)
-            gMR440AU_ScaleInfo(rwmode).ValueOf1Pulse(DEF_SCALE_SELECT_MM) = gOpeHisInfo_ScaleUnitValue.mm(rwmode)
-            gMR440AU_ScaleInfo(rwmode).ValueOf1Pulse(DEF_SCALE_SELECT_UM) = gOpeHisInfo_ScaleUnitValue.um(rwmode)
-            gMR440AU_ScaleInfo(rwmode).ValueOf1Pulse(DEF_SCALE_SELECT_INCH) = gOpeHisInfo_ScaleUnitValue.inch(rwmode)
+            gMR440AU_ScaleInfo(rwmode).ValueOf1Pulse(UnitInfo.Pulse) = gOpeHisInfo_ScaleUnitValue.pulse(rwmode)
+            gMR440AU_ScaleInfo(rwmode).ValueOf1Pulse(UnitInfo.mm) = gOpeHisInfo_ScaleUnitValue.mm(rwmode)
+            gMR440AU_ScaleInfo(rwmode).ValueOf1Pulse(UnitInfo.um) = gOpeHisInfo_ScaleUnitValue.um(rwmode)
+            gMR440AU_ScaleInfo(rwmode).ValueOf1Pulse(UnitInfo.inch) = gOpeHisInfo_ScaleUnitValue.inch(rwmode)
         Next rwmode
 
         ' Presets are stored in the axis's selected unit and converted back to pulses by dividing
@@ -459,14 +459,14 @@ Partial Public Class MR440AU_Main
         ' needs the ValueOf1Pulse loop above to have run, and the divisor must be non-zero.
         For rwmode = 1 To 4
             Select Case gMR440AU_ScaleInfo(rwmode).Slct
-                Case DEF_SCALE_SELECT_PULSE
+                Case UnitInfo.Pulse
                     PresetInfo(rwmode).Pulse = gOpeHisInfo_MainJog.JogPreset(rwmode)
-                Case DEF_SCALE_SELECT_MM
-                    PresetInfo(rwmode).Pulse = gOpeHisInfo_MainJog.JogPreset(rwmode) / gMR440AU_ScaleInfo(rwmode).ValueOf1Pulse(DEF_SCALE_SELECT_MM)
-                Case DEF_SCALE_SELECT_UM
-                    PresetInfo(rwmode).Pulse = gOpeHisInfo_MainJog.JogPreset(rwmode) / gMR440AU_ScaleInfo(rwmode).ValueOf1Pulse(DEF_SCALE_SELECT_UM)
-                Case DEF_SCALE_SELECT_INCH
-                    PresetInfo(rwmode).Pulse = gOpeHisInfo_MainJog.JogPreset(rwmode) / gMR440AU_ScaleInfo(rwmode).ValueOf1Pulse(DEF_SCALE_SELECT_INCH)
+                Case UnitInfo.mm
+                    PresetInfo(rwmode).Pulse = gOpeHisInfo_MainJog.JogPreset(rwmode) / gMR440AU_ScaleInfo(rwmode).ValueOf1Pulse(UnitInfo.mm)
+                Case UnitInfo.um
+                    PresetInfo(rwmode).Pulse = gOpeHisInfo_MainJog.JogPreset(rwmode) / gMR440AU_ScaleInfo(rwmode).ValueOf1Pulse(UnitInfo.um)
+                Case UnitInfo.inch
+                    PresetInfo(rwmode).Pulse = gOpeHisInfo_MainJog.JogPreset(rwmode) / gMR440AU_ScaleInfo(rwmode).ValueOf1Pulse(UnitInfo.inch)
                 Case Else
                     PresetInfo(rwmode).Pulse = gOpeHisInfo_MainJog.JogPreset(rwmode)
             End Select
@@ -541,32 +541,32 @@ Partial Public Class MR440AU_Main
                 Exit Do                                                                         'TAG情報が記録されていないので終了
             End If
             Select Case gMR440AU_OpeHis_MainTagInfo(i).Kind
-                Case DEF_OPEHIS_MAIN_COMINFO
+                Case OperationHistory.ComInfo
                     rtn = Read_Main_ComInfoTagInfo(iOpeHisFile)
                     If rtn = DEF_SERACH_TAG_NONE Then
                         Exit Do
                     End If
-                Case DEF_OPEHIS_MAIN_SPEEDMODE
+                Case OperationHistory.SpeedMode
                     rtn = Read_Main_SpeedModeTagInfo(iOpeHisFile)
                     If rtn = DEF_SERACH_TAG_NONE Then
                         Exit Do
                     End If
-                Case DEF_OPEHIS_MAIN_HOMESCH
+                Case OperationHistory.HomeSearch
                     rtn = Read_Main_HomeSearchTagInfo(iOpeHisFile)
                     If rtn = DEF_SERACH_TAG_NONE Then
                         Exit Do
                     End If
-                Case DEF_OPEHIS_MAIN_JOG
+                Case OperationHistory.Jog
                     rtn = Read_Main_JogTagInfo(iOpeHisFile)
                     If rtn = DEF_SERACH_TAG_NONE Then
                         Exit Do
                     End If
-                Case DEF_OPEHIS_MAIN_IDXPROG
+                Case OperationHistory.IndexProgram
                     rtn = Read_Main_IndexProgramTagInfo(iOpeHisFile)
                     If rtn = DEF_SERACH_TAG_NONE Then
                         Exit Do
                     End If
-                Case DEF_OPEHIS_MAIN_SCNTIM
+                Case OperationHistory.ScanTime
                     ' Scan time is a single line; CInt throws on an empty or non-numeric line.
                     gOpeHisInfo_MainScanTime = CInt(iOpeHisFile.ReadLine())
 
@@ -600,7 +600,7 @@ Partial Public Class MR440AU_Main
             End If
 
             Select Case gMR440AU_OpeHis_Main_ComInfoTagInfo(i).Kind
-                Case DEF_OPEHIS_MAIN_COMINFO_SW
+                Case OperationHistory.SW
                     tmpStr = iOpeHisFile.ReadLine()
                     ' VB treats Nothing as equal to "", so both a blank line and end of file leave
                     ' the previous value in place.
@@ -609,13 +609,13 @@ Partial Public Class MR440AU_Main
                     End If
 
 
-                Case DEF_OPEHIS_MAIN_COMINFO_COM
+                Case OperationHistory.COM
                     tmpStr = iOpeHisFile.ReadLine()
                     If tmpStr <> "" Then
                         gOpeHisInfo_MainComInfo.COM = CInt(tmpStr)
                     End If
 
-                Case DEF_OPEHIS_MAIN_COMINFO_COMSPEED
+                Case OperationHistory.COMSpeed
                     tmpStr = iOpeHisFile.ReadLine()
                     If tmpStr <> "" Then
                         gOpeHisInfo_MainComInfo.COMSpeed = CInt(tmpStr)
@@ -651,12 +651,12 @@ Partial Public Class MR440AU_Main
             End If
 
             Select Case gMR440AU_OpeHis_Main_SpeedModeTagInfo(i).Kind
-                Case DEF_OPEHIS_MAIN_SPEEDMODE_AXISSLCT
+                Case OperationHistory.AxisSlct
                     tmpStr = iOpeHisFile.ReadLine()
                     ' There is no blank check here: CInt("") throws, while end of file (Nothing)
                     ' gives 0.
                     gOpeHisInfo_MainSpeedMode.AxisSlct = CInt(tmpStr)
-                Case DEF_OPEHIS_MAIN_SPEEDMODE_SPEEDSLCT
+                Case OperationHistory.SpeedSlct
                     tmpStr = iOpeHisFile.ReadLine()
                     ' Expects four comma-separated values for axes 1 to 4, e.g. "1,3,2,5"; extra
                     ' fields are ignored, fewer throw IndexOutOfRangeException, and end of file
@@ -667,7 +667,7 @@ Partial Public Class MR440AU_Main
                     gOpeHisInfo_MainSpeedMode.SpeedSlct(3) = CInt(strSpaced(2))
                     gOpeHisInfo_MainSpeedMode.SpeedSlct(4) = CInt(strSpaced(3))
 
-                Case DEF_OPEHIS_MAIN_SPEEDMODE_SPEEDRATE
+                Case OperationHistory.SpeedUpDown
                     tmpStr = iOpeHisFile.ReadLine()
                     strSpaced = tmpStr.ToString.Split(",")
                     gOpeHisInfo_MainSpeedMode.SpeedUpDown(1) = CInt(strSpaced(0))

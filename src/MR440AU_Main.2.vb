@@ -95,7 +95,6 @@ Partial Public Class MR440AU_Main
     '-------------------------------------------------------------------------------
     ' プロセス終了処理
     '-------------------------------------------------------------------------------
-    Private _ThreadEnd_Main As Boolean = False
     Private mErr_Message As String = "" '2017/2/3
     Private mAppEnd_Mng As Boolean = False
     Private dbgListMng As Boolean = False           '2017/6/28

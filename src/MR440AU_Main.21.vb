@@ -9,6 +9,13 @@ Imports System.Management
 Partial Public Class MR440AU_Main
     Inherits System.Windows.Forms.Form
 #Region "定数"
+    ''' <summary>
+    ''' Operation history: the Read_* functions return DEF_SUCCEED, Search_TagPos returns
+    ''' DEF_SERACH_TAG_NONE for a missing tag, and every tag table ends with Kind DEF_OPEHIS_TAG_END.
+    ''' </summary>
+    Private Const DEF_SUCCEED As Integer = 1
+    Private Const DEF_SERACH_TAG_NONE As Integer = -1
+    Private Const DEF_OPEHIS_TAG_END As Integer = -1
 #End Region
 
 #Region "構造体定義"
@@ -43,14 +50,6 @@ Partial Public Class MR440AU_Main
         DRIVESTOP = 1
         DRIVERUN
     End Enum
-    Public Structure ABS_SetInfotStructure
-        Dim REG As Int32
-        Dim Cmd As String
-        Dim Data As Double
-        Dim SPD As Int32
-        Dim TIM As Int32
-        Dim Comment As String
-    End Structure
 #End Region
 
 #Region "モジュールレベル変数"
@@ -280,7 +279,7 @@ Partial Public Class MR440AU_Main
             tmpComm.SendCommand(gMR440AU_Select.gSerialPort, strTmp)
             ' The EDP and EDI commands are sent only when their builders return a non-empty
             ' string; OGE is always sent.
-            strTmp = Get_EDPCommand_SendStr("XYZU")
+            strTmp = MR440AU_MakeCmdStr.Get_EDPCommand_SendStr("XYZU")
             If strTmp <> "" Then
                 tmpComm.SendCommand(gMR440AU_Select.gSerialPort, strTmp)
             End If
@@ -289,7 +288,7 @@ Partial Public Class MR440AU_Main
             PegStopState(AxisPos.Y) = 0 '0:以降状態でない 
             PegStopState(AxisPos.Z) = 0 '0:以降状態でない 
             PegStopState(AxisPos.U) = 0 '0:以降状態でない 
-            strTmp = Get_EDICommand_SendStr("XYZU")
+            strTmp = MR440AU_MakeCmdStr.Get_EDICommand_SendStr("XYZU")
             If strTmp <> "" Then
                 tmpComm.SendCommand(gMR440AU_Select.gSerialPort, strTmp)
             End If

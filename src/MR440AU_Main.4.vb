@@ -156,14 +156,14 @@ Partial Public Class MR440AU_Main
 		DispUnit_PositionData()
 
 		'Select Speed Disp Information Initialize Processing
-		For Axis = mAxis_X To mAxis_U
+		For Axis = AxisPos.X To AxisPos.U
 			' Each array has indices 0 to 5, while modes use indices 1 to 5.
 			SpeedInfo(Axis).Range = New Integer(5) {}
 			SpeedInfo(Axis).SV = New Integer(5) {}
 			SpeedInfo(Axis).DV = New Integer(5) {}
 			SpeedInfo(Axis).AC = New Integer(5) {}
 		Next
-		For Axis = mAxis_X To mAxis_U
+		For Axis = AxisPos.X To AxisPos.U
 			SpeedInfo(Axis).Mode = 1
 			SpeedInfo(Axis).Rate = 0
 		Next
@@ -204,7 +204,7 @@ Partial Public Class MR440AU_Main
 		Set_DriveSpeed_Y.Increment = Integer.Parse(CStr(Slct_SpeedUpDown_Rate.SelectedItem))
 		Set_DriveSpeed_Z.Increment = Integer.Parse(CStr(Slct_SpeedUpDown_Rate.SelectedItem))
 		Set_DriveSpeed_U.Increment = Integer.Parse(CStr(Slct_SpeedUpDown_Rate.SelectedItem))
-		DispSpeedInfo_JogSpeed(mAxis_X)
+		DispSpeedInfo_JogSpeed(AxisPos.X)
 		Rate_SpeedUpDown_X.Text = CStr(Integer.Parse(CStr(Slct_SpeedUpDown_Rate.SelectedItem)))
 		Rate_SpeedUpDown_Y.Text = CStr(Integer.Parse(CStr(Slct_SpeedUpDown_Rate.SelectedItem)))
 		Rate_SpeedUpDown_Z.Text = CStr(Integer.Parse(CStr(Slct_SpeedUpDown_Rate.SelectedItem)))
@@ -220,15 +220,15 @@ Partial Public Class MR440AU_Main
 		Set_ProgIndx_REG.Increment = 1
 
 		PegStopState(0) = 0
-		PegStopState(mAxis_X) = 0
-		PegStopState(mAxis_Y) = 0
-		PegStopState(mAxis_Z) = 0
-		PegStopState(mAxis_U) = 0
+		PegStopState(AxisPos.X) = 0
+		PegStopState(AxisPos.Y) = 0
+		PegStopState(AxisPos.Z) = 0
+		PegStopState(AxisPos.U) = 0
 		ScanDriverState(0) = 0
-		ScanDriverState(mAxis_X) = 0
-		ScanDriverState(mAxis_Y) = 0
-		ScanDriverState(mAxis_Z) = 0
-		ScanDriverState(mAxis_U) = 0
+		ScanDriverState(AxisPos.X) = 0
+		ScanDriverState(AxisPos.Y) = 0
+		ScanDriverState(AxisPos.Z) = 0
+		ScanDriverState(AxisPos.U) = 0
 		Set_ABSQuestionMng(True)
 
 		' The form was hidden while the selection dialog was open and is shown only after setup is
@@ -386,20 +386,20 @@ Partial Public Class MR440AU_Main
 									  BRate_List(BrIndx))
 			If Ret = True Then
 				'プログラム最大数を設定
-				If gMR440AU_Select.Model = mDevice_MR440AU Then
-					' Only the MR440AUD model in Program mode gets mProgramMax_MR440AUD; every
-					' other model and mode combination gets mProgramMax_MR440AU.
-					mMR440AU_ProgramEdit = New MR440AU_ProgramEdit(mProgramMax_MR440AU, True)
-				ElseIf gMR440AU_Select.Model = mDevice_MR440AUD Then
-					If gMR440AU_Select.Mode = mDevice_RUN Then
-						mMR440AU_ProgramEdit = New MR440AU_ProgramEdit(mProgramMax_MR440AU, True)
-					ElseIf gMR440AU_Select.Mode = mDevice_Program Then
-						mMR440AU_ProgramEdit = New MR440AU_ProgramEdit(mProgramMax_MR440AUD, True)
+				If gMR440AU_Select.Model = Model.KR340AU Then
+					' Only the MR440AUD model in Program mode gets MR440AU_ProgramEdit.PROGRAMMAX_MODE2; every
+					' other model and mode combination gets MR440AU_ProgramEdit.PROGRAMMAX_MODE1.
+					mMR440AU_ProgramEdit = New MR440AU_ProgramEdit(MR440AU_ProgramEdit.PROGRAMMAX_MODE1, True)
+				ElseIf gMR440AU_Select.Model = Model.MR440AU Then
+					If gMR440AU_Select.Mode = MR440AU_CommDef.Mode.MR440AU_2000 Then
+						mMR440AU_ProgramEdit = New MR440AU_ProgramEdit(MR440AU_ProgramEdit.PROGRAMMAX_MODE1, True)
+					ElseIf gMR440AU_Select.Mode = MR440AU_CommDef.Mode.MR440AU_4000 Then
+						mMR440AU_ProgramEdit = New MR440AU_ProgramEdit(MR440AU_ProgramEdit.PROGRAMMAX_MODE2, True)
 					Else
-						mMR440AU_ProgramEdit = New MR440AU_ProgramEdit(mProgramMax_MR440AU, True)
+						mMR440AU_ProgramEdit = New MR440AU_ProgramEdit(MR440AU_ProgramEdit.PROGRAMMAX_MODE1, True)
 					End If
 				Else
-					mMR440AU_ProgramEdit = New MR440AU_ProgramEdit(mProgramMax_MR440AU, True)
+					mMR440AU_ProgramEdit = New MR440AU_ProgramEdit(MR440AU_ProgramEdit.PROGRAMMAX_MODE1, True)
 				End If
 				' Registers are numbered from 0, so a program count of 2000 gives a highest
 				' register of 1999. This replaces the 1999 set during Load.
@@ -409,7 +409,7 @@ Partial Public Class MR440AU_Main
 				'Initialized Start Timer
 				Read_OperationHistory(gMR440AU_Select.SWNo, gMR440AU_Select.Mode)
 				mMR440AU_ProgramEdit.Clear_EditRow(15)
-				For Axis = mAxis_X To mAxis_U
+				For Axis = AxisPos.X To AxisPos.U
 					gPrgEditDULoadOpeHisInfo(Axis).Mode = 3
 					gPrgEditDULoadOpeHisInfo(Axis).StartREG = 0
 					gPrgEditDULoadOpeHisInfo(Axis).EndREG = 0
@@ -485,46 +485,46 @@ Partial Public Class MR440AU_Main
 
 		mMR440AU_ParameterMode.ParameterMode_NonConnectInit()
 		'最後に動作させたモードを確認
-		Rtn = Read_DisConnectOperationHistory(mDevice_RUN, RTime)
-		DRtn = Read_DisConnectOperationHistory(mDevice_Program, DTime)
+		Rtn = Read_DisConnectOperationHistory(MR440AU_CommDef.Mode.MR440AU_2000, RTime)
+		DRtn = Read_DisConnectOperationHistory(MR440AU_CommDef.Mode.MR440AU_4000, DTime)
 		If Rtn = True Then
 			If DRtn = True Then
 				If RTime >= DTime Then
-					gMR440AU_Select.Mode = mDevice_RUN
+					gMR440AU_Select.Mode = MR440AU_CommDef.Mode.MR440AU_2000
 				Else
-					gMR440AU_Select.Mode = mDevice_Program
+					gMR440AU_Select.Mode = MR440AU_CommDef.Mode.MR440AU_4000
 				End If
 			Else
-				gMR440AU_Select.Mode = mDevice_RUN
+				gMR440AU_Select.Mode = MR440AU_CommDef.Mode.MR440AU_2000
 			End If
 		Else
 			If DRtn = True Then
-				gMR440AU_Select.Mode = mDevice_Program
+				gMR440AU_Select.Mode = MR440AU_CommDef.Mode.MR440AU_4000
 			Else
-				gMR440AU_Select.Mode = mDevice_RUN
+				gMR440AU_Select.Mode = MR440AU_CommDef.Mode.MR440AU_2000
 			End If
 		End If
 
 		' The model is always set to MR440AUD here, so only Mode decides the program count below.
 		' The dialog may change Mode first.
-		gMR440AU_Select.Model = mDevice_MR440AUD
+		gMR440AU_Select.Model = Model.MR440AU
 		Dim tSelect As New MR440AU_DisCnnctSlct(gMR440AU_Select.Mode)
 		tSelect.ShowDialog()
 		tSelect.Dispose()
 
 		'プログラム最大数を設定
-		If gMR440AU_Select.Model = mDevice_MR440AU Then
-			mMR440AU_ProgramEdit = New MR440AU_ProgramEdit(mProgramMax_MR440AU, True)
-		ElseIf gMR440AU_Select.Model = mDevice_MR440AUD Then
-			If gMR440AU_Select.Mode = mDevice_RUN Then
-				mMR440AU_ProgramEdit = New MR440AU_ProgramEdit(mProgramMax_MR440AU, True)
-			ElseIf gMR440AU_Select.Mode = mDevice_Program Then
-				mMR440AU_ProgramEdit = New MR440AU_ProgramEdit(mProgramMax_MR440AUD, True)
+		If gMR440AU_Select.Model = Model.KR340AU Then
+			mMR440AU_ProgramEdit = New MR440AU_ProgramEdit(MR440AU_ProgramEdit.PROGRAMMAX_MODE1, True)
+		ElseIf gMR440AU_Select.Model = Model.MR440AU Then
+			If gMR440AU_Select.Mode = MR440AU_CommDef.Mode.MR440AU_2000 Then
+				mMR440AU_ProgramEdit = New MR440AU_ProgramEdit(MR440AU_ProgramEdit.PROGRAMMAX_MODE1, True)
+			ElseIf gMR440AU_Select.Mode = MR440AU_CommDef.Mode.MR440AU_4000 Then
+				mMR440AU_ProgramEdit = New MR440AU_ProgramEdit(MR440AU_ProgramEdit.PROGRAMMAX_MODE2, True)
 			Else
-				mMR440AU_ProgramEdit = New MR440AU_ProgramEdit(mProgramMax_MR440AU, True)
+				mMR440AU_ProgramEdit = New MR440AU_ProgramEdit(MR440AU_ProgramEdit.PROGRAMMAX_MODE1, True)
 			End If
 		Else
-			mMR440AU_ProgramEdit = New MR440AU_ProgramEdit(mProgramMax_MR440AU, True)
+			mMR440AU_ProgramEdit = New MR440AU_ProgramEdit(MR440AU_ProgramEdit.PROGRAMMAX_MODE1, True)
 		End If
 		Set_ProgIndx_REG.Maximum = mMR440AU_ProgramEdit.gProgramMax - 1
 
@@ -533,13 +533,13 @@ Partial Public Class MR440AU_Main
 		mMR440AU_ProgramEdit.Clear_EditRow(15)
 		' DispSpeedInfo_SpeedData takes the axis bit code 1, 2, 4 or 8, not the axis index.
 		If Slct_SpeedAxis_X.Checked = True Then
-			DispSpeedInfo_SpeedData(1, SpeedInfo(mAxis_X).Mode)
+			DispSpeedInfo_SpeedData(1, SpeedInfo(AxisPos.X).Mode)
 		ElseIf Slct_SpeedAxis_Y.Checked = True Then
-			DispSpeedInfo_SpeedData(2, SpeedInfo(mAxis_Y).Mode)
+			DispSpeedInfo_SpeedData(2, SpeedInfo(AxisPos.Y).Mode)
 		ElseIf Slct_SpeedAxis_Z.Checked = True Then
-			DispSpeedInfo_SpeedData(4, SpeedInfo(mAxis_Z).Mode)
+			DispSpeedInfo_SpeedData(4, SpeedInfo(AxisPos.Z).Mode)
 		ElseIf Slct_SpeedAxis_U.Checked = True Then
-			DispSpeedInfo_SpeedData(8, SpeedInfo(mAxis_U).Mode)
+			DispSpeedInfo_SpeedData(8, SpeedInfo(AxisPos.U).Mode)
 		End If
 		If mMR440AU_IO Is Nothing = False Then
 			If mMR440AU_IO.IsDisposed = False Then
@@ -553,10 +553,10 @@ Partial Public Class MR440AU_Main
 	Private Sub CommInfo_Disp()
 		Dim tDisp As String
 
-		' An empty ComNo clears both labels. For models other than mDevice_MR440AU, the label text
+		' An empty ComNo clears both labels. For models other than Model.KR340AU, the label text
 		' depends on Mode.
 		Select Case gMR440AU_Select.Model
-			Case mDevice_MR440AU
+			Case Model.KR340AU
 				If gMR440AU_Select.ComNo <> "" Then
 					tDisp = "("
 					tDisp += gMR440AU_Select.ComNo
@@ -575,7 +575,7 @@ Partial Public Class MR440AU_Main
 					tDisp += "("
 					tDisp += gMR440AU_Select.ComNo
 					tDisp += ")"
-					If gMR440AU_Select.Mode = mDevice_Program Then
+					If gMR440AU_Select.Mode = MR440AU_CommDef.Mode.MR440AU_4000 Then
 						tDisp += " : MR440AU-D 4axis Motion Controller"
 					Else
 						tDisp += " : MR440AU 4axis Motion Controller"
@@ -591,7 +591,7 @@ Partial Public Class MR440AU_Main
 	End Sub
 
 	Private Sub SetSpeedInfo_SpeedData()
-		For Axis = mAxis_X To mAxis_U
+		For Axis = AxisPos.X To AxisPos.U
 			For Mode = 1 To 5
 				SpeedInfo(Axis).Range(Mode) = MR440AU_ParameterMode.mInitValue_Speed_Multiplier
 				SpeedInfo(Axis).SV(Mode) = MR440AU_ParameterMode.mInitValue_Start_Speed
@@ -600,22 +600,22 @@ Partial Public Class MR440AU_Main
 			Next
 		Next
 		' Modes 1 to 4 get separate drive speeds. Mode 5 keeps Drive_Speed1 from the loop above.
-		SpeedInfo(mAxis_X).DV(1) = MR440AU_ParameterMode.mInitValue_Drive_Speed1
-		SpeedInfo(mAxis_X).DV(2) = MR440AU_ParameterMode.mInitValue_Drive_Speed2
-		SpeedInfo(mAxis_X).DV(3) = MR440AU_ParameterMode.mInitValue_Drive_Speed3
-		SpeedInfo(mAxis_X).DV(4) = MR440AU_ParameterMode.mInitValue_Drive_Speed4
-		SpeedInfo(mAxis_Y).DV(1) = MR440AU_ParameterMode.mInitValue_Drive_Speed1
-		SpeedInfo(mAxis_Y).DV(2) = MR440AU_ParameterMode.mInitValue_Drive_Speed2
-		SpeedInfo(mAxis_Y).DV(3) = MR440AU_ParameterMode.mInitValue_Drive_Speed3
-		SpeedInfo(mAxis_Y).DV(4) = MR440AU_ParameterMode.mInitValue_Drive_Speed4
-		SpeedInfo(mAxis_Z).DV(1) = MR440AU_ParameterMode.mInitValue_Drive_Speed1
-		SpeedInfo(mAxis_Z).DV(2) = MR440AU_ParameterMode.mInitValue_Drive_Speed2
-		SpeedInfo(mAxis_Z).DV(3) = MR440AU_ParameterMode.mInitValue_Drive_Speed3
-		SpeedInfo(mAxis_Z).DV(4) = MR440AU_ParameterMode.mInitValue_Drive_Speed4
-		SpeedInfo(mAxis_U).DV(1) = MR440AU_ParameterMode.mInitValue_Drive_Speed1
-		SpeedInfo(mAxis_U).DV(2) = MR440AU_ParameterMode.mInitValue_Drive_Speed2
-		SpeedInfo(mAxis_U).DV(3) = MR440AU_ParameterMode.mInitValue_Drive_Speed3
-		SpeedInfo(mAxis_U).DV(4) = MR440AU_ParameterMode.mInitValue_Drive_Speed4
+		SpeedInfo(AxisPos.X).DV(1) = MR440AU_ParameterMode.mInitValue_Drive_Speed1
+		SpeedInfo(AxisPos.X).DV(2) = MR440AU_ParameterMode.mInitValue_Drive_Speed2
+		SpeedInfo(AxisPos.X).DV(3) = MR440AU_ParameterMode.mInitValue_Drive_Speed3
+		SpeedInfo(AxisPos.X).DV(4) = MR440AU_ParameterMode.mInitValue_Drive_Speed4
+		SpeedInfo(AxisPos.Y).DV(1) = MR440AU_ParameterMode.mInitValue_Drive_Speed1
+		SpeedInfo(AxisPos.Y).DV(2) = MR440AU_ParameterMode.mInitValue_Drive_Speed2
+		SpeedInfo(AxisPos.Y).DV(3) = MR440AU_ParameterMode.mInitValue_Drive_Speed3
+		SpeedInfo(AxisPos.Y).DV(4) = MR440AU_ParameterMode.mInitValue_Drive_Speed4
+		SpeedInfo(AxisPos.Z).DV(1) = MR440AU_ParameterMode.mInitValue_Drive_Speed1
+		SpeedInfo(AxisPos.Z).DV(2) = MR440AU_ParameterMode.mInitValue_Drive_Speed2
+		SpeedInfo(AxisPos.Z).DV(3) = MR440AU_ParameterMode.mInitValue_Drive_Speed3
+		SpeedInfo(AxisPos.Z).DV(4) = MR440AU_ParameterMode.mInitValue_Drive_Speed4
+		SpeedInfo(AxisPos.U).DV(1) = MR440AU_ParameterMode.mInitValue_Drive_Speed1
+		SpeedInfo(AxisPos.U).DV(2) = MR440AU_ParameterMode.mInitValue_Drive_Speed2
+		SpeedInfo(AxisPos.U).DV(3) = MR440AU_ParameterMode.mInitValue_Drive_Speed3
+		SpeedInfo(AxisPos.U).DV(4) = MR440AU_ParameterMode.mInitValue_Drive_Speed4
 	End Sub
 
 	''' <summary>
@@ -627,13 +627,13 @@ Partial Public Class MR440AU_Main
 		Indx = 0
 		Select Case iAxis
 			Case 1
-				Indx = mAxis_X
+				Indx = AxisPos.X
 			Case 2
-				Indx = mAxis_Y
+				Indx = AxisPos.Y
 			Case 4
-				Indx = mAxis_Z
+				Indx = AxisPos.Z
 			Case 8
-				Indx = mAxis_U
+				Indx = AxisPos.U
 		End Select
 		Disp_Speed_Multiplier.Text = SpeedInfo(Indx).Range(iMode).ToString
 		Disp_Acceleration_Rate.Text = SpeedInfo(Indx).AC(iMode).ToString

@@ -180,7 +180,7 @@ Partial Public Class MR440AU_Main
             If MR440AU_CommDef.gMR440AU_Select.gSerialPort.IsOpen Then
                 ReadReq_Timer.Enabled = False
                 Wait_CycleRead_Rcv()
-                If (MR440AU_CommDef.Check_DriveState(E_AXIS.AXIS_ALL) = 1) Then
+                If (MR440AU_CommDef.Check_DriveState(Axis.ALL) = 1) Then
                     Debug_Disp("ドライブ中のため、ジョグ操作モードの変更は出来ません")
                     ' The buttons are redrawn from the unchanged Select_JogMode, which undoes the
                     ' check state the click may have set.
@@ -191,7 +191,7 @@ Partial Public Class MR440AU_Main
                 ReStart_ReadReq_Timer(True)
             End If
         End If
-        Select_JogMode = E_JOG_MODE.eJM_Continuous
+        Select_JogMode = JogMode.CONTINUOUS
         Set_SelectJogModeDisp()
     End Sub
     Private Sub Slct_JogMode_Scan_Click(sender As System.Object, e As System.EventArgs) Handles Slct_JogMode_Scan.Click
@@ -200,7 +200,7 @@ Partial Public Class MR440AU_Main
             If MR440AU_CommDef.gMR440AU_Select.gSerialPort.IsOpen Then
                 ReadReq_Timer.Enabled = False
                 Wait_CycleRead_Rcv()
-                If (MR440AU_CommDef.Check_DriveState(E_AXIS.AXIS_ALL) = 1) Then
+                If (MR440AU_CommDef.Check_DriveState(Axis.ALL) = 1) Then
                     Debug_Disp("ドライブ中のため、ジョグ操作モードの変更は出来ません")
                     Set_SelectJogModeDisp()
                     ReStart_ReadReq_Timer(True)
@@ -209,7 +209,7 @@ Partial Public Class MR440AU_Main
                 ReStart_ReadReq_Timer(True)
             End If
         End If
-        Select_JogMode = E_JOG_MODE.eJM_Scan
+        Select_JogMode = JogMode.SCAN
         Set_SelectJogModeDisp()
     End Sub
     Private Sub Slct_JogMode_Preset_Click(sender As System.Object, e As System.EventArgs) Handles Slct_JogMode_Preset.Click
@@ -218,7 +218,7 @@ Partial Public Class MR440AU_Main
             If MR440AU_CommDef.gMR440AU_Select.gSerialPort.IsOpen Then
                 ReadReq_Timer.Enabled = False
                 Wait_CycleRead_Rcv()
-                If (MR440AU_CommDef.Check_DriveState(E_AXIS.AXIS_ALL) = 1) Then
+                If (MR440AU_CommDef.Check_DriveState(Axis.ALL) = 1) Then
                     Debug_Disp("ドライブ中のため、ジョグ操作モードの変更は出来ません")
                     Set_SelectJogModeDisp()
                     ReStart_ReadReq_Timer(True)
@@ -227,7 +227,7 @@ Partial Public Class MR440AU_Main
                 ReStart_ReadReq_Timer(True)
             End If
         End If
-        Select_JogMode = E_JOG_MODE.eJM_Preset
+        Select_JogMode = JogMode.PRESET
         Set_SelectJogModeDisp()
     End Sub
     ''' <summary>
@@ -236,7 +236,7 @@ Partial Public Class MR440AU_Main
     ''' </summary>
     Private Sub Set_SelectJogModeDisp()
         Select Case Select_JogMode
-            Case E_JOG_MODE.eJM_Preset
+            Case JogMode.PRESET
                 Slct_JogMode_Preset.Checked = True
                 Slct_JogMode_Scan.Checked = False
                 Slct_JogMode_Continuous.Checked = False
@@ -245,14 +245,14 @@ Partial Public Class MR440AU_Main
                 Slct_JogMode_Preset.BackColor = System.Drawing.ColorTranslator.FromOle(RGB(128, 255, 128))
                 Slct_JogMode_Scan.BackColor = System.Drawing.SystemColors.Control
                 Slct_JogMode_Continuous.BackColor = System.Drawing.SystemColors.Control
-            Case E_JOG_MODE.eJM_Scan
+            Case JogMode.SCAN
                 Slct_JogMode_Preset.Checked = False
                 Slct_JogMode_Scan.Checked = True
                 Slct_JogMode_Continuous.Checked = False
                 Slct_JogMode_Preset.BackColor = System.Drawing.SystemColors.Control
                 Slct_JogMode_Scan.BackColor = System.Drawing.ColorTranslator.FromOle(RGB(128, 255, 128))
                 Slct_JogMode_Continuous.BackColor = System.Drawing.SystemColors.Control
-            Case E_JOG_MODE.eJM_Continuous
+            Case JogMode.CONTINUOUS
                 Slct_JogMode_Preset.Checked = False
                 Slct_JogMode_Scan.Checked = False
                 Slct_JogMode_Continuous.Checked = True
@@ -293,16 +293,16 @@ Partial Public Class MR440AU_Main
                 Select Case CInt(iAxis)
                     Case 1
                         sCmd = "CLL X" & vbCr
-                        iId = MR440AU_CommDef.OPE_CODE.ID_CLL_X
+                        iId = MR440AU_CommDef.RunningReq.Req_ClrPositionX
                     Case 2
                         sCmd = "CLL Y" & vbCr
-                        iId = MR440AU_CommDef.OPE_CODE.ID_CLL_Y
+                        iId = MR440AU_CommDef.RunningReq.Req_ClrPositionY
                     Case 4
                         sCmd = "CLL Z" & vbCr
-                        iId = MR440AU_CommDef.OPE_CODE.ID_CLL_Z
+                        iId = MR440AU_CommDef.RunningReq.Req_ClrPositionZ
                     Case 8
                         sCmd = "CLL U" & vbCr
-                        iId = MR440AU_CommDef.OPE_CODE.ID_CLL_U
+                        iId = MR440AU_CommDef.RunningReq.Req_ClrPositionU
                     Case 3
                 End Select
                 If (sCmd = "") Then
@@ -379,7 +379,7 @@ Partial Public Class MR440AU_Main
                 ' before the read timer is stopped, so they use the state from the last cyclic
                 ' read. Origin search, index (bit 512), program (256) and step (1024) runs are
                 ' never stopped from this button.
-                If MR440AU_CommDef.gMR440AU_Drive_Axis(iId) = E_DRV.DR_ORIGIN Then
+                If MR440AU_CommDef.gMR440AU_Drive_Axis(iId) = Axis_DriveStatus.Run_HOMDrive Then
                     Debug_Disp("原点出しは停止しません")
                     Exit Sub
                 End If
@@ -448,11 +448,11 @@ Partial Public Class MR440AU_Main
     ''' </summary>
     Private Sub JogDriveP_MouseDown_CommMng(iAxis As Integer, iBtn As System.Windows.Forms.Button)
         iBtn.BackColor = Color.FromArgb(0, 255, 0)
-        JogDrive_MouseDown_CommMng(iAxis, E_JOG_DIR.P)
+        JogDrive_MouseDown_CommMng(iAxis, DriveDir.P)
     End Sub
     Private Sub JogDriveP_MouseUp_CommMng(iAxis As Integer, iBtn As System.Windows.Forms.Button)
         iBtn.BackColor = Color.FromArgb(192, 255, 192)
-        JogDrive_MouseUp_CommMng(iAxis, E_JOG_DIR.P)
+        JogDrive_MouseUp_CommMng(iAxis, DriveDir.P)
     End Sub
     Private Sub Run_DriveM_X_MouseDown(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles Run_DriveM_X.MouseDown
         JogDriveM_MouseDown_CommMng(1, Run_DriveM_X)
@@ -487,11 +487,11 @@ Partial Public Class MR440AU_Main
     End Sub
     Private Sub JogDriveM_MouseDown_CommMng(iAxis As Integer, iBtn As System.Windows.Forms.Button)
         iBtn.BackColor = Color.FromArgb(0, 255, 0)
-        JogDrive_MouseDown_CommMng(iAxis, E_JOG_DIR.M)
+        JogDrive_MouseDown_CommMng(iAxis, DriveDir.M)
     End Sub
     Private Sub JogDriveM_MouseUp_CommMng(iAxis As Integer, iBtn As System.Windows.Forms.Button)
         iBtn.BackColor = Color.FromArgb(192, 255, 192)
-        JogDrive_MouseUp_CommMng(iAxis, E_JOG_DIR.M)
+        JogDrive_MouseUp_CommMng(iAxis, DriveDir.M)
     End Sub
     Private Sub JogDrive_MouseDown_CommMng(iAxis As Integer, iDir As Integer)
         Dim sCmd As String = ""
@@ -511,12 +511,12 @@ Partial Public Class MR440AU_Main
                 ' other code, 3 included, leaves sCmd empty and is reported below.
                 Select Case CInt(iAxis)
                     Case 1
-                        If (Select_JogMode = E_JOG_MODE.eJM_Preset) Then
+                        If (Select_JogMode = JogMode.PRESET) Then
                             ' The preset pulse count is rounded by CInt (half to even, so 2.5
                             ' gives 2) before being turned into text. Pulse 10 gives "10" forward
                             ' and "-10" back. It goes in the first of the four PIC slots for X.
                             dbPulse = Double.Parse(CStr(CInt(PresetInfo(1).Pulse)))
-                            If iDir = E_JOG_DIR.P Then
+                            If iDir = DriveDir.P Then
                                 sCmd = MR440AU_MakeCmdStr.Get_PICCommand_SendStr(dbPulse.ToString, "", "", "")
                             Else
                                 sCmd = MR440AU_MakeCmdStr.Get_PICCommand_SendStr("-" & dbPulse.ToString, "", "", "")
@@ -527,7 +527,7 @@ Partial Public Class MR440AU_Main
                                 Exit Sub
                             End If
                         Else
-                            If iDir = E_JOG_DIR.P Then
+                            If iDir = DriveDir.P Then
                                 sCmd = MR440AU_MakeCmdStr.Get_JOGCommand_SingleAxis_SendStr("X", "+")
                             Else
                                 sCmd = MR440AU_MakeCmdStr.Get_JOGCommand_SingleAxis_SendStr("X", "-")
@@ -538,13 +538,13 @@ Partial Public Class MR440AU_Main
                                 Exit Sub
                             End If
                         End If
-                        iId = MR440AU_CommDef.OPE_CODE.ID_JOG_X
+                        iId = MR440AU_CommDef.RunningReq.Req_JogDriveX
                         iMCode = 8
                         iDrv = 1
                     Case 2
-                        If (Select_JogMode = E_JOG_MODE.eJM_Preset) Then
+                        If (Select_JogMode = JogMode.PRESET) Then
                             dbPulse = Double.Parse(CStr(CInt(PresetInfo(2).Pulse)))
-                            If iDir = E_JOG_DIR.P Then
+                            If iDir = DriveDir.P Then
                                 sCmd = MR440AU_MakeCmdStr.Get_PICCommand_SendStr("", dbPulse.ToString, "", "")
                             Else
                                 ' The second assignment on the next line replaces this string, so
@@ -558,7 +558,7 @@ Partial Public Class MR440AU_Main
                                 Exit Sub
                             End If
                         Else
-                            If iDir = E_JOG_DIR.P Then
+                            If iDir = DriveDir.P Then
                                 sCmd = MR440AU_MakeCmdStr.Get_JOGCommand_SingleAxis_SendStr("Y", "+")
                             Else
                                 sCmd = MR440AU_MakeCmdStr.Get_JOGCommand_SingleAxis_SendStr("Y", "-")
@@ -569,13 +569,13 @@ Partial Public Class MR440AU_Main
                                 Exit Sub
                             End If
                         End If
-                        iId = MR440AU_CommDef.OPE_CODE.ID_JOG_Y
+                        iId = MR440AU_CommDef.RunningReq.Req_JogDriveY
                         iMCode = 8
                         iDrv = 2
                     Case 4
-                        If (Select_JogMode = E_JOG_MODE.eJM_Preset) Then
+                        If (Select_JogMode = JogMode.PRESET) Then
                             dbPulse = Double.Parse(CStr(CInt(PresetInfo(3).Pulse)))
-                            If iDir = E_JOG_DIR.P Then
+                            If iDir = DriveDir.P Then
                                 sCmd = MR440AU_MakeCmdStr.Get_PICCommand_SendStr("", "", dbPulse.ToString, "")
                             Else
                                 sCmd = MR440AU_MakeCmdStr.Get_PICCommand_SendStr("", "", "-" & dbPulse.ToString, "")
@@ -586,7 +586,7 @@ Partial Public Class MR440AU_Main
                                 Exit Sub
                             End If
                         Else
-                            If iDir = E_JOG_DIR.P Then
+                            If iDir = DriveDir.P Then
                                 sCmd = MR440AU_MakeCmdStr.Get_JOGCommand_SingleAxis_SendStr("Z", "+")
                             Else
                                 sCmd = MR440AU_MakeCmdStr.Get_JOGCommand_SingleAxis_SendStr("Z", "-")
@@ -597,13 +597,13 @@ Partial Public Class MR440AU_Main
                                 Exit Sub
                             End If
                         End If
-                        iId = MR440AU_CommDef.OPE_CODE.ID_JOG_Z
+                        iId = MR440AU_CommDef.RunningReq.Req_JogDriveZ
                         iMCode = 8
                         iDrv = 3
                     Case 8
-                        If (Select_JogMode = E_JOG_MODE.eJM_Preset) Then
+                        If (Select_JogMode = JogMode.PRESET) Then
                             dbPulse = Double.Parse(CStr(CInt(PresetInfo(4).Pulse)))
-                            If iDir = E_JOG_DIR.P Then
+                            If iDir = DriveDir.P Then
                                 sCmd = MR440AU_MakeCmdStr.Get_PICCommand_SendStr("", "", "", dbPulse.ToString)
                             Else
                                 sCmd = MR440AU_MakeCmdStr.Get_PICCommand_SendStr("", "", "", "-" & dbPulse.ToString)
@@ -614,7 +614,7 @@ Partial Public Class MR440AU_Main
                                 Exit Sub
                             End If
                         Else
-                            If iDir = E_JOG_DIR.P Then
+                            If iDir = DriveDir.P Then
                                 sCmd = MR440AU_MakeCmdStr.Get_JOGCommand_SingleAxis_SendStr("U", "+")
                             Else
                                 sCmd = MR440AU_MakeCmdStr.Get_JOGCommand_SingleAxis_SendStr("U", "-")
@@ -625,7 +625,7 @@ Partial Public Class MR440AU_Main
                                 Exit Sub
                             End If
                         End If
-                        iId = MR440AU_CommDef.OPE_CODE.ID_JOG_U
+                        iId = MR440AU_CommDef.RunningReq.Req_JogDriveU
                         iMCode = 8
                         iDrv = 4
                     Case 3
@@ -664,7 +664,7 @@ Partial Public Class MR440AU_Main
                     ScanDriverState(3) = 0
                     ScanDriverState(4) = 0
                     ScanDriverState(iDrv) = 1
-                    MR440AU_CommDef.gMR440AU_Drive_Axis(iDrv) = E_DRV.DR_JOG
+                    MR440AU_CommDef.gMR440AU_Drive_Axis(iDrv) = Axis_DriveStatus.Run_JogDrive
                     SetSpeedParameter_CommMng(iAxis, iDrv, MR440AU_CommDef.SpeedInfo(iDrv).Mode, False)
                     cMR440AU_Commport.SendCommand(MR440AU_CommDef.gMR440AU_Select.gSerialPort, sCmd)
                     MR440AU_CommDef.gMR440AU_Running_Mng = iMCode
@@ -687,7 +687,7 @@ Partial Public Class MR440AU_Main
                 ReadReq_Timer.Enabled = False
                 ' Only scan mode sends anything on release. In preset and continuous modes the
                 ' release only restores the button colour and restarts the read timer.
-                If (Select_JogMode = E_JOG_MODE.eJM_Scan) Then
+                If (Select_JogMode = JogMode.SCAN) Then
                     Select Case CInt(iAxis)
                         Case 1
                             sCmd = MR440AU_MakeCmdStr.Get_STOCommand_SendStr("X")
@@ -716,7 +716,7 @@ Partial Public Class MR440AU_Main
                         Exit Sub
                     End If
                     ' The drive is marked as scan-stopping before the STO is sent.
-                    MR440AU_CommDef.gMR440AU_Drive_Axis(iDrv) = E_DRV.DR_SCAN_STOP
+                    MR440AU_CommDef.gMR440AU_Drive_Axis(iDrv) = Axis_DriveStatus.Stop_JogDrive
                     Console.WriteLine("Jog Scan STO")
                     ' At the BaudRate_List(2) rate the stop goes through the producer with the
                     ' flag set, and the reply is read before the flag is cleared. If the reply
@@ -755,8 +755,8 @@ Partial Public Class MR440AU_Main
         ' Convert.ToInt32 rounds half to even, so 2.5 stores 2. In numeric mode the change is
         ' handled by DriveSpeedUpDown_CommMng. DV(5) is shown only while X is the selected speed
         ' axis.
-        If MR440AU_CommDef.SpeedInfo(1).Mode <> E_SPEED_MODE.eSM_Numbers Then
-            MR440AU_CommDef.SpeedInfo(1).DV(E_SPEED_MODE.eSM_Numbers) = Convert.ToInt32(Set_DriveSpeed_X.Value)
+        If MR440AU_CommDef.SpeedInfo(1).Mode <> SpeedMode_5 Then
+            MR440AU_CommDef.SpeedInfo(1).DV(SpeedMode_5) = Convert.ToInt32(Set_DriveSpeed_X.Value)
         Else
             DriveSpeedUpDown_CommMng(1)
             If (Slct_SpeedAxis_X.Checked = True) Then

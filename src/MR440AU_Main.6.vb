@@ -385,7 +385,7 @@ Partial Public Class MR440AU_Main
 
             'コマンドを生成する
 
-            tmpStr = Get_HOMCommand_SendStr(wAxis)
+            tmpStr = MR440AU_MakeCmdStr.Get_HOMCommand_SendStr(wAxis)
 
             ' The HOM string is built before the wCalAxis check. When every axis was refused,
             ' wAxis is empty here and the returned string decides which exit is taken.
@@ -570,7 +570,7 @@ Partial Public Class MR440AU_Main
 
             'コマンドを生成する
 
-            tmpStr = Get_OGECommand_SendStr(wAxis)
+            tmpStr = MR440AU_MakeCmdStr.Get_OGECommand_SendStr(wAxis)
 
             If (tmpStr = "") Then
                 Debug_Disp("OGEコマンド生成に失敗しました")

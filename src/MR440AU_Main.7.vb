@@ -52,7 +52,7 @@ Partial Public Class MR440AU_Main
         '*************************************************************************
 
         '***** プリセット値チェック共通処理　***********************************************************
-        Preset_Validating_CommMng(AXIS_ID.AXIS_ID_X, Set_Preset_X, e)
+        Preset_Validating_CommMng(MR440AU_CommDef.Axis.X, Set_Preset_X, e)
 
     End Sub
 
@@ -62,7 +62,7 @@ Partial Public Class MR440AU_Main
         '*************************************************************************
 
         '***** プリセット値チェック共通処理　***********************************************************
-        Preset_Validating_CommMng(AXIS_ID.AXIS_ID_Y, Set_Preset_Y, e)
+        Preset_Validating_CommMng(MR440AU_CommDef.Axis.Y, Set_Preset_Y, e)
 
     End Sub
 
@@ -72,7 +72,7 @@ Partial Public Class MR440AU_Main
         '*************************************************************************
 
         '***** プリセット値チェック共通処理　***********************************************************
-        Preset_Validating_CommMng(AXIS_ID.AXIS_ID_Z, Set_Preset_Z, e)
+        Preset_Validating_CommMng(MR440AU_CommDef.Axis.Z, Set_Preset_Z, e)
 
     End Sub
 
@@ -82,7 +82,7 @@ Partial Public Class MR440AU_Main
         '*************************************************************************
 
         '***** プリセット値チェック共通処理　***********************************************************
-        Preset_Validating_CommMng(AXIS_ID.AXIS_ID_U, Set_Preset_U, e)
+        Preset_Validating_CommMng(MR440AU_CommDef.Axis.U, Set_Preset_U, e)
 
     End Sub
 
@@ -107,13 +107,13 @@ Partial Public Class MR440AU_Main
         '=== スケール選択値取得 ===
         Select Case iAxis
             ' Slots 1 to 4 stand for X, Y, Z and U. An unmatched axis id leaves slot 0.
-            Case AXIS_ID.AXIS_ID_X
+            Case MR440AU_CommDef.Axis.X
                 Slct = 1
-            Case AXIS_ID.AXIS_ID_Y
+            Case MR440AU_CommDef.Axis.Y
                 Slct = 2
-            Case AXIS_ID.AXIS_ID_Z
+            Case MR440AU_CommDef.Axis.Z
                 Slct = 3
-            Case AXIS_ID.AXIS_ID_U
+            Case MR440AU_CommDef.Axis.U
                 Slct = 4
         End Select
 
@@ -134,26 +134,26 @@ Partial Public Class MR440AU_Main
         '=== 入力値の範囲チェック(現在のスケールで変換) ===
         Select Case gMR440AU_ScaleInfo(Slct).Slct
 
-            Case SCALE_INDEX.PULSE
+            Case UnitInfo.Pulse
                 CalcData = InputNum
                 InputMinValue = 1
                 InputMaxValue = mPreset_MAXValue
-            Case SCALE_INDEX.MICRO_METER
+            Case UnitInfo.um
                 ' Dividing by the length of one pulse turns the entry into pulses. With 0.5 µm per
                 ' pulse, 10.3 becomes 20.6.
-                CalcData = InputNum / gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(SCALE_INDEX.MICRO_METER)
+                CalcData = InputNum / gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(UnitInfo.um)
                 ' The limits are shown in the selected unit. With 0.5 µm per pulse the message
                 ' reads 0.5 to 4194303.5.
-                InputMinValue = 1 * gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(SCALE_INDEX.MICRO_METER)
-                InputMaxValue = mPreset_MAXValue * gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(SCALE_INDEX.MICRO_METER)
-            Case SCALE_INDEX.MILLI_METER
-                CalcData = InputNum / gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(SCALE_INDEX.MILLI_METER)
-                InputMinValue = 1 * gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(SCALE_INDEX.MILLI_METER)
-                InputMaxValue = mPreset_MAXValue * gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(SCALE_INDEX.MILLI_METER)
-            Case SCALE_INDEX.INCH
-                CalcData = InputNum / gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(SCALE_INDEX.INCH)
-                InputMinValue = 1 * gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(SCALE_INDEX.INCH)
-                InputMaxValue = mPreset_MAXValue * gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(SCALE_INDEX.INCH)
+                InputMinValue = 1 * gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(UnitInfo.um)
+                InputMaxValue = mPreset_MAXValue * gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(UnitInfo.um)
+            Case UnitInfo.mm
+                CalcData = InputNum / gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(UnitInfo.mm)
+                InputMinValue = 1 * gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(UnitInfo.mm)
+                InputMaxValue = mPreset_MAXValue * gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(UnitInfo.mm)
+            Case UnitInfo.inch
+                CalcData = InputNum / gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(UnitInfo.inch)
+                InputMinValue = 1 * gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(UnitInfo.inch)
+                InputMaxValue = mPreset_MAXValue * gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(UnitInfo.inch)
             ' An unknown unit is treated as pulses, so the input is checked directly against 1 and
             ' mPreset_MAXValue.
             Case Else
@@ -182,7 +182,7 @@ Partial Public Class MR440AU_Main
         '*************************************************************************
 
         '***** プリセットボックスの値を実体を現す値に変換　*********************************************
-        Preset_Validated_CommMng(AXIS_ID.AXIS_ID_X, Set_Preset_X)
+        Preset_Validated_CommMng(MR440AU_CommDef.Axis.X, Set_Preset_X)
 
     End Sub
 
@@ -195,7 +195,7 @@ Partial Public Class MR440AU_Main
         '*************************************************************************
 
         '***** プリセットボックスの値を実体を現す値に変換　*********************************************
-        Preset_Validated_CommMng(AXIS_ID.AXIS_ID_Y, Set_Preset_Y)
+        Preset_Validated_CommMng(MR440AU_CommDef.Axis.Y, Set_Preset_Y)
 
     End Sub
 
@@ -208,7 +208,7 @@ Partial Public Class MR440AU_Main
         '*************************************************************************
 
         '***** プリセットボックスの値を実体を現す値に変換　*********************************************
-        Preset_Validated_CommMng(AXIS_ID.AXIS_ID_Z, Set_Preset_Z)
+        Preset_Validated_CommMng(MR440AU_CommDef.Axis.Z, Set_Preset_Z)
 
     End Sub
 
@@ -221,7 +221,7 @@ Partial Public Class MR440AU_Main
         '*************************************************************************
 
         '***** プリセットボックスの値を実体を現す値に変換　*********************************************
-        Preset_Validated_CommMng(AXIS_ID.AXIS_ID_U, Set_Preset_U)
+        Preset_Validated_CommMng(MR440AU_CommDef.Axis.U, Set_Preset_U)
 
     End Sub
 
@@ -240,13 +240,13 @@ Partial Public Class MR440AU_Main
 
         '=== スケール選択値取得 ===
         Select Case iAxis
-            Case AXIS_ID.AXIS_ID_X
+            Case MR440AU_CommDef.Axis.X
                 Slct = 1
-            Case AXIS_ID.AXIS_ID_Y
+            Case MR440AU_CommDef.Axis.Y
                 Slct = 2
-            Case AXIS_ID.AXIS_ID_Z
+            Case MR440AU_CommDef.Axis.Z
                 Slct = 3
-            Case AXIS_ID.AXIS_ID_U
+            Case MR440AU_CommDef.Axis.U
                 Slct = 4
         End Select
 
@@ -272,16 +272,16 @@ Partial Public Class MR440AU_Main
 
         'パルス値の計算
         Select Case gMR440AU_ScaleInfo(Slct).Slct
-            Case SCALE_INDEX.PULSE
+            Case UnitInfo.Pulse
                 ' Pulse is recomputed from the rounded Scale, so it gives back the whole count
                 ' from ReCal_InputValue (21 in the example above).
                 PresetInfo(Slct).Pulse = PresetInfo(Slct).Scale
-            Case SCALE_INDEX.MICRO_METER
-                PresetInfo(Slct).Pulse = PresetInfo(Slct).Scale / gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(SCALE_INDEX.MICRO_METER)
-            Case SCALE_INDEX.MILLI_METER
-                PresetInfo(Slct).Pulse = PresetInfo(Slct).Scale / gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(SCALE_INDEX.MILLI_METER)
-            Case SCALE_INDEX.INCH
-                PresetInfo(Slct).Pulse = PresetInfo(Slct).Scale / gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(SCALE_INDEX.INCH)
+            Case UnitInfo.um
+                PresetInfo(Slct).Pulse = PresetInfo(Slct).Scale / gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(UnitInfo.um)
+            Case UnitInfo.mm
+                PresetInfo(Slct).Pulse = PresetInfo(Slct).Scale / gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(UnitInfo.mm)
+            Case UnitInfo.inch
+                PresetInfo(Slct).Pulse = PresetInfo(Slct).Scale / gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(UnitInfo.inch)
             Case Else
                 PresetInfo(Slct).Pulse = PresetInfo(Slct).Scale
         End Select
@@ -374,29 +374,29 @@ Partial Public Class MR440AU_Main
 
         '=== スケール選択値取得 ===
         Select Case iAxis
-            Case AXIS_ID.AXIS_ID_X
+            Case MR440AU_CommDef.Axis.X
                 Slct = 1
-            Case AXIS_ID.AXIS_ID_Y
+            Case MR440AU_CommDef.Axis.Y
                 Slct = 2
-            Case AXIS_ID.AXIS_ID_Z
+            Case MR440AU_CommDef.Axis.Z
                 Slct = 3
-            Case AXIS_ID.AXIS_ID_U
+            Case MR440AU_CommDef.Axis.U
                 Slct = 4
         End Select
 
 
         '=== リアルタイム処理用パルス値に変換 ===
         Select Case gMR440AU_ScaleInfo(Slct).Slct
-            Case SCALE_INDEX.PULSE
+            Case UnitInfo.Pulse
                 FigureValue = iValue        'パルスの値を代入
-            Case SCALE_INDEX.MICRO_METER
+            Case UnitInfo.um
                 ' This division assumes a non-zero ValueOf1Pulse for the selected unit, the same
                 ' value that the range check divides by.
-                FigureValue = iValue / gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(SCALE_INDEX.MICRO_METER)
-            Case SCALE_INDEX.MILLI_METER
-                FigureValue = iValue / gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(SCALE_INDEX.MILLI_METER)
-            Case SCALE_INDEX.INCH
-                FigureValue = iValue / gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(SCALE_INDEX.INCH)
+                FigureValue = iValue / gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(UnitInfo.um)
+            Case UnitInfo.mm
+                FigureValue = iValue / gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(UnitInfo.mm)
+            Case UnitInfo.inch
+                FigureValue = iValue / gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(UnitInfo.inch)
             Case Else
                 FigureValue = iValue        'パルスの値を代入
         End Select
@@ -407,14 +407,14 @@ Partial Public Class MR440AU_Main
         ' The whole pulse count is converted back to the selected unit. For example, with 0.5 µm
         ' per pulse, an entry of 10.3 gives 20.6 pulses, which rounds to 21 and is stored as 10.5.
         Select Case gMR440AU_ScaleInfo(Slct).Slct
-            Case SCALE_INDEX.PULSE
+            Case UnitInfo.Pulse
                 oReCalValue = RecIntValue       'パルスの値を代入
-            Case SCALE_INDEX.MICRO_METER
-                oReCalValue = RecIntValue * gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(SCALE_INDEX.MICRO_METER)
-            Case SCALE_INDEX.MILLI_METER
-                oReCalValue = RecIntValue * gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(SCALE_INDEX.MILLI_METER)
-            Case SCALE_INDEX.INCH
-                oReCalValue = RecIntValue * gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(SCALE_INDEX.INCH)
+            Case UnitInfo.um
+                oReCalValue = RecIntValue * gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(UnitInfo.um)
+            Case UnitInfo.mm
+                oReCalValue = RecIntValue * gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(UnitInfo.mm)
+            Case UnitInfo.inch
+                oReCalValue = RecIntValue * gMR440AU_ScaleInfo(Slct).ValueOf1Pulse(UnitInfo.inch)
             Case Else
                 oReCalValue = RecIntValue       'パルスの値を代入
         End Select

@@ -35,7 +35,7 @@ Public Class MR440AU_MakeCmdStr
             Dim wCmdHead As String = "PRG "
             Dim wRegIndexStr As String
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     wRegIndexStr = Set_RegIndexNumValue(iRegIndexNum)
                     ' An empty index string means the conversion failed. Leaving here keeps the
                     ' return value "", so no partial command is built.
@@ -43,7 +43,7 @@ Public Class MR440AU_MakeCmdStr
                     ' The index follows the axis letter with no separator: axis "X" and index 7
                     ' give "PRG X7" plus the terminator on KR340AU.
                     Get_PRGCommand_SendStr = wCmdHead + iAxisStr + wRegIndexStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     wRegIndexStr = Set_RegIndexNumValue(iRegIndexNum)
                     If wRegIndexStr = "" Then Exit Function
                     ' With the padded index, axis "X" and index 7 give "PRG X0007" plus the
@@ -71,9 +71,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr.IndexOf("X") <> -1) Or (iAxisStr.IndexOf("Y") <> -1) Or (iAxisStr.IndexOf("Z") <> -1) Or (iAxisStr.IndexOf("U") <> -1) Then
             Dim wCmdHead As String = "PSP "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_PSPCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_PSPCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_PSPCommand_SendStr KR340AU or MR440AU NG")
@@ -93,9 +93,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr.IndexOf("X") <> -1) Or (iAxisStr.IndexOf("Y") <> -1) Or (iAxisStr.IndexOf("Z") <> -1) Or (iAxisStr.IndexOf("U") <> -1) Then
             Dim wCmdHead As String = "EDP "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_EDPCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_EDPCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_EDPCommand_SendStr KR340AU or MR440AU NG")
@@ -115,9 +115,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr.IndexOf("X") <> -1) Or (iAxisStr.IndexOf("Y") <> -1) Or (iAxisStr.IndexOf("Z") <> -1) Or (iAxisStr.IndexOf("U") <> -1) Then
             Dim wCmdHead As String = "PST "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_PSTCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_PSTCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_PSTCommand_SendStr KR340AU or MR440AU NG")
@@ -137,9 +137,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr.IndexOf("X") <> -1) Or (iAxisStr.IndexOf("Y") <> -1) Or (iAxisStr.IndexOf("Z") <> -1) Or (iAxisStr.IndexOf("U") <> -1) Then
             Dim wCmdHead As String = "PRS "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_PRSCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_PRSCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_PRSCommand_SendStr KR340AU or MR440AU NG")
@@ -161,9 +161,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr = "X") Or (iAxisStr = "Y") Or (iAxisStr = "Z") Or (iAxisStr = "U") Then
             Dim wCmdHead As String = "IDC "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_IDCCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_IDCCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_IDCCommand_SendStr KR340AU or MR440AU NG")
@@ -188,14 +188,14 @@ Public Class MR440AU_MakeCmdStr
             Dim wCmdHead As String = "PR"
             Dim wRegIndexStr As String
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     wRegIndexStr = Set_RegIndexNumValue(iRegIndexNum)
                     If wRegIndexStr = "" Then Exit Function
                     ' A space separates the axis from the index, but "PR" and the axis letter are
                     ' joined. Axis "X" and index 7 give "PRX 0007" on MR440AU and "PRX 7" on
                     ' KR340AU, followed by the terminator.
                     Get_PRReadCommand_SendStr = wCmdHead + iAxisStr + " " + wRegIndexStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     wRegIndexStr = Set_RegIndexNumValue(iRegIndexNum)
                     If wRegIndexStr = "" Then Exit Function
                     Get_PRReadCommand_SendStr = wCmdHead + iAxisStr + " " + wRegIndexStr + MR440AU_Send_TerminationCode
@@ -226,7 +226,7 @@ Public Class MR440AU_MakeCmdStr
             Dim wRegIndexStr As String
             Dim wDataStr As String
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     wRegIndexStr = Set_RegIndexNumValue(iRegIndexNum)
                     If wRegIndexStr = "" Then Exit Function
                     ' The data is formatted as uppercase hexadecimal with at least four digits and
@@ -241,7 +241,7 @@ Public Class MR440AU_MakeCmdStr
                     ' data 255 on axis X give "PRX 0007,000000FF" on MR440AU and "PRX 7,000000FF"
                     ' on KR340AU, each followed by the terminator.
                     Get_PRWriteCommand_SendStr = wCmdHead + iAxisStr + " " + wRegIndexStr + "," + wDataStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     wRegIndexStr = Set_RegIndexNumValue(iRegIndexNum)
                     If wRegIndexStr = "" Then Exit Function
                     wDataStr = iData.ToString("X4")
@@ -267,12 +267,12 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr = "X") Or (iAxisStr = "Y") Or (iAxisStr = "Z") Or (iAxisStr = "U") Then
             Dim wCmdHead As String = "JOG "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     ' The direction goes before the axis letter and is not checked: "+" and "X"
                     ' give "JOG +X", and an empty direction gives "JOG X". Only the axis is
                     ' validated.
                     Get_JOGCommand_SingleAxis_SendStr = wCmdHead + iDirStr + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_JOGCommand_SingleAxis_SendStr = wCmdHead + iDirStr + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_JOGCommand_SingleAxis_SendStr KR340AU or MR440AU NG")
@@ -329,9 +329,9 @@ Public Class MR440AU_MakeCmdStr
         Else
             wCmdHead = wCmdHead + wDataStr
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_JOGCommand_MultipleAxis_SendStr = wCmdHead + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_JOGCommand_MultipleAxis_SendStr = wCmdHead + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_JOGCommand_MultipleAxis_SendStr KR340AU or MR440AU NG")
@@ -382,9 +382,9 @@ Public Class MR440AU_MakeCmdStr
             wCmdHead = wCmdHead + wValueStr
 
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_PICCommand_SendStr = wCmdHead + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_PICCommand_SendStr = wCmdHead + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_PICCommand_SendStr KR340AU or MR440AU NG")
@@ -405,9 +405,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr.IndexOf("X") <> -1) Or (iAxisStr.IndexOf("Y") <> -1) Or (iAxisStr.IndexOf("Z") <> -1) Or (iAxisStr.IndexOf("U") <> -1) Then
             Dim wCmdHead As String = "STO "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_STOCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_STOCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_STOCommand_SendStr KR340AU or MR440AU NG")
@@ -427,9 +427,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr.IndexOf("X") <> -1) Or (iAxisStr.IndexOf("Y") <> -1) Or (iAxisStr.IndexOf("Z") <> -1) Or (iAxisStr.IndexOf("U") <> -1) Then
             Dim wCmdHead As String = "HOM "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_HOMCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_HOMCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_HOMCommand_SendStr KR340AU or MR440AU NG")
@@ -449,9 +449,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr.IndexOf("X") <> -1) Or (iAxisStr.IndexOf("Y") <> -1) Or (iAxisStr.IndexOf("Z") <> -1) Or (iAxisStr.IndexOf("U") <> -1) Then
             Dim wCmdHead As String = "OGE "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_OGECommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_OGECommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_OGECommand_SendStr KR340AU or MR440AU NG")
@@ -476,13 +476,13 @@ Public Class MR440AU_MakeCmdStr
             Dim wCmdHead As String = "IDX "
             Dim wRegIndexStr As String
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     wRegIndexStr = Set_RegIndexNumValue(iRegIndexNum)
                     If wRegIndexStr = "" Then Exit Function
                     ' This uses the same layout as PRG, with the index directly after the axis
                     ' letter: "IDX X7" on KR340AU and "IDX X0007" on MR440AU.
                     Get_IDXCommand_SendStr = wCmdHead + iAxisStr + wRegIndexStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     wRegIndexStr = Set_RegIndexNumValue(iRegIndexNum)
                     If wRegIndexStr = "" Then Exit Function
                     Get_IDXCommand_SendStr = wCmdHead + iAxisStr + wRegIndexStr + MR440AU_Send_TerminationCode
@@ -504,9 +504,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr.IndexOf("X") <> -1) Or (iAxisStr.IndexOf("Y") <> -1) Or (iAxisStr.IndexOf("Z") <> -1) Or (iAxisStr.IndexOf("U") <> -1) Then
             Dim wCmdHead As String = "EDI "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_EDICommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_EDICommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_EDICommand_SendStr KR340AU or MR440AU NG")
@@ -526,9 +526,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr = "X") Or (iAxisStr = "Y") Or (iAxisStr = "Z") Or (iAxisStr = "U") Then
             Dim wCmdHead As String = "IST "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_ISTCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_ISTCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_ISTCommand_SendStr KR340AU or MR440AU NG")
@@ -548,9 +548,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr = "X") Or (iAxisStr = "Y") Or (iAxisStr = "Z") Or (iAxisStr = "U") Then
             Dim wCmdHead As String = "IRS "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_IRSCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_IRSCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_IRSCommand_SendStr KR340AU or MR440AU NG")
@@ -572,9 +572,9 @@ Public Class MR440AU_MakeCmdStr
             Dim wCmdHead As String = "ACS "
 
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_ACSReadCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_ACSReadCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_ACSReadCommand_SendStr KR340AU or MR440AU NG")
@@ -601,9 +601,9 @@ Public Class MR440AU_MakeCmdStr
             ' eight two's-complement digits.
             Dim wData As String = iData.ToString("X4")
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_ACSWriteCommand_SendStr = wCmdHead + iAxisStr + wData + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_ACSWriteCommand_SendStr = wCmdHead + iAxisStr + wData + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_ACSWriteCommand_SendStr KR340AU or MR440AU NG")
@@ -623,9 +623,9 @@ Public Class MR440AU_MakeCmdStr
         ' and carries values.
         Dim wCmdHead As String = "SPD"
         Select Case gMR440AU_Select.Model
-            Case eCTRLE_TYPE.KR340AU
+            Case Model.KR340AU
                 Get_SPDReadCommand_SendStr = wCmdHead + KR340AU_Send_TerminationCode
-            Case eCTRLE_TYPE.MR440AU
+            Case Model.MR440AU
                 Get_SPDReadCommand_SendStr = wCmdHead + MR440AU_Send_TerminationCode
             Case Else
                 Console.WriteLine("Get_SPDReadCommand_SendStr KR340AU or MR440AU NG")
@@ -680,9 +680,9 @@ Public Class MR440AU_MakeCmdStr
 
             wCmdHead = wCmdHead + wValueStr
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_SPDWriteCommand_SendStr = wCmdHead + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_SPDWriteCommand_SendStr = wCmdHead + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_SPDWriteCommand_SendStr KR340AU or MR440AU NG")
@@ -702,9 +702,9 @@ Public Class MR440AU_MakeCmdStr
         ' SPD, INP, SCI and VER have no trailing space.
         Dim wCmdHead As String = "POS "
         Select Case gMR440AU_Select.Model
-            Case eCTRLE_TYPE.KR340AU
+            Case Model.KR340AU
                 Get_POSCommand_SendStr = wCmdHead + KR340AU_Send_TerminationCode
-            Case eCTRLE_TYPE.MR440AU
+            Case Model.MR440AU
                 Get_POSCommand_SendStr = wCmdHead + MR440AU_Send_TerminationCode
             Case Else
                 Console.WriteLine("Get_POSCommand_SendStr KR340AU or MR440AU NG")
@@ -723,9 +723,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr.IndexOf("X") <> -1) Or (iAxisStr.IndexOf("Y") <> -1) Or (iAxisStr.IndexOf("Z") <> -1) Or (iAxisStr.IndexOf("U") <> -1) Then
             Dim wCmdHead As String = "CLL "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_CLLCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_CLLCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_CLLCommand_SendStr KR340AU or MR440AU NG")
@@ -745,9 +745,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr.IndexOf("X") <> -1) Or (iAxisStr.IndexOf("Y") <> -1) Or (iAxisStr.IndexOf("Z") <> -1) Or (iAxisStr.IndexOf("U") <> -1) Then
             Dim wCmdHead As String = "CLR "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_CLRCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_CLRCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_CLRCommand_SendStr KR340AU or MR440AU NG")
@@ -767,9 +767,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr.IndexOf("X") <> -1) Or (iAxisStr.IndexOf("Y") <> -1) Or (iAxisStr.IndexOf("Z") <> -1) Or (iAxisStr.IndexOf("U") <> -1) Then
             Dim wCmdHead As String = "INR "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_INRCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_INRCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_INRCommand_SendStr KR340AU or MR440AU NG")
@@ -795,9 +795,9 @@ Public Class MR440AU_MakeCmdStr
             ' 300 gives "OUT Y12C".
             Dim wData As String = iData.ToString("X2")
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_OUTWriteCommand_SendStr = wCmdHead + iAxisStr + wData + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_OUTWriteCommand_SendStr = wCmdHead + iAxisStr + wData + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_OUTWriteCommand_SendStr KR340AU or MR440AU NG")
@@ -819,9 +819,9 @@ Public Class MR440AU_MakeCmdStr
             ' command is the read.
             Dim wCmdHead As String = "OUT "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_OUTReadCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_OUTReadCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_OUTReadCommand_SendStr KR340AU or MR440AU NG")
@@ -839,9 +839,9 @@ Public Class MR440AU_MakeCmdStr
 
         Dim wCmdHead As String = "INP"
         Select Case gMR440AU_Select.Model
-            Case eCTRLE_TYPE.KR340AU
+            Case Model.KR340AU
                 Get_INPCommand_SendStr = wCmdHead + KR340AU_Send_TerminationCode
-            Case eCTRLE_TYPE.MR440AU
+            Case Model.MR440AU
                 Get_INPCommand_SendStr = wCmdHead + MR440AU_Send_TerminationCode
             Case Else
                 Console.WriteLine("Get_INPCommand_SendStr KR340AU or MR440AU NG")
@@ -861,9 +861,9 @@ Public Class MR440AU_MakeCmdStr
         ' This command has no axis, so the data follows the head directly: 10 gives "OTP 000A".
         Dim wData As String = iData.ToString("X4")
         Select Case gMR440AU_Select.Model
-            Case eCTRLE_TYPE.KR340AU
+            Case Model.KR340AU
                 Get_OTPCommand_SendStr = wCmdHead + wData + KR340AU_Send_TerminationCode
-            Case eCTRLE_TYPE.MR440AU
+            Case Model.MR440AU
                 Get_OTPCommand_SendStr = wCmdHead + wData + MR440AU_Send_TerminationCode
             Case Else
                 Console.WriteLine("Get_OTPCommand_SendStr KR340AU or MR440AU NG")
@@ -882,9 +882,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr.IndexOf("X") <> -1) Or (iAxisStr.IndexOf("Y") <> -1) Or (iAxisStr.IndexOf("Z") <> -1) Or (iAxisStr.IndexOf("U") <> -1) Then
             Dim wCmdHead As String = "SET "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_SETCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_SETCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_SETCommand_SendStr KR340AU or MR440AU NG")
@@ -910,9 +910,9 @@ Public Class MR440AU_MakeCmdStr
             ' same layout.
             Dim wData As String = iData.ToString("X4")
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_HOSWriteCommand_SendStr = wCmdHead + iAxisStr + wData + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_HOSWriteCommand_SendStr = wCmdHead + iAxisStr + wData + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_HOSWriteCommand_SendStr KR340AU or MR440AU NG")
@@ -932,9 +932,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr = "X") Or (iAxisStr = "Y") Or (iAxisStr = "Z") Or (iAxisStr = "U") Then
             Dim wCmdHead As String = "HOS "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_HOSReadCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_HOSReadCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_HOSReadCommand_SendStr KR340AU or MR440AU NG")
@@ -959,9 +959,9 @@ Public Class MR440AU_MakeCmdStr
             ' gives "OFS X00000010" and -1 gives "OFS XFFFFFFFF".
             Dim wData As String = iData.ToString("X8")
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_OFSWriteCommand_SendStr = wCmdHead + iAxisStr + wData + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_OFSWriteCommand_SendStr = wCmdHead + iAxisStr + wData + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_OFSWriteCommand_SendStr KR340AU or MR440AU NG")
@@ -981,9 +981,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr = "X") Or (iAxisStr = "Y") Or (iAxisStr = "Z") Or (iAxisStr = "U") Then
             Dim wCmdHead As String = "OFS "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_OFSReadCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_OFSReadCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_OFSReadCommand_SendStr KR340AU or MR440AU NG")
@@ -1006,9 +1006,9 @@ Public Class MR440AU_MakeCmdStr
             Dim wCmdHead As String = "OG1 "
             Dim wData As String = iData.ToString("X4")
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_OG1WriteCommand_SendStr = wCmdHead + iAxisStr + wData + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_OG1WriteCommand_SendStr = wCmdHead + iAxisStr + wData + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_OG1WriteCommand_SendStr KR340AU or MR440AU NG")
@@ -1028,9 +1028,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr = "X") Or (iAxisStr = "Y") Or (iAxisStr = "Z") Or (iAxisStr = "U") Then
             Dim wCmdHead As String = "OG1 "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_OG1ReadCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_OG1ReadCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_OG1ReadCommand_SendStr KR340AU or MR440AU NG")
@@ -1053,9 +1053,9 @@ Public Class MR440AU_MakeCmdStr
             Dim wCmdHead As String = "OG2 "
             Dim wData As String = iData.ToString("X4")
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_OG2WriteCommand_SendStr = wCmdHead + iAxisStr + wData + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_OG2WriteCommand_SendStr = wCmdHead + iAxisStr + wData + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_OG2WriteCommand_SendStr KR340AU or MR440AU NG")
@@ -1075,9 +1075,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr = "X") Or (iAxisStr = "Y") Or (iAxisStr = "Z") Or (iAxisStr = "U") Then
             Dim wCmdHead As String = "OG2 "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_OG2ReadCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_OG2ReadCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_OG2ReadCommand_SendStr KR340AU or MR440AU NG")
@@ -1100,9 +1100,9 @@ Public Class MR440AU_MakeCmdStr
             Dim wCmdHead As String = "MO1 "
             Dim wData As String = iData.ToString("X4")
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_MO1WriteCommand_SendStr = wCmdHead + iAxisStr + wData + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_MO1WriteCommand_SendStr = wCmdHead + iAxisStr + wData + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_MO1WriteCommand_SendStr KR340AU or MR440AU NG")
@@ -1122,9 +1122,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr = "X") Or (iAxisStr = "Y") Or (iAxisStr = "Z") Or (iAxisStr = "U") Then
             Dim wCmdHead As String = "MO1 "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_MO1ReadCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_MO1ReadCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_MO1ReadCommand_SendStr KR340AU or MR440AU NG")
@@ -1147,9 +1147,9 @@ Public Class MR440AU_MakeCmdStr
             Dim wCmdHead As String = "MO2 "
             Dim wData As String = iData.ToString("X4")
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_MO2WriteCommand_SendStr = wCmdHead + iAxisStr + wData + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_MO2WriteCommand_SendStr = wCmdHead + iAxisStr + wData + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_MO2WriteCommand_SendStr KR340AU or MR440AU NG")
@@ -1169,9 +1169,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr = "X") Or (iAxisStr = "Y") Or (iAxisStr = "Z") Or (iAxisStr = "U") Then
             Dim wCmdHead As String = "MO2 "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_MO2ReadCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_MO2ReadCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_MO2ReadCommand_SendStr KR340AU or MR440AU NG")
@@ -1194,9 +1194,9 @@ Public Class MR440AU_MakeCmdStr
             Dim wCmdHead As String = "RAT "
             Dim wData As String = iData.ToString("X4")
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_RATWriteCommand_SendStr = wCmdHead + iAxisStr + wData + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_RATWriteCommand_SendStr = wCmdHead + iAxisStr + wData + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_RATWriteCommand_SendStr KR340AU or MR440AU NG")
@@ -1216,9 +1216,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr = "X") Or (iAxisStr = "Y") Or (iAxisStr = "Z") Or (iAxisStr = "U") Then
             Dim wCmdHead As String = "RAT "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_RATReadCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_RATReadCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_RATReadCommand_SendStr KR340AU or MR440AU NG")
@@ -1241,9 +1241,9 @@ Public Class MR440AU_MakeCmdStr
             Dim wCmdHead As String = "DRS "
             Dim wData As String = iData.ToString("X4")
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_DRSWriteCommand_SendStr = wCmdHead + iAxisStr + wData + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_DRSWriteCommand_SendStr = wCmdHead + iAxisStr + wData + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_DRSWriteCommand_SendStr KR340AU or MR440AU NG")
@@ -1263,9 +1263,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr = "X") Or (iAxisStr = "Y") Or (iAxisStr = "Z") Or (iAxisStr = "U") Then
             Dim wCmdHead As String = "DRS "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_DRSReadCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_DRSReadCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_DRSReadCommand_SendStr KR340AU or MR440AU NG")
@@ -1288,9 +1288,9 @@ Public Class MR440AU_MakeCmdStr
             Dim wCmdHead As String = "DR1 "
             Dim wData As String = iData.ToString("X4")
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_DR1WriteCommand_SendStr = wCmdHead + iAxisStr + wData + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_DR1WriteCommand_SendStr = wCmdHead + iAxisStr + wData + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_DR1WriteCommand_SendStr KR340AU or MR440AU NG")
@@ -1310,9 +1310,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr = "X") Or (iAxisStr = "Y") Or (iAxisStr = "Z") Or (iAxisStr = "U") Then
             Dim wCmdHead As String = "DR1 "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_DR1ReadCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_DR1ReadCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_DR1ReadCommand_SendStr KR340AU or MR440AU NG")
@@ -1335,9 +1335,9 @@ Public Class MR440AU_MakeCmdStr
             Dim wCmdHead As String = "DR2 "
             Dim wData As String = iData.ToString("X4")
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_DR2WriteCommand_SendStr = wCmdHead + iAxisStr + wData + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_DR2WriteCommand_SendStr = wCmdHead + iAxisStr + wData + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_DR2WriteCommand_SendStr KR340AU or MR440AU NG")
@@ -1357,9 +1357,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr = "X") Or (iAxisStr = "Y") Or (iAxisStr = "Z") Or (iAxisStr = "U") Then
             Dim wCmdHead As String = "DR2 "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_DR2ReadCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_DR2ReadCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_DR2ReadCommand_SendStr KR340AU or MR440AU NG")
@@ -1382,9 +1382,9 @@ Public Class MR440AU_MakeCmdStr
             Dim wCmdHead As String = "DR3 "
             Dim wData As String = iData.ToString("X4")
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_DR3WriteCommand_SendStr = wCmdHead + iAxisStr + wData + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_DR3WriteCommand_SendStr = wCmdHead + iAxisStr + wData + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_DR3WriteCommand_SendStr KR340AU or MR440AU NG")
@@ -1404,9 +1404,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr = "X") Or (iAxisStr = "Y") Or (iAxisStr = "Z") Or (iAxisStr = "U") Then
             Dim wCmdHead As String = "DR3 "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_DR3ReadCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_DR3ReadCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_DR3ReadCommand_SendStr KR340AU or MR440AU NG")
@@ -1429,9 +1429,9 @@ Public Class MR440AU_MakeCmdStr
             Dim wCmdHead As String = "DR4 "
             Dim wData As String = iData.ToString("X4")
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_DR4WriteCommand_SendStr = wCmdHead + iAxisStr + wData + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_DR4WriteCommand_SendStr = wCmdHead + iAxisStr + wData + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_DR4WriteCommand_SendStr KR340AU or MR440AU NG")
@@ -1451,9 +1451,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr = "X") Or (iAxisStr = "Y") Or (iAxisStr = "Z") Or (iAxisStr = "U") Then
             Dim wCmdHead As String = "DR4 "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_DR4ReadCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_DR4ReadCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_DR4ReadCommand_SendStr KR340AU or MR440AU NG")
@@ -1476,9 +1476,9 @@ Public Class MR440AU_MakeCmdStr
             Dim wCmdHead As String = "TM1 "
             Dim wData As String = iData.ToString("X4")
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_TM1WriteCommand_SendStr = wCmdHead + iAxisStr + wData + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_TM1WriteCommand_SendStr = wCmdHead + iAxisStr + wData + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_TM1WriteCommand_SendStr KR340AU or MR440AU NG")
@@ -1498,9 +1498,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr = "X") Or (iAxisStr = "Y") Or (iAxisStr = "Z") Or (iAxisStr = "U") Then
             Dim wCmdHead As String = "TM1 "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_TM1ReadCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_TM1ReadCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_TM1ReadCommand_SendStr KR340AU or MR440AU NG")
@@ -1523,9 +1523,9 @@ Public Class MR440AU_MakeCmdStr
             Dim wCmdHead As String = "TM2 "
             Dim wData As String = iData.ToString("X4")
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_TM2WriteCommand_SendStr = wCmdHead + iAxisStr + wData + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_TM2WriteCommand_SendStr = wCmdHead + iAxisStr + wData + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_TM2WriteCommand_SendStr KR340AU or MR440AU NG")
@@ -1545,9 +1545,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr = "X") Or (iAxisStr = "Y") Or (iAxisStr = "Z") Or (iAxisStr = "U") Then
             Dim wCmdHead As String = "TM2 "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_TM2ReadCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_TM2ReadCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_TM2ReadCommand_SendStr KR340AU or MR440AU NG")
@@ -1570,9 +1570,9 @@ Public Class MR440AU_MakeCmdStr
             Dim wCmdHead As String = "TM3 "
             Dim wData As String = iData.ToString("X4")
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_TM3WriteCommand_SendStr = wCmdHead + iAxisStr + wData + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_TM3WriteCommand_SendStr = wCmdHead + iAxisStr + wData + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_TM3WriteCommand_SendStr KR340AU or MR440AU NG")
@@ -1592,9 +1592,9 @@ Public Class MR440AU_MakeCmdStr
         If (iAxisStr = "X") Or (iAxisStr = "Y") Or (iAxisStr = "Z") Or (iAxisStr = "U") Then
             Dim wCmdHead As String = "TM3 "
             Select Case gMR440AU_Select.Model
-                Case eCTRLE_TYPE.KR340AU
+                Case Model.KR340AU
                     Get_TM3ReadCommand_SendStr = wCmdHead + iAxisStr + KR340AU_Send_TerminationCode
-                Case eCTRLE_TYPE.MR440AU
+                Case Model.MR440AU
                     Get_TM3ReadCommand_SendStr = wCmdHead + iAxisStr + MR440AU_Send_TerminationCode
                 Case Else
                     Console.WriteLine("Get_TM3ReadCommand_SendStr KR340AU or MR440AU NG")
@@ -1621,9 +1621,9 @@ Public Class MR440AU_MakeCmdStr
         ' 9600,8,1,0" for 9600.
         Dim wData As String = iBaudRate & "," & iDataBits & "," & iStopBits & "," & iParity
         Select Case gMR440AU_Select.Model
-            Case eCTRLE_TYPE.KR340AU
+            Case Model.KR340AU
                 Get_SCIWriteCommand_SendStr = wCmdHead + wData + KR340AU_Send_TerminationCode
-            Case eCTRLE_TYPE.MR440AU
+            Case Model.MR440AU
                 Get_SCIWriteCommand_SendStr = wCmdHead + wData + MR440AU_Send_TerminationCode
             Case Else
                 Console.WriteLine("Get_SCIWriteCommand_SendStr KR340AU or MR440AU NG")
@@ -1642,9 +1642,9 @@ Public Class MR440AU_MakeCmdStr
         ' carries the four values.
         Dim wCmdHead As String = "SCI"
         Select Case gMR440AU_Select.Model
-            Case eCTRLE_TYPE.KR340AU
+            Case Model.KR340AU
                 Get_SCIReadCommand_SendStr = wCmdHead + KR340AU_Send_TerminationCode
-            Case eCTRLE_TYPE.MR440AU
+            Case Model.MR440AU
                 Get_SCIReadCommand_SendStr = wCmdHead + MR440AU_Send_TerminationCode
             Case Else
                 Console.WriteLine("Get_SCIReadCommand_SendStr KR340AU or MR440AU NG")
@@ -1661,9 +1661,9 @@ Public Class MR440AU_MakeCmdStr
 
         Dim wCmdHead As String = "VER"
         Select Case gMR440AU_Select.Model
-            Case eCTRLE_TYPE.KR340AU
+            Case Model.KR340AU
                 Get_VERCommand_SendStr = wCmdHead + KR340AU_Send_TerminationCode
-            Case eCTRLE_TYPE.MR440AU
+            Case Model.MR440AU
                 Get_VERCommand_SendStr = wCmdHead + MR440AU_Send_TerminationCode
             Case Else
                 Console.WriteLine("Get_VERCommand_SendStr KR340AU or MR440AU NG")
@@ -1685,10 +1685,10 @@ Public Class MR440AU_MakeCmdStr
         Set_RegIndexNumValue = ""
 
         Try
-            If gMR440AU_Select.Model = eCTRLE_TYPE.MR440AU Then
+            If gMR440AU_Select.Model = Model.MR440AU Then
                 '4桁未満は前方に0パディングする
                 Set_RegIndexNumValue = String.Format("{0:D4}", iNum)
-            ElseIf gMR440AU_Select.Model = eCTRLE_TYPE.KR340AU Then
+            ElseIf gMR440AU_Select.Model = Model.KR340AU Then
                 ' There is no padding and no range check on this model; a negative index is sent
                 ' with its minus sign.
                 Set_RegIndexNumValue = iNum.ToString

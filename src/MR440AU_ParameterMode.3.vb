@@ -270,10 +270,10 @@ Partial Public Class MR440AU_ParameterMode
         'ｺﾝﾄﾛｰﾗがｵﾝﾗｲﾝでない場合は、通信なしでダウンロード画面を表示する
         If ((gMR440AU_Select.gSerialPort Is Nothing) OrElse (gMR440AU_Select.gSerialPort.IsOpen = False)) Then
             Dim dllOffLineFm As MR440AU_UpLoadDownLoad
-            dllOffLineFm = New MR440AU_UpLoadDownLoad(Me, mMODE_DownLoad, C_AXIS_ALL)
+            dllOffLineFm = New MR440AU_UpLoadDownLoad(Me, eMR440AU_DownLoadUpLoad.DownLoad, Axis.ALL)
             Call dllOffLineFm.ShowDialog()
 
-            Call SetVariable_ApToFw(C_AXIS_ALL)
+            Call SetVariable_ApToFw(Axis.ALL)
             Exit Sub
         End If
 
@@ -281,7 +281,7 @@ Partial Public Class MR440AU_ParameterMode
         Call My.Forms.MR440AU_Main.MainTimerMng_StopReq()
 
         '他のコマンドが実行中の場合(ソフト動作中)は実行できない。
-        If (Check_OperationExe(C_NOW_DOWNLOAD_EXE) <> 1) Then
+        If (Check_OperationExe(RunningReq.Req_MR440AUAccess) <> 1) Then
             If (mDbg_MSg = 1) Then
                 Dbg_Msg.Text = "他が動作中のため、実行できません"
             End If
@@ -293,7 +293,7 @@ Partial Public Class MR440AU_ParameterMode
         End If
 
         '軸がドライブ中
-        If (Check_DriveState(C_AXIS_ALL) = 1) Then '３項目ＡＬＬ
+        If (Check_DriveState(Axis.ALL) = 1) Then '３項目ＡＬＬ
             If (mDbg_MSg = 1) Then
                 Dbg_Msg.Text = "いずれかの軸がドライブ中のため、実行できません"
             End If
@@ -320,19 +320,19 @@ Partial Public Class MR440AU_ParameterMode
         End If
 
         ' This is set only after the user confirms, so the earlier exits have nothing to undo.
-        ' Every exit after this point sets it back to mRP_Running_OFF.
-        gMR440AU_Running_Mng = mRP_Running_ON 'ここから、マップ表グリッドの色を変更。
+        ' Every exit after this point sets it back to RunningStatus.Running_None.
+        gMR440AU_Running_Mng = RunningStatus.Running_MR440AUAccess 'ここから、マップ表グリッドの色を変更。
 
         Dim dllTestFm As MR440AU_UpLoadDownLoad
         Dim iRes As Integer
-        dllTestFm = New MR440AU_UpLoadDownLoad(Me, mMODE_DownLoad, C_AXIS_ALL)
+        dllTestFm = New MR440AU_UpLoadDownLoad(Me, eMR440AU_DownLoadUpLoad.DownLoad, Axis.ALL)
         Call dllTestFm.ShowDialog()
         iRes = Get_UpLoadDownLoad_Result()
-        If (iRes <> C_UpDnLoad_Result_OK) Then      '実行結果がOK以外(エラー、中断)
+        If (iRes <> UpLoadDownLoad_Result.OK) Then      '実行結果がOK以外(エラー、中断)
             ' An abort returns without the error box. Both abort and error skip copying the values
             ' below.
-            If (iRes = C_UpDnLoad_Result_ABORT) Then    '中断
-                gMR440AU_Running_Mng = mRP_Running_OFF 'マップ表グリッドの色を変更。
+            If (iRes = UpLoadDownLoad_Result.Disconnect) Then    '中断
+                gMR440AU_Running_Mng = RunningStatus.Running_None 'マップ表グリッドの色を変更。
                 My.Forms.MR440AU_Main.MainTimerMng_StartReq()  '●タイマー通信スタート
                 Exit Sub
             End If
@@ -340,17 +340,17 @@ Partial Public Class MR440AU_ParameterMode
                             mComm_Info_Error, _
                             MessageBoxButtons.OK, _
                             MessageBoxIcon.Error)
-            gMR440AU_Running_Mng = mRP_Running_OFF 'マップ表グリッドの色を変更。
+            gMR440AU_Running_Mng = RunningStatus.Running_None 'マップ表グリッドの色を変更。
             My.Forms.MR440AU_Main.MainTimerMng_StartReq()  '●タイマー通信スタート
             Exit Sub
         End If
 
         ' These three calls run only when the result is OK.
-        Call SetVariable_ApToFw(C_AXIS_ALL)
+        Call SetVariable_ApToFw(Axis.ALL)
         Call SetSpeedParameter_FwToMainVariable()
         Call My.Forms.MR440AU_Main.UpDate_DispSpeedInfo()
 
-        gMR440AU_Running_Mng = mRP_Running_OFF 'マップ表グリッドの色を変更。
+        gMR440AU_Running_Mng = RunningStatus.Running_None 'マップ表グリッドの色を変更。
         Call My.Forms.MR440AU_Main.MainTimerMng_StartReq()  '●タイマー通信スタート
     End Sub
 
@@ -361,7 +361,7 @@ Partial Public Class MR440AU_ParameterMode
     '*                  -1 : 設定値不良エラー、　失敗
     '****************************************************************************************************************************
     Public Function MR440AU_DownLoadMng_Mode( _
-               Optional ByVal iAxis As Integer = C_AXIS_ALL _
+               Optional ByVal iAxis As Integer = Axis.ALL _
                ) As Integer
         Dim iResRet As Object
         Dim iRes As Integer
@@ -389,7 +389,7 @@ Partial Public Class MR440AU_ParameterMode
     '*                  -1 :  設定値不良エラー、　失敗  
     '****************************************************************************************************************************
     Private Function DownLoad_MO1( _
-               Optional ByVal iAxis As Integer = C_AXIS_ALL _
+               Optional ByVal iAxis As Integer = Axis.ALL _
                )
         ' Sends one MO1 command per selected axis, carrying the OR-ed bits of gMR440AU_MO1_DUInfo,
         ' and waits for the echo. There is no return type, so the result is an Object holding 1 on
@@ -409,27 +409,27 @@ Partial Public Class MR440AU_ParameterMode
         Dim mAxisCode As Integer
 
         DownLoad_MO1 = 1    '正常終了
-        mStartSearch = C_AXIS_X '初動X軸
-        mEndSearch = C_AXIS_U '終動 U軸
+        mStartSearch = Cells_Axis.X '初動X軸
+        mEndSearch = Cells_Axis.U '終動 U軸
 
         ' iAxis is a bit mask. All four bits select every axis; otherwise only the first set bit,
         ' in X, Y, Z, U order, is used. A mask that matches no axis keeps the full X to U range
         ' set above.
-        If ((iAxis And C_AXIS_ALL) = C_AXIS_ALL) Then
-            mStartSearch = C_AXIS_X '初動X軸
-            mEndSearch = C_AXIS_U   '終動 U軸
-        ElseIf ((iAxis And C_ATCode_X) = C_ATCode_X) Then
-            mStartSearch = C_AXIS_X '初動X軸
-            mEndSearch = C_AXIS_X   '終動 X軸
-        ElseIf ((iAxis And C_ATCode_Y) = C_ATCode_Y) Then
-            mStartSearch = C_AXIS_Y '初動Y軸
-            mEndSearch = C_AXIS_Y   '終動 Y軸
-        ElseIf ((iAxis And C_ATCode_Z) = C_ATCode_Z) Then
-            mStartSearch = C_AXIS_Z '初動Z軸
-            mEndSearch = C_AXIS_Z   '終動 Z軸
-        ElseIf ((iAxis And C_ATCode_U) = C_ATCode_U) Then
-            mStartSearch = C_AXIS_U '初動U軸
-            mEndSearch = C_AXIS_U   '終動 U軸
+        If ((iAxis And Axis.ALL) = Axis.ALL) Then
+            mStartSearch = Cells_Axis.X '初動X軸
+            mEndSearch = Cells_Axis.U   '終動 U軸
+        ElseIf ((iAxis And Axis.X) = Axis.X) Then
+            mStartSearch = Cells_Axis.X '初動X軸
+            mEndSearch = Cells_Axis.X   '終動 X軸
+        ElseIf ((iAxis And Axis.Y) = Axis.Y) Then
+            mStartSearch = Cells_Axis.Y '初動Y軸
+            mEndSearch = Cells_Axis.Y   '終動 Y軸
+        ElseIf ((iAxis And Axis.Z) = Axis.Z) Then
+            mStartSearch = Cells_Axis.Z '初動Z軸
+            mEndSearch = Cells_Axis.Z   '終動 Z軸
+        ElseIf ((iAxis And Axis.U) = Axis.U) Then
+            mStartSearch = Cells_Axis.U '初動U軸
+            mEndSearch = Cells_Axis.U   '終動 U軸
         End If
 
         'MOコマンド
@@ -437,17 +437,17 @@ Partial Public Class MR440AU_ParameterMode
         mAxisCode = 0
         For iFor = mStartSearch To mEndSearch
             Select Case iFor
-                Case C_AXIS_X
-                    mAxisCode = C_ATCode_X
+                Case Cells_Axis.X
+                    mAxisCode = Axis.X
                     sendCmdData = "MO1 X"
-                Case C_AXIS_Y
-                    mAxisCode = C_ATCode_Y
+                Case Cells_Axis.Y
+                    mAxisCode = Axis.Y
                     sendCmdData = "MO1 Y"
-                Case C_AXIS_Z
-                    mAxisCode = C_ATCode_Z
+                Case Cells_Axis.Z
+                    mAxisCode = Axis.Z
                     sendCmdData = "MO1 Z"
-                Case C_AXIS_U
-                    mAxisCode = C_ATCode_U
+                Case Cells_Axis.U
+                    mAxisCode = Axis.U
                     sendCmdData = "MO1 U"
             End Select
 
@@ -465,13 +465,13 @@ Partial Public Class MR440AU_ParameterMode
             ' the next.
             mFlag = 0                  '初期化
             Do
-                ' The table must end with a C_KIND_END_DATA entry, or the index runs past the
+                ' The table must end with a ParameterMode_Kind.None entry, or the index runs past the
                 ' array. Kinds not listed below add nothing.
-                If (gMR440AU_MO1_DUInfo(iElIndex).Kind = C_KIND_END_DATA) Then Exit Do
+                If (gMR440AU_MO1_DUInfo(iElIndex).Kind = ParameterMode_Kind.None) Then Exit Do
 
                 Select Case gMR440AU_MO1_DUInfo(iElIndex).Kind
                     '-----リミットストップモードデータ読込
-                    Case C_KIND_LIMIT_NO '&H1&
+                    Case ParameterMode_Kind.Limit_Stop_Mode '&H1&
                         iTOutCheck = CInt(GetDUData_Limit_Stop_Mode(iElIndex, mAxisCode))
                         If (iTOutCheck <> -1) Then
                             ' -1 from a GetDUData_ call means this row gives no bit. OR-ing it in
@@ -480,41 +480,41 @@ Partial Public Class MR440AU_ParameterMode
                         End If
 
                         '-----リミットアクティブレベルデータ読込 
-                    Case C_KIND_LIMIT_STS '&H2&
+                    Case ParameterMode_Kind.Limit_Active_Level '&H2&
                         iTOutCheck = CInt(GetDUData_Limit_Active_Level(iElIndex, mAxisCode))
                         If (iTOutCheck <> -1) Then
                             mFlag = mFlag Or iTOutCheck
                         End If
                         '-----サーボインポジションイネーブル読込 
-                    Case C_KIND_INP_NO '&H3&
+                    Case ParameterMode_Kind.Servo_Inposition_Enable '&H3&
                         iTOutCheck = CInt(GetDUData_Servo_Inposition_Enable(iElIndex, mAxisCode))
                         If (iTOutCheck <> -1) Then
                             mFlag = mFlag Or iTOutCheck '' ● 追加
                         End If
 
                         '-----サーボインポジションレベル読込 
-                    Case C_KIND_INP_STS '&H4&
+                    Case ParameterMode_Kind.Servo_Inposition_Level '&H4&
                         iTOutCheck = CInt(GetDUData_Servo_Inposition_Level(iElIndex, mAxisCode))
                         If (iTOutCheck <> -1) Then
                             mFlag = mFlag Or iTOutCheck '' ● 追加
                         End If
 
                         '-----サーボアラームイネーブル読込 
-                    Case C_KIND_ALM_NO '&H5&
+                    Case ParameterMode_Kind.Servo_Alarm_Enable '&H5&
                         iTOutCheck = CInt(GetDUData_Servo_Alarm_Enable(iElIndex, mAxisCode))
                         If (iTOutCheck <> -1) Then
                             mFlag = mFlag Or iTOutCheck '' ● 追加     
                         End If
 
                         '-----サーボアラームレベル読込 
-                    Case C_KIND_ALM_STS '&H6&
+                    Case ParameterMode_Kind.Servo_Alarm_Level '&H6&
                         iTOutCheck = CInt(GetDUData_Servo_Alarm_Level(iElIndex, mAxisCode))
                         If (iTOutCheck <> -1) Then
                             mFlag = mFlag Or iTOutCheck '' ● 追加
                         End If
 
                         '-----デビエーションカウンタークリア 
-                    Case C_KIND_CLC_STS '&H13&
+                    Case ParameterMode_Kind.DevCounter_Clear '&H13&
                         iTOutCheck = CInt(GetDUData_DevCounter_Clear(iElIndex, mAxisCode))
                         If (iTOutCheck <> -1) Then
                             mFlag = mFlag Or iTOutCheck
@@ -615,7 +615,7 @@ Partial Public Class MR440AU_ParameterMode
     '*                  -1 :  設定値不良エラー、　失敗  
     '****************************************************************************************************************************
     Private Function DownLoad_MO2( _
-               Optional ByVal iAxis As Integer = C_AXIS_ALL _
+               Optional ByVal iAxis As Integer = Axis.ALL _
                )
         ' Same flow and rules as DownLoad_MO1, with the MO2 command and gMR440AU_MO2_DUInfo.
         Dim iFor As Integer
@@ -632,40 +632,40 @@ Partial Public Class MR440AU_ParameterMode
         Dim mSWTimer As New Stopwatch()
         Dim mAxisCode As Integer '
         DownLoad_MO2 = 1    '正常終了
-        mStartSearch = C_AXIS_X '初動X軸
-        mEndSearch = C_AXIS_U '終動 U軸
+        mStartSearch = Cells_Axis.X '初動X軸
+        mEndSearch = Cells_Axis.U '終動 U軸
 
-        If ((iAxis And C_AXIS_ALL) = C_AXIS_ALL) Then
-            mStartSearch = C_AXIS_X '初動X軸
-            mEndSearch = C_AXIS_U   '終動 U軸
-        ElseIf ((iAxis And C_ATCode_X) = C_ATCode_X) Then
-            mStartSearch = C_AXIS_X '初動X軸
-            mEndSearch = C_AXIS_X   '終動 X軸
-        ElseIf ((iAxis And C_ATCode_Y) = C_ATCode_Y) Then
-            mStartSearch = C_AXIS_Y '初動Y軸
-            mEndSearch = C_AXIS_Y   '終動 Y軸
-        ElseIf ((iAxis And C_ATCode_Z) = C_ATCode_Z) Then
-            mStartSearch = C_AXIS_Z '初動Z軸
-            mEndSearch = C_AXIS_Z   '終動 Z軸
-        ElseIf ((iAxis And C_ATCode_U) = C_ATCode_U) Then
-            mStartSearch = C_AXIS_U '初動U軸
-            mEndSearch = C_AXIS_U   '終動 U軸
+        If ((iAxis And Axis.ALL) = Axis.ALL) Then
+            mStartSearch = Cells_Axis.X '初動X軸
+            mEndSearch = Cells_Axis.U   '終動 U軸
+        ElseIf ((iAxis And Axis.X) = Axis.X) Then
+            mStartSearch = Cells_Axis.X '初動X軸
+            mEndSearch = Cells_Axis.X   '終動 X軸
+        ElseIf ((iAxis And Axis.Y) = Axis.Y) Then
+            mStartSearch = Cells_Axis.Y '初動Y軸
+            mEndSearch = Cells_Axis.Y   '終動 Y軸
+        ElseIf ((iAxis And Axis.Z) = Axis.Z) Then
+            mStartSearch = Cells_Axis.Z '初動Z軸
+            mEndSearch = Cells_Axis.Z   '終動 Z軸
+        ElseIf ((iAxis And Axis.U) = Axis.U) Then
+            mStartSearch = Cells_Axis.U '初動U軸
+            mEndSearch = Cells_Axis.U   '終動 U軸
         End If
 
         mAxisCode = 0
         For iFor = mStartSearch To mEndSearch
             Select Case iFor
-                Case C_AXIS_X
-                    mAxisCode = C_ATCode_X
+                Case Cells_Axis.X
+                    mAxisCode = Axis.X
                     sendCmdData = "MO2 X"
-                Case C_AXIS_Y
-                    mAxisCode = C_ATCode_Y
+                Case Cells_Axis.Y
+                    mAxisCode = Axis.Y
                     sendCmdData = "MO2 Y"
-                Case C_AXIS_Z
-                    mAxisCode = C_ATCode_Z
+                Case Cells_Axis.Z
+                    mAxisCode = Axis.Z
                     sendCmdData = "MO2 Z"
-                Case C_AXIS_U
-                    mAxisCode = C_ATCode_U
+                Case Cells_Axis.U
+                    mAxisCode = Axis.U
                     sendCmdData = "MO2 U"
             End Select
 
@@ -678,31 +678,31 @@ Partial Public Class MR440AU_ParameterMode
             iElIndex = 0
             mFlag = 0                  '初期化
             Do
-                ' The table needs a C_KIND_END_DATA entry here too; -1 results add no bit, as in
+                ' The table needs a ParameterMode_Kind.None entry here too; -1 results add no bit, as in
                 ' DownLoad_MO1.
-                If (gMR440AU_MO2_DUInfo(iElIndex).Kind = C_KIND_END_DATA) Then Exit Do
+                If (gMR440AU_MO2_DUInfo(iElIndex).Kind = ParameterMode_Kind.None) Then Exit Do
 
                 Select Case gMR440AU_MO2_DUInfo(iElIndex).Kind
                     '-----ニアホームアクティブレベル
-                    Case C_KIND_NEAR_HOME_ACTIVE_LEVEL '&H9&
+                    Case ParameterMode_Kind.Near_Home_Signal_Level '&H9&
                         iTOutCheck = CInt(GetDUData_Near_Home_Signal_Level(iElIndex, mAxisCode))
                         If (iTOutCheck <> -1) Then
                             mFlag = mFlag Or iTOutCheck
                         End If
                         '-----ホームアクティブレベル
-                    Case C_KIND_HOME_ACTIVE_LEVEL '&HA&
+                    Case ParameterMode_Kind.Home_Signal_Level '&HA&
                         iTOutCheck = CInt(GetDUData_Home_Signal_Level(iElIndex, mAxisCode))
                         If (iTOutCheck <> -1) Then
                             mFlag = mFlag Or iTOutCheck
                         End If
                         '-----ZPHアクティブレベル
-                    Case C_KIND_Z_ACTIVE_LEVEL '&HB&
+                    Case ParameterMode_Kind.Z_Signal_Level '&HB&
                         iTOutCheck = CInt(GetDUData_Z_Signal_Level(iElIndex, mAxisCode))
                         If (iTOutCheck <> -1) Then
                             mFlag = mFlag Or iTOutCheck
                         End If
                         '-----エンドパルス 
-                    Case C_KIND_END_PULSE '&H7&
+                    Case ParameterMode_Kind.End_Pulse '&H7&
                         iTOutCheck = CInt(GetDUData_End_Pulse(iElIndex, mAxisCode))
                         If (iTOutCheck <> -1) Then
                             mFlag = mFlag Or iTOutCheck
@@ -784,7 +784,7 @@ Partial Public Class MR440AU_ParameterMode
     '*                  -1 : 設定値不良エラー、　失敗
     '****************************************************************************************************************************
     Public Function MR440AU_DownLoadMng_HomeSearch( _
-                                   Optional ByVal iAxis As Integer = C_AXIS_ALL _
+                                   Optional ByVal iAxis As Integer = Axis.ALL _
                                    ) As Integer
         Dim iResRet As Object
         Dim iRes As Integer
@@ -818,7 +818,7 @@ Partial Public Class MR440AU_ParameterMode
     '*                  -1 :　設定値不良エラー、　失敗
     '****************************************************************************************************************************
     Private Function DownLoad_HOS( _
-               Optional ByVal iAxis As Integer = C_AXIS_ALL _
+               Optional ByVal iAxis As Integer = Axis.ALL _
                )
         ' Same flow and rules as DownLoad_MO1, with the HOS command and gMR440AU_HOS_DUInfo.
         Dim iFor As Integer
@@ -836,24 +836,24 @@ Partial Public Class MR440AU_ParameterMode
         Dim mAxisCode As Integer
 
         DownLoad_HOS = 1    '正常終了
-        mStartSearch = C_AXIS_X '初動X軸
-        mEndSearch = C_AXIS_U '終動 U軸
+        mStartSearch = Cells_Axis.X '初動X軸
+        mEndSearch = Cells_Axis.U '終動 U軸
 
-        If ((iAxis And C_AXIS_ALL) = C_AXIS_ALL) Then
-            mStartSearch = C_AXIS_X '初動X軸
-            mEndSearch = C_AXIS_U   '終動 U軸
-        ElseIf ((iAxis And C_ATCode_X) = C_ATCode_X) Then
-            mStartSearch = C_AXIS_X '初動X軸
-            mEndSearch = C_AXIS_X   '終動 X軸
-        ElseIf ((iAxis And C_ATCode_Y) = C_ATCode_Y) Then
-            mStartSearch = C_AXIS_Y '初動Y軸
-            mEndSearch = C_AXIS_Y   '終動 Y軸
-        ElseIf ((iAxis And C_ATCode_Z) = C_ATCode_Z) Then
-            mStartSearch = C_AXIS_Z '初動Z軸
-            mEndSearch = C_AXIS_Z   '終動 Z軸
-        ElseIf ((iAxis And C_ATCode_U) = C_ATCode_U) Then
-            mStartSearch = C_AXIS_U '初動U軸
-            mEndSearch = C_AXIS_U   '終動 U軸
+        If ((iAxis And Axis.ALL) = Axis.ALL) Then
+            mStartSearch = Cells_Axis.X '初動X軸
+            mEndSearch = Cells_Axis.U   '終動 U軸
+        ElseIf ((iAxis And Axis.X) = Axis.X) Then
+            mStartSearch = Cells_Axis.X '初動X軸
+            mEndSearch = Cells_Axis.X   '終動 X軸
+        ElseIf ((iAxis And Axis.Y) = Axis.Y) Then
+            mStartSearch = Cells_Axis.Y '初動Y軸
+            mEndSearch = Cells_Axis.Y   '終動 Y軸
+        ElseIf ((iAxis And Axis.Z) = Axis.Z) Then
+            mStartSearch = Cells_Axis.Z '初動Z軸
+            mEndSearch = Cells_Axis.Z   '終動 Z軸
+        ElseIf ((iAxis And Axis.U) = Axis.U) Then
+            mStartSearch = Cells_Axis.U '初動U軸
+            mEndSearch = Cells_Axis.U   '終動 U軸
         End If
 
         'Hoコマンド
@@ -861,17 +861,17 @@ Partial Public Class MR440AU_ParameterMode
         mAxisCode = 0
         For iFor = mStartSearch To mEndSearch
             Select Case iFor
-                Case C_AXIS_X
-                    mAxisCode = C_ATCode_X
+                Case Cells_Axis.X
+                    mAxisCode = Axis.X
                     sendCmdData = "HOS X"
-                Case C_AXIS_Y
-                    mAxisCode = C_ATCode_Y
+                Case Cells_Axis.Y
+                    mAxisCode = Axis.Y
                     sendCmdData = "HOS Y"
-                Case C_AXIS_Z
-                    mAxisCode = C_ATCode_Z
+                Case Cells_Axis.Z
+                    mAxisCode = Axis.Z
                     sendCmdData = "HOS Z"
-                Case C_AXIS_U
-                    mAxisCode = C_ATCode_U
+                Case Cells_Axis.U
+                    mAxisCode = Axis.U
                     sendCmdData = "HOS U"
             End Select
 
@@ -884,55 +884,55 @@ Partial Public Class MR440AU_ParameterMode
             iElIndex = 0
             mFlag = 0                  '初期化
             Do
-                ' The table needs a C_KIND_END_DATA entry; speed and step kinds are OR-ed into the
+                ' The table needs a ParameterMode_Kind.None entry; speed and step kinds are OR-ed into the
                 ' same four-digit field as the mode bits.
-                If (gMR440AU_HOS_DUInfo(iElIndex).Kind = C_KIND_END_DATA) Then Exit Do
+                If (gMR440AU_HOS_DUInfo(iElIndex).Kind = ParameterMode_Kind.None) Then Exit Do
 
                 Select Case gMR440AU_HOS_DUInfo(iElIndex).Kind
                     '-----ホームサーチモードデータ読込
-                    Case C_KIND_HOME_MODE '&H8&
+                    Case ParameterMode_Kind.HomeSearch_Mode '&H8&
                         iTOutCheck = CInt(GetDUData_HomeSearch_Mode(iElIndex, mAxisCode))
                         If (iTOutCheck <> -1) Then
                             mFlag = mFlag Or iTOutCheck
                         End If
                         '-----ステップ1
-                    Case C_KIND_STEP1 '&HC&
+                    Case ParameterMode_Kind.Step1_Enable '&HC&
                         iTOutCheck = CInt(GetDUData_Step1_Enable(iElIndex, mAxisCode))
                         If (iTOutCheck <> -1) Then
                             mFlag = mFlag Or iTOutCheck
                         End If
                         '-----ステップ1速度 
-                    Case C_KIND_STEP1_SPEED '&HD&
+                    Case ParameterMode_Kind.Step1_Speed '&HD&
                         iTOutCheck = CInt(GetDUData_Step1_Speed(iElIndex, mAxisCode))
                         If (iTOutCheck <> -1) Then
                             mFlag = mFlag Or iTOutCheck
                         End If
                         '-----ステップ2
-                    Case C_KIND_STEP2 '&HE&
+                    Case ParameterMode_Kind.Step2_Enable '&HE&
                         iTOutCheck = CInt(GetDUData_Step2_Enable(iElIndex, mAxisCode))
                         If (iTOutCheck <> -1) Then
                             mFlag = mFlag Or iTOutCheck
                         End If
                         '-----ステップ2速度 
-                    Case C_KIND_STEP2_SPEED '&HF&
+                    Case ParameterMode_Kind.Step2_Speed '&HF&
                         iTOutCheck = CInt(GetDUData_Step2_Speed(iElIndex, mAxisCode))
                         If (iTOutCheck <> -1) Then
                             mFlag = mFlag Or iTOutCheck
                         End If
                         '-----ステップ3
-                    Case C_KIND_STEP3 '&H10&
+                    Case ParameterMode_Kind.Step3_Enable '&H10&
                         iTOutCheck = CInt(GetDUData_Step3_Enable(iElIndex, mAxisCode))
                         If (iTOutCheck <> -1) Then
                             mFlag = mFlag Or iTOutCheck
                         End If
                         '-----ステップ3速度
-                    Case C_KIND_STEP3_SPEED '&H11&
+                    Case ParameterMode_Kind.Step3_Speed '&H11&
                         iTOutCheck = CInt(GetDUData_Step3_Speed(iElIndex, mAxisCode))
                         If (iTOutCheck <> -1) Then
                             mFlag = mFlag Or iTOutCheck
                         End If
                         '-----オフセット速度 
-                    Case C_KIND_OFFSET_SPEED '&H12&
+                    Case ParameterMode_Kind.Offset_Speed '&H12&
                         iTOutCheck = CInt(GetDUData_Offset_Speed(iElIndex, mAxisCode))
                         If (iTOutCheck <> -1) Then
                             mFlag = mFlag Or iTOutCheck
@@ -1017,7 +1017,7 @@ Partial Public Class MR440AU_ParameterMode
         Dim sMO1 As Integer
         Dim sDuLimit As Object
 
-        sMO1 = GetDgv_ModeData_Axis(C_KIND_LIMIT_NO, iAxis)
+        sMO1 = GetDgv_ModeData_Axis(ParameterMode_Kind.Limit_Stop_Mode, iAxis)
         sDuLimit = Get_MO1_DUPosDataOfDgvData(iItem_pos, sMO1)
 
         Return (sDuLimit)
@@ -1028,11 +1028,11 @@ Partial Public Class MR440AU_ParameterMode
     '* [戻り値]         なし
     '****************************************************************************************************************************
     Private Function GetDUData_Limit_Active_Level(ByVal iItem_pos As Integer, ByVal iAxis As Integer)
-        ' Same pattern as GetDUData_Limit_Stop_Mode, for C_KIND_LIMIT_STS.
+        ' Same pattern as GetDUData_Limit_Stop_Mode, for ParameterMode_Kind.Limit_Active_Level.
         Dim sMO1 As Integer
         Dim sDuLimit As Object
 
-        sMO1 = GetDgv_ModeData_Axis(C_KIND_LIMIT_STS, iAxis)
+        sMO1 = GetDgv_ModeData_Axis(ParameterMode_Kind.Limit_Active_Level, iAxis)
         sDuLimit = Get_MO1_DUPosDataOfDgvData(iItem_pos, sMO1)
 
         Return (sDuLimit)
@@ -1043,11 +1043,11 @@ Partial Public Class MR440AU_ParameterMode
     '* [戻り値]         なし
     '****************************************************************************************************************************
     Private Function GetDUData_Servo_Inposition_Enable(ByVal iItem_pos As Integer, ByVal iAxis As Integer)
-        ' Same pattern as GetDUData_Limit_Stop_Mode, for C_KIND_INP_NO.
+        ' Same pattern as GetDUData_Limit_Stop_Mode, for ParameterMode_Kind.Servo_Inposition_Enable.
         Dim sMO1 As Integer
         Dim sDuLimit As Object
 
-        sMO1 = GetDgv_ModeData_Axis(C_KIND_INP_NO, iAxis)
+        sMO1 = GetDgv_ModeData_Axis(ParameterMode_Kind.Servo_Inposition_Enable, iAxis)
         sDuLimit = Get_MO1_DUPosDataOfDgvData(iItem_pos, sMO1)
 
         Return (sDuLimit)
@@ -1059,11 +1059,11 @@ Partial Public Class MR440AU_ParameterMode
     '* [戻り値]         なし
     '****************************************************************************************************************************
     Private Function GetDUData_Servo_Inposition_Level(ByVal iItem_pos As Integer, ByVal iAxis As Integer)
-        ' Same pattern as GetDUData_Limit_Stop_Mode, for C_KIND_INP_STS.
+        ' Same pattern as GetDUData_Limit_Stop_Mode, for ParameterMode_Kind.Servo_Inposition_Level.
         Dim sMO1 As Integer
         Dim sDuLimit As Object
 
-        sMO1 = GetDgv_ModeData_Axis(C_KIND_INP_STS, iAxis)
+        sMO1 = GetDgv_ModeData_Axis(ParameterMode_Kind.Servo_Inposition_Level, iAxis)
         sDuLimit = Get_MO1_DUPosDataOfDgvData(iItem_pos, sMO1)
 
         Return (sDuLimit)
@@ -1075,11 +1075,11 @@ Partial Public Class MR440AU_ParameterMode
     '* [戻り値]         なし
     '****************************************************************************************************************************
     Private Function GetDUData_Servo_Alarm_Enable(ByVal iItem_pos As Integer, ByVal iAxis As Integer)
-        ' Same pattern as GetDUData_Limit_Stop_Mode, for C_KIND_ALM_NO.
+        ' Same pattern as GetDUData_Limit_Stop_Mode, for ParameterMode_Kind.Servo_Alarm_Enable.
         Dim sMO1 As Integer
         Dim sDuLimit As Object
 
-        sMO1 = GetDgv_ModeData_Axis(C_KIND_ALM_NO, iAxis)
+        sMO1 = GetDgv_ModeData_Axis(ParameterMode_Kind.Servo_Alarm_Enable, iAxis)
         sDuLimit = Get_MO1_DUPosDataOfDgvData(iItem_pos, sMO1)
 
         Return (sDuLimit)

@@ -13,7 +13,7 @@ Partial Public Class MR440AU_ParameterMode
         Dim mData_pos As Integer
         Dim mDgvData
 
-        mData_pos = GetDgv_ModeData_Axis(ptDgv_Mode.Servo_Alarm_Level, iAxis)
+        mData_pos = GetDgv_ModeData_Axis(ParameterMode_Kind.Servo_Alarm_Level, iAxis)
 
         mDgvData = Get_MO1_DUPosDataOfDgvData(iItem_pos, mData_pos)
 
@@ -28,7 +28,7 @@ Partial Public Class MR440AU_ParameterMode
         Dim mData_pos As Integer
         Dim mDgvData
 
-        mData_pos = GetDgv_HomeSearchData_Axis(ptDgv_HomeSearch.DevCounter_Clear, iAxis)
+        mData_pos = GetDgv_HomeSearchData_Axis(ParameterMode_Kind.DevCounter_Clear, iAxis)
         mDgvData = Get_MO1_DUPosDataOfDgvData(iItem_pos, mData_pos)
 
         Return mDgvData
@@ -39,7 +39,7 @@ Partial Public Class MR440AU_ParameterMode
         Dim mData_pos As Integer
         Dim mDgvData
 
-        mData_pos = GetDgv_HomeSearchData_Axis(ptDgv_HomeSearch.Near_Home_Signal_Level, iAxis)
+        mData_pos = GetDgv_HomeSearchData_Axis(ParameterMode_Kind.Near_Home_Signal_Level, iAxis)
         mDgvData = Get_MO2_DUPosDataOfDgvData(iItem_pos, mData_pos)
 
         Return mDgvData
@@ -49,7 +49,7 @@ Partial Public Class MR440AU_ParameterMode
         Dim mData_pos As Integer
         Dim mDgvData
 
-        mData_pos = GetDgv_HomeSearchData_Axis(ptDgv_HomeSearch.Home_Signal_Level, iAxis)
+        mData_pos = GetDgv_HomeSearchData_Axis(ParameterMode_Kind.Home_Signal_Level, iAxis)
         mDgvData = Get_MO2_DUPosDataOfDgvData(iItem_pos, mData_pos)
 
         Return mDgvData
@@ -60,7 +60,7 @@ Partial Public Class MR440AU_ParameterMode
         Dim mData_pos As Integer
         Dim mDgvData
 
-        mData_pos = GetDgv_HomeSearchData_Axis(ptDgv_HomeSearch.Z_Signal_Level, iAxis)
+        mData_pos = GetDgv_HomeSearchData_Axis(ParameterMode_Kind.Z_Signal_Level, iAxis)
         mDgvData = Get_MO2_DUPosDataOfDgvData(iItem_pos, mData_pos)
 
         Return mDgvData
@@ -73,7 +73,7 @@ Partial Public Class MR440AU_ParameterMode
         Dim mData_pos As Integer
         Dim mDgvData
 
-        mData_pos = GetDgv_ModeData_Axis(ptDgv_Mode.End_Pulse, iAxis)
+        mData_pos = GetDgv_ModeData_Axis(ParameterMode_Kind.End_Pulse, iAxis)
         mDgvData = Get_MO2_DUPosDataOfDgvData(iItem_pos, mData_pos)
 
         Return mDgvData
@@ -83,7 +83,7 @@ Partial Public Class MR440AU_ParameterMode
         Dim mData_pos As Integer
         Dim mDgvData
 
-        mData_pos = GetDgv_HomeSearchData_Axis(ptDgv_HomeSearch.Home_Mode, iAxis)
+        mData_pos = GetDgv_HomeSearchData_Axis(ParameterMode_Kind.HomeSearch_Mode, iAxis)
         mDgvData = Get_HOS_DUPosDataOfDgvData(iItem_pos, mData_pos)
 
         Return mDgvData
@@ -92,7 +92,7 @@ Partial Public Class MR440AU_ParameterMode
         Dim mData_pos As Integer
         Dim mDgvData
 
-        mData_pos = GetDgv_HomeSearchData_Axis(ptDgv_HomeSearch.Step1_Enable, iAxis)
+        mData_pos = GetDgv_HomeSearchData_Axis(ParameterMode_Kind.Step1_Enable, iAxis)
         mDgvData = Get_HOS_DUPosDataOfDgvData(iItem_pos, mData_pos)
 
         Return mDgvData
@@ -102,7 +102,7 @@ Partial Public Class MR440AU_ParameterMode
         Dim mData_pos As Integer
         Dim mDgvData
 
-        mData_pos = GetDgv_HomeSearchData_Axis(ptDgv_HomeSearch.Step1_Speed, iAxis)
+        mData_pos = GetDgv_HomeSearchData_Axis(ParameterMode_Kind.Step1_Speed, iAxis)
         mDgvData = Get_HOS_DUPosDataOfDgvData(iItem_pos, mData_pos)
 
         Return mDgvData
@@ -112,7 +112,7 @@ Partial Public Class MR440AU_ParameterMode
         Dim mData_pos As Integer
         Dim mDgvData
 
-        mData_pos = GetDgv_HomeSearchData_Axis(ptDgv_HomeSearch.Step2_Enable, iAxis)
+        mData_pos = GetDgv_HomeSearchData_Axis(ParameterMode_Kind.Step2_Enable, iAxis)
         mDgvData = Get_HOS_DUPosDataOfDgvData(iItem_pos, mData_pos)
 
         Return mDgvData
@@ -122,7 +122,7 @@ Partial Public Class MR440AU_ParameterMode
         Dim mData_pos As Integer
         Dim mDgvData
 
-        mData_pos = GetDgv_HomeSearchData_Axis(ptDgv_HomeSearch.Step2_Speed, iAxis)
+        mData_pos = GetDgv_HomeSearchData_Axis(ParameterMode_Kind.Step2_Speed, iAxis)
         mDgvData = Get_HOS_DUPosDataOfDgvData(iItem_pos, mData_pos)
 
         Return mDgvData
@@ -133,7 +133,7 @@ Partial Public Class MR440AU_ParameterMode
         Dim mData_pos As Integer
         Dim mDgvData
 
-        mData_pos = GetDgv_HomeSearchData_Axis(ptDgv_HomeSearch.Step3_Enable, iAxis)
+        mData_pos = GetDgv_HomeSearchData_Axis(ParameterMode_Kind.Step3_Enable, iAxis)
         mDgvData = Get_HOS_DUPosDataOfDgvData(iItem_pos, mData_pos)
 
         Return mDgvData
@@ -143,7 +143,7 @@ Partial Public Class MR440AU_ParameterMode
         Dim mData_pos As Integer
         Dim mDgvData
 
-        mData_pos = GetDgv_HomeSearchData_Axis(ptDgv_HomeSearch.Step3_Speed, iAxis)
+        mData_pos = GetDgv_HomeSearchData_Axis(ParameterMode_Kind.Step3_Speed, iAxis)
         mDgvData = Get_HOS_DUPosDataOfDgvData(iItem_pos, mData_pos)
 
         Return mDgvData
@@ -153,7 +153,7 @@ Partial Public Class MR440AU_ParameterMode
         Dim mData_pos As Integer
         Dim mDgvData
 
-        mData_pos = GetDgv_HomeSearchData_Axis(ptDgv_HomeSearch.Offset_Speed, iAxis)
+        mData_pos = GetDgv_HomeSearchData_Axis(ParameterMode_Kind.Offset_Speed, iAxis)
         mDgvData = Get_HOS_DUPosDataOfDgvData(iItem_pos, mData_pos)
 
         Return mDgvData
@@ -206,19 +206,19 @@ Partial Public Class MR440AU_ParameterMode
         ' When all four axis bits are set every axis is sent; otherwise only the first set bit, in
         ' X, Y, Z, U order, picks a single axis, so two bits such as X and Z send X alone. With no
         ' matching bit the 1 to 4 defaults above stay in place.
-        If ((iAxis And Axis_XYZU) = Axis_XYZU) Then
+        If ((iAxis And Axis.ALL) = Axis.ALL) Then
             mStartNode = 1
             mEndNode = 4
-        ElseIf (iAxis And Axis_X) = Axis_X Then
+        ElseIf (iAxis And Axis.X) = Axis.X Then
             mStartNode = 1
             mEndNode = 1
-        ElseIf (iAxis And Axis_Y) = Axis_Y Then
+        ElseIf (iAxis And Axis.Y) = Axis.Y Then
             mStartNode = 2
             mEndNode = 2
-        ElseIf (iAxis And Axis_Z) = Axis_Z Then
+        ElseIf (iAxis And Axis.Z) = Axis.Z Then
             mStartNode = 3
             mEndNode = 3
-        ElseIf (iAxis And Axis_U) = Axis_U Then
+        ElseIf (iAxis And Axis.U) = Axis.U Then
             mStartNode = 4
             mEndNode = 4
         End If
@@ -229,38 +229,38 @@ Partial Public Class MR440AU_ParameterMode
             mCmdRequest_No = 0
             ' The command table must end with an entry whose Kind is null; the walk has no other
             ' bound.
-            Do Until gMR440AU_Parameter_CmdInfo(mCmdRequest_No).Kind = eParameteMode_ParamCmd.null
+            Do Until gMR440AU_Parameter_CmdInfo(mCmdRequest_No).Kind = ParameterMode_Kind.None
 
                 mCmd = gMR440AU_Parameter_CmdInfo(mCmdRequest_No).Cmd
 
                 Select Case gMR440AU_Parameter_CmdInfo(mCmdRequest_No).Kind
-                    Case eParameteMode_ParamCmd.Speed_Multiplier
+                    Case ParameterMode_Kind.Speed_Multiplier
                         ' X4 pads to at least four upper-case hex digits and does not cut longer
                         ' values, so 100 becomes "0064" and 70000 becomes "11170".
                         argStatus_Str = gAp_ParameterMode.Parameter(i).Speed_Multiplier.ToString("X4")
-                    Case eParameteMode_ParamCmd.Acceleration_Rate
+                    Case ParameterMode_Kind.Acceleration_Rate
                         argStatus_Str = gAp_ParameterMode.Parameter(i).Acceleration_Rate.ToString("X4")
-                    Case eParameteMode_ParamCmd.Start_Speed
+                    Case ParameterMode_Kind.Start_Speed
                         argStatus_Str = gAp_ParameterMode.Parameter(i).Start_Speed.ToString("X4")
-                    Case eParameteMode_ParamCmd.Drive_Speed1
+                    Case ParameterMode_Kind.Drive_Speed1
                         argStatus_Str = gAp_ParameterMode.Parameter(i).Drive_Speed1.ToString("X4")
-                    Case eParameteMode_ParamCmd.Drive_Speed2
+                    Case ParameterMode_Kind.Drive_Speed2
                         argStatus_Str = gAp_ParameterMode.Parameter(i).Drive_Speed2.ToString("X4")
-                    Case eParameteMode_ParamCmd.Drive_Speed3
+                    Case ParameterMode_Kind.Drive_Speed3
                         argStatus_Str = gAp_ParameterMode.Parameter(i).Drive_Speed3.ToString("X4")
-                    Case eParameteMode_ParamCmd.Drive_Speed4
+                    Case ParameterMode_Kind.Drive_Speed4
                         argStatus_Str = gAp_ParameterMode.Parameter(i).Drive_Speed4.ToString("X4")
-                    Case eParameteMode_ParamCmd.Post_Timer1
+                    Case ParameterMode_Kind.Post_Timer1
                         argStatus_Str = gAp_ParameterMode.Parameter(i).Post_Timer1.ToString("X4")
-                    Case eParameteMode_ParamCmd.Post_Timer2
+                    Case ParameterMode_Kind.Post_Timer2
                         argStatus_Str = gAp_ParameterMode.Parameter(i).Post_Timer2.ToString("X4")
-                    Case eParameteMode_ParamCmd.Post_Timer3
+                    Case ParameterMode_Kind.Post_Timer3
                         argStatus_Str = gAp_ParameterMode.Parameter(i).Post_Timer3.ToString("X4")
-                    Case eParameteMode_ParamCmd.HomeSearch_LowSpeed
+                    Case ParameterMode_Kind.HomeSearch_LowSpeed
                         argStatus_Str = gAp_ParameterMode.Parameter(i).HomeSearch_LowSpeed.ToString("X4")
-                    Case eParameteMode_ParamCmd.HomeSearch_HighSpeed
+                    Case ParameterMode_Kind.HomeSearch_HighSpeed
                         argStatus_Str = gAp_ParameterMode.Parameter(i).HomeSearch_HighSpeed.ToString("X4")
-                    Case eParameteMode_ParamCmd.HomeSearch_Offset_Pulse
+                    Case ParameterMode_Kind.HomeSearch_Offset
                         ' The offset is sent with at least eight hex digits, for example 1000
                         ' becomes "000003E8".
                         argStatus_Str = gAp_ParameterMode.Parameter(i).HomeSearch_Offset_Pulse.ToString("X8")
@@ -405,10 +405,10 @@ Partial Public Class MR440AU_ParameterMode
         End If
 
         If gMR440AU_Select.gSerialPort Is Nothing OrElse gMR440AU_Select.gSerialPort.IsOpen = False Then
-            mDiag_UpLoadDownLoad = New MR440AU_UpLoadDownLoad(Me, eMR440AU_DownLoadUpLoad.UpLoad, Axis_XYZU)
+            mDiag_UpLoadDownLoad = New MR440AU_UpLoadDownLoad(Me, eMR440AU_DownLoadUpLoad.UpLoad, Axis.ALL)
             mDiag_UpLoadDownLoad.ShowDialog()
-            SetVariable_UpLoadToFw(mPM_Mode, mPM_HomeSearch, mPM_Parameter, Axis_XYZU)
-            SetVariable_FwToAp(Axis_XYZU)
+            SetVariable_UpLoadToFw(mPM_Mode, mPM_HomeSearch, mPM_Parameter, Axis.ALL)
+            SetVariable_FwToAp(Axis.ALL)
             Update_Disp()
             Exit Sub
         End If
@@ -424,7 +424,7 @@ Partial Public Class MR440AU_ParameterMode
             MR440AU_Main.MainTimerMng_StartReq()
             Exit Sub
         End If
-        If (Check_DriveState(Axis_XYZU) = 1) Then
+        If (Check_DriveState(Axis.ALL) = 1) Then
             If (mDbg_MSg = 1) Then
                 Dbg_Msg.Text = "いずれかの軸がドライブ中のため、実行できません"
             End If
@@ -438,17 +438,17 @@ Partial Public Class MR440AU_ParameterMode
             Exit Sub
         End If
         ' ParamMng holds while the dialog runs and is returned to InitMng on each outcome.
-        gMR440AU_Running_Mng = eMR440AUMngKind.ParamMng
+        gMR440AU_Running_Mng = RunningStatus.Running_MR440AUAccess
 
-        mDiag_UpLoadDownLoad = New MR440AU_UpLoadDownLoad(Me, eMR440AU_DownLoadUpLoad.UpLoad, Axis_XYZU)
+        mDiag_UpLoadDownLoad = New MR440AU_UpLoadDownLoad(Me, eMR440AU_DownLoadUpLoad.UpLoad, Axis.ALL)
 
         mDiag_UpLoadDownLoad.ShowDialog()
 
         mResult = Get_UpLoadDownLoad_Result()
 
-        If (mResult = eUpLoadDownLoadRes.mUpLoadOK) Then
-            SetVariable_UpLoadToFw(mPM_Mode, mPM_HomeSearch, mPM_Parameter, Axis_XYZU)
-            SetVariable_FwToAp(Axis_XYZU)
+        If (mResult = UpLoadDownLoad_Result.OK) Then
+            SetVariable_UpLoadToFw(mPM_Mode, mPM_HomeSearch, mPM_Parameter, Axis.ALL)
+            SetVariable_FwToAp(Axis.ALL)
 
             Update_Disp()
 
@@ -457,15 +457,15 @@ Partial Public Class MR440AU_ParameterMode
             SetSpeedParameter_FwToMainVariable()
             MR440AU_Main.UpDate_DispSpeedInfo()
 
-            gMR440AU_Running_Mng = eMR440AUMngKind.InitMng
+            gMR440AU_Running_Mng = RunningStatus.Running_None
 
             MR440AU_Main.MainTimerMng_StartReq()
-        ElseIf (mResult = eUpLoadDownLoadRes.mUserCancel) Then
-            gMR440AU_Running_Mng = eMR440AUMngKind.InitMng
+        ElseIf (mResult = UpLoadDownLoad_Result.Disconnect) Then
+            gMR440AU_Running_Mng = RunningStatus.Running_None
             MR440AU_Main.MainTimerMng_StartReq()
         Else
             MessageBox.Show(mParamMode_ParameterUpLoad_Error_Message, mComm_Info_Error, MessageBoxButtons.OK, MessageBoxIcon.Error)
-            gMR440AU_Running_Mng = eMR440AUMngKind.InitMng
+            gMR440AU_Running_Mng = RunningStatus.Running_None
             MR440AU_Main.MainTimerMng_StartReq()
         End If
     End Sub
@@ -578,57 +578,57 @@ Partial Public Class MR440AU_ParameterMode
             MR440AU_Main.MainTimerMng_StartReq()
             Exit Function
         End If
-        If (Check_DriveState(Axis_XYZU) = 1) Then
+        If (Check_DriveState(Axis.ALL) = 1) Then
             MR440AU_Main.MainTimerMng_StartReq()
             Exit Function
         End If
-        gMR440AU_Running_Mng = eMR440AUMngKind.ParamMng
+        gMR440AU_Running_Mng = RunningStatus.Running_MR440AUAccess
 
 
         ' Reads run in the order MO1, MO2, HOS, Parameter, and each failure returns the manager
         ' state to InitMng.
-        If UpLoad_MO1(mPM_UpLoadMode, mPM_UpLoadHomeSearch, Axis_XYZU) <> 1 Then
-            gMR440AU_Running_Mng = eMR440AUMngKind.InitMng
+        If UpLoad_MO1(mPM_UpLoadMode, mPM_UpLoadHomeSearch, Axis.ALL) <> 1 Then
+            gMR440AU_Running_Mng = RunningStatus.Running_None
             MR440AU_Main.MainTimerMng_StartReq()
             Exit Function
         End If
 
 
-        If UpLoad_MO2(mPM_UpLoadMode, mPM_UpLoadHomeSearch, Axis_XYZU) <> 1 Then
-            gMR440AU_Running_Mng = eMR440AUMngKind.InitMng
+        If UpLoad_MO2(mPM_UpLoadMode, mPM_UpLoadHomeSearch, Axis.ALL) <> 1 Then
+            gMR440AU_Running_Mng = RunningStatus.Running_None
             MR440AU_Main.MainTimerMng_StartReq()
             Exit Function
         End If
 
 
-        If UpLoad_HOS(mPM_UpLoadMode, mPM_UpLoadHomeSearch, Axis_XYZU) <> 1 Then
-            gMR440AU_Running_Mng = eMR440AUMngKind.InitMng
+        If UpLoad_HOS(mPM_UpLoadMode, mPM_UpLoadHomeSearch, Axis.ALL) <> 1 Then
+            gMR440AU_Running_Mng = RunningStatus.Running_None
             MR440AU_Main.MainTimerMng_StartReq()
             Exit Function
         End If
 
 
-        If UpLoad_Parameter(mPM_UpLoadParameter, Axis_XYZU) <> 1 Then
-            gMR440AU_Running_Mng = eMR440AUMngKind.InitMng
+        If UpLoad_Parameter(mPM_UpLoadParameter, Axis.ALL) <> 1 Then
+            gMR440AU_Running_Mng = RunningStatus.Running_None
             MR440AU_Main.MainTimerMng_StartReq()
             Exit Function
         End If
 
 
-        SetVariable_UpLoadToFw(mPM_UpLoadMode, mPM_UpLoadHomeSearch, mPM_UpLoadParameter, Axis_XYZU)
-        SetVariable_FwToAp(Axis_XYZU)
+        SetVariable_UpLoadToFw(mPM_UpLoadMode, mPM_UpLoadHomeSearch, mPM_UpLoadParameter, Axis.ALL)
+        SetVariable_FwToAp(Axis.ALL)
         ' iDispMng controls only the screen refresh; the stored values update either way.
         If (iDispMng = True) Then
             Update_Disp()
         End If
 
-        gMR440AU_Running_Mng = eMR440AUMngKind.InitMng
+        gMR440AU_Running_Mng = RunningStatus.Running_None
         MR440AU_Main.MainTimerMng_StartReq()
         MR440AU_UpLoad = 1
     End Function
 
     Public Function MR440AU_UpLoadMng_Mode(ByVal iDispMng As Boolean,
-                                      Optional iAxis As Integer = Axis_XYZU) As Integer
+                                      Optional iAxis As Integer = Axis.ALL) As Integer
 
         If gMR440AU_Select.gSerialPort Is Nothing OrElse gMR440AU_Select.gSerialPort.IsOpen = False Then
             MR440AU_UpLoadMng_Mode = MR440AU_NoConnectUpLoad_Mode(iDispMng)
@@ -639,7 +639,7 @@ Partial Public Class MR440AU_ParameterMode
     End Function
 
     Public Function MR440AU_UpLoadMng_HomeSearch(ByVal iDispMng As Boolean,
-                                      Optional iAxis As Integer = Axis_XYZU) As Integer
+                                      Optional iAxis As Integer = Axis.ALL) As Integer
 
         If gMR440AU_Select.gSerialPort Is Nothing OrElse gMR440AU_Select.gSerialPort.IsOpen = False Then
             MR440AU_UpLoadMng_HomeSearch = MR440AU_NoConnectUpLoad_HomeSearch(iDispMng)
@@ -649,7 +649,7 @@ Partial Public Class MR440AU_ParameterMode
     End Function
 
     Public Function MR440AU_UpLoadMng_Parameter(ByVal iDispMng As Boolean,
-                                      Optional iAxis As Integer = Axis_XYZU) As Integer
+                                      Optional iAxis As Integer = Axis.ALL) As Integer
 
         If gMR440AU_Select.gSerialPort Is Nothing OrElse gMR440AU_Select.gSerialPort.IsOpen = False Then
             MR440AU_UpLoadMng_Parameter = MR440AU_NoConnectUpLoad_Parameter(iDispMng)
@@ -664,7 +664,7 @@ Partial Public Class MR440AU_ParameterMode
     ''' and it reads straight into mPM_Mode and mPM_HomeSearch.
     ''' </summary>
     Private Function MR440AU_UpLoad_Mode(ByVal iDispMng As Boolean,
-                                      Optional iAxis As Integer = Axis_XYZU) As Integer
+                                      Optional iAxis As Integer = Axis.ALL) As Integer
 
         MR440AU_UpLoad_Mode = -1
 
@@ -673,7 +673,7 @@ Partial Public Class MR440AU_ParameterMode
         End If
 
         If UpLoad_MO1(mPM_Mode, mPM_HomeSearch, iAxis) <> 1 Then
-            gMR440AU_Running_Mng = eMR440AUMngKind.InitMng
+            gMR440AU_Running_Mng = RunningStatus.Running_None
             Exit Function
         End If
 
@@ -685,7 +685,7 @@ Partial Public Class MR440AU_ParameterMode
     ''' place.
     ''' </summary>
     Private Function MR440AU_UpLoad_HomeSearch(ByVal iDispMng As Boolean,
-                                     Optional iAxis As Integer = Axis_XYZU) As Integer
+                                     Optional iAxis As Integer = Axis.ALL) As Integer
 
         MR440AU_UpLoad_HomeSearch = -1
 
@@ -694,12 +694,12 @@ Partial Public Class MR440AU_ParameterMode
         End If
 
         If UpLoad_MO2(mPM_Mode, mPM_HomeSearch, iAxis) <> 1 Then
-            gMR440AU_Running_Mng = eMR440AUMngKind.InitMng
+            gMR440AU_Running_Mng = RunningStatus.Running_None
             Exit Function
         End If
 
         If UpLoad_HOS(mPM_Mode, mPM_HomeSearch, iAxis) <> 1 Then
-            gMR440AU_Running_Mng = eMR440AUMngKind.InitMng
+            gMR440AU_Running_Mng = RunningStatus.Running_None
             Exit Function
         End If
         MR440AU_UpLoad_HomeSearch = 1
@@ -710,7 +710,7 @@ Partial Public Class MR440AU_ParameterMode
     ''' state.
     ''' </summary>
     Private Function MR440AU_UpLoad_Parameter(ByVal iDispMng As Boolean,
-                                      Optional iAxis As Integer = Axis_XYZU) As Integer
+                                      Optional iAxis As Integer = Axis.ALL) As Integer
         Dim mPM_UpLoadMode() As Mode = New Mode(4) {}
         Dim mPM_UpLoadHomeSearch() As HomeSearch = New HomeSearch(4) {}
         Dim mPM_UpLoadParameter() As Parameter = New Parameter(4) {}
@@ -722,7 +722,7 @@ Partial Public Class MR440AU_ParameterMode
         End If
 
         If UpLoad_Parameter(mPM_Parameter, iAxis) <> 1 Then
-            gMR440AU_Running_Mng = eMR440AUMngKind.InitMng
+            gMR440AU_Running_Mng = RunningStatus.Running_None
             Exit Function
         End If
 

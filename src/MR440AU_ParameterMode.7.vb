@@ -13,74 +13,74 @@ Partial Public Class MR440AU_ParameterMode
     ''' </summary>
     Private Sub SetDgv_HomeSearchData(iKind As Integer, iDataX As Integer, iDataY As Integer, iDataZ As Integer, iDataU As Integer)
         Select Case iKind
-            ' Rows do not follow the order of the cases. Home_Model is row 0 and HomeNMREz_Double
+            ' Rows do not follow the order of the cases. HomeSearch_Mode is row 0 and DevCounter_Clear
             ' is row 11, matching the row order read back by GetDgv_HomeSearchData_Axis.
-            Case ParameteMode_KIND_HomeSearchModel.HomeNMREz_Double
+            Case ParameterMode_Kind.DevCounter_Clear
                 DGV_Hsearch.Rows(11).Cells(1).Value = iDataX
                 DGV_Hsearch.Rows(11).Cells(2).Value = iDataY
                 DGV_Hsearch.Rows(11).Cells(3).Value = iDataZ
                 DGV_Hsearch.Rows(11).Cells(4).Value = iDataU
 
-            Case ParameteMode_KIND_HomeSearchModel.NHome_Single
+            Case ParameterMode_Kind.Near_Home_Signal_Level
                 DGV_Hsearch.Rows(1).Cells(1).Value = iDataX
                 DGV_Hsearch.Rows(1).Cells(2).Value = iDataY
                 DGV_Hsearch.Rows(1).Cells(3).Value = iDataZ
                 DGV_Hsearch.Rows(1).Cells(4).Value = iDataU
 
-            Case ParameteMode_KIND_HomeSearchModel.ML_Single
+            Case ParameterMode_Kind.Home_Signal_Level
                 DGV_Hsearch.Rows(2).Cells(1).Value = iDataX
                 DGV_Hsearch.Rows(2).Cells(2).Value = iDataY
                 DGV_Hsearch.Rows(2).Cells(3).Value = iDataZ
                 DGV_Hsearch.Rows(2).Cells(4).Value = iDataU
 
-            Case ParameteMode_KIND_HomeSearchModel.MR_Single
+            Case ParameterMode_Kind.Z_Signal_Level
                 DGV_Hsearch.Rows(3).Cells(1).Value = iDataX
                 DGV_Hsearch.Rows(3).Cells(2).Value = iDataY
                 DGV_Hsearch.Rows(3).Cells(3).Value = iDataZ
                 DGV_Hsearch.Rows(3).Cells(4).Value = iDataU
 
-            Case ParameteMode_KIND_HomeSearchModel.Home_Model
+            Case ParameterMode_Kind.HomeSearch_Mode
                 DGV_Hsearch.Rows(0).Cells(1).Value = iDataX
                 DGV_Hsearch.Rows(0).Cells(2).Value = iDataY
                 DGV_Hsearch.Rows(0).Cells(3).Value = iDataZ
                 DGV_Hsearch.Rows(0).Cells(4).Value = iDataU
 
-            Case ParameteMode_KIND_HomeSearchModel.HomeMR_Double
+            Case ParameterMode_Kind.Step1_Enable
                 DGV_Hsearch.Rows(4).Cells(1).Value = iDataX
                 DGV_Hsearch.Rows(4).Cells(2).Value = iDataY
                 DGV_Hsearch.Rows(4).Cells(3).Value = iDataZ
                 DGV_Hsearch.Rows(4).Cells(4).Value = iDataU
 
-            Case ParameteMode_KIND_HomeSearchModel.NHomeMR_Double
+            Case ParameterMode_Kind.Step1_Speed
                 DGV_Hsearch.Rows(5).Cells(1).Value = iDataX
                 DGV_Hsearch.Rows(5).Cells(2).Value = iDataY
                 DGV_Hsearch.Rows(5).Cells(3).Value = iDataZ
                 DGV_Hsearch.Rows(5).Cells(4).Value = iDataU
 
-            Case ParameteMode_KIND_HomeSearchModel.NHomeNMR_Double
+            Case ParameterMode_Kind.Step2_Enable
                 DGV_Hsearch.Rows(6).Cells(1).Value = iDataX
                 DGV_Hsearch.Rows(6).Cells(2).Value = iDataY
                 DGV_Hsearch.Rows(6).Cells(3).Value = iDataZ
                 DGV_Hsearch.Rows(6).Cells(4).Value = iDataU
 
-            Case ParameteMode_KIND_HomeSearchModel.ELM_Double
+            Case ParameterMode_Kind.Step2_Speed
                 DGV_Hsearch.Rows(7).Cells(1).Value = iDataX
                 DGV_Hsearch.Rows(7).Cells(2).Value = iDataY
                 DGV_Hsearch.Rows(7).Cells(3).Value = iDataZ
                 DGV_Hsearch.Rows(7).Cells(4).Value = iDataU
 
-            Case ParameteMode_KIND_HomeSearchModel.EZ_Double
+            Case ParameterMode_Kind.Step3_Enable
                 DGV_Hsearch.Rows(8).Cells(1).Value = iDataX
                 DGV_Hsearch.Rows(8).Cells(2).Value = iDataY
                 DGV_Hsearch.Rows(8).Cells(3).Value = iDataZ
                 DGV_Hsearch.Rows(8).Cells(4).Value = iDataU
 
-            Case ParameteMode_KIND_HomeSearchModel.ELMR_Double
+            Case ParameterMode_Kind.Step3_Speed
                 DGV_Hsearch.Rows(9).Cells(1).Value = iDataX
                 DGV_Hsearch.Rows(9).Cells(2).Value = iDataY
                 DGV_Hsearch.Rows(9).Cells(3).Value = iDataZ
                 DGV_Hsearch.Rows(9).Cells(4).Value = iDataU
-            Case ParameteMode_KIND_HomeSearchModel.EZZ_Double
+            Case ParameterMode_Kind.Offset_Speed
                 DGV_Hsearch.Rows(10).Cells(1).Value = iDataX
                 DGV_Hsearch.Rows(10).Cells(2).Value = iDataY
                 DGV_Hsearch.Rows(10).Cells(3).Value = iDataZ
@@ -95,73 +95,73 @@ Partial Public Class MR440AU_ParameterMode
     ''' </summary>
     Private Sub SetDgv_ParameterData(iKind As Integer, iDataX As Integer, iDataY As Integer, iDataZ As Integer, iDataU As Integer)
         Select Case iKind
-            Case ParameteMode_KIND_Param.Speed_Multiplier
+            Case ParameterMode_Kind.Speed_Multiplier
                 DGV_Parameter.Rows(0).Cells(1).Value = iDataX
                 DGV_Parameter.Rows(0).Cells(2).Value = iDataY
                 DGV_Parameter.Rows(0).Cells(3).Value = iDataZ
                 DGV_Parameter.Rows(0).Cells(4).Value = iDataU
 
-            Case ParameteMode_KIND_Param.Acceleration_Rate
+            Case ParameterMode_Kind.Acceleration_Rate
                 DGV_Parameter.Rows(1).Cells(1).Value = iDataX
                 DGV_Parameter.Rows(1).Cells(2).Value = iDataY
                 DGV_Parameter.Rows(1).Cells(3).Value = iDataZ
                 DGV_Parameter.Rows(1).Cells(4).Value = iDataU
 
-            Case ParameteMode_KIND_Param.Start_Speed
+            Case ParameterMode_Kind.Start_Speed
                 DGV_Parameter.Rows(2).Cells(1).Value = iDataX
                 DGV_Parameter.Rows(2).Cells(2).Value = iDataY
                 DGV_Parameter.Rows(2).Cells(3).Value = iDataZ
                 DGV_Parameter.Rows(2).Cells(4).Value = iDataU
 
-            Case ParameteMode_KIND_Param.Drive_Speed1
+            Case ParameterMode_Kind.Drive_Speed1
                 DGV_Parameter.Rows(3).Cells(1).Value = iDataX
                 DGV_Parameter.Rows(3).Cells(2).Value = iDataY
                 DGV_Parameter.Rows(3).Cells(3).Value = iDataZ
                 DGV_Parameter.Rows(3).Cells(4).Value = iDataU
 
-            Case ParameteMode_KIND_Param.Drive_Speed2
+            Case ParameterMode_Kind.Drive_Speed2
                 DGV_Parameter.Rows(4).Cells(1).Value = iDataX
                 DGV_Parameter.Rows(4).Cells(2).Value = iDataY
                 DGV_Parameter.Rows(4).Cells(3).Value = iDataZ
                 DGV_Parameter.Rows(4).Cells(4).Value = iDataU
 
-            Case ParameteMode_KIND_Param.Drive_Speed3
+            Case ParameterMode_Kind.Drive_Speed3
                 DGV_Parameter.Rows(5).Cells(1).Value = iDataX
                 DGV_Parameter.Rows(5).Cells(2).Value = iDataY
                 DGV_Parameter.Rows(5).Cells(3).Value = iDataZ
                 DGV_Parameter.Rows(5).Cells(4).Value = iDataU
 
-            Case ParameteMode_KIND_Param.Drive_Speed4
+            Case ParameterMode_Kind.Drive_Speed4
                 DGV_Parameter.Rows(6).Cells(1).Value = iDataX
                 DGV_Parameter.Rows(6).Cells(2).Value = iDataY
                 DGV_Parameter.Rows(6).Cells(3).Value = iDataZ
                 DGV_Parameter.Rows(6).Cells(4).Value = iDataU
 
-            Case ParameteMode_KIND_Param.Post_Timer1
+            Case ParameterMode_Kind.Post_Timer1
                 DGV_Parameter.Rows(7).Cells(1).Value = iDataX
                 DGV_Parameter.Rows(7).Cells(2).Value = iDataY
                 DGV_Parameter.Rows(7).Cells(3).Value = iDataZ
                 DGV_Parameter.Rows(7).Cells(4).Value = iDataU
 
-            Case ParameteMode_KIND_Param.Post_Timer2
+            Case ParameterMode_Kind.Post_Timer2
                 DGV_Parameter.Rows(8).Cells(1).Value = iDataX
                 DGV_Parameter.Rows(8).Cells(2).Value = iDataY
                 DGV_Parameter.Rows(8).Cells(3).Value = iDataZ
                 DGV_Parameter.Rows(8).Cells(4).Value = iDataU
 
-            Case ParameteMode_KIND_Param.Post_Timer3
+            Case ParameterMode_Kind.Post_Timer3
                 DGV_Parameter.Rows(9).Cells(1).Value = iDataX
                 DGV_Parameter.Rows(9).Cells(2).Value = iDataY
                 DGV_Parameter.Rows(9).Cells(3).Value = iDataZ
                 DGV_Parameter.Rows(9).Cells(4).Value = iDataU
 
-            Case ParameteMode_KIND_Param.HomeSearch_LowSpeed
+            Case ParameterMode_Kind.HomeSearch_LowSpeed
                 DGV_Parameter.Rows(10).Cells(1).Value = iDataX
                 DGV_Parameter.Rows(10).Cells(2).Value = iDataY
                 DGV_Parameter.Rows(10).Cells(3).Value = iDataZ
                 DGV_Parameter.Rows(10).Cells(4).Value = iDataU
 
-            Case ParameteMode_KIND_Param.HomeSearch_HighSpeed
+            Case ParameterMode_Kind.HomeSearch_HighSpeed
                 DGV_Parameter.Rows(11).Cells(1).Value = iDataX
                 DGV_Parameter.Rows(11).Cells(2).Value = iDataY
                 DGV_Parameter.Rows(11).Cells(3).Value = iDataZ
@@ -175,7 +175,7 @@ Partial Public Class MR440AU_ParameterMode
     ''' </summary>
     Private Sub SetDgv_ParameterData_Double(iKind As Integer, iDataX As Double, iDataY As Double, iDataZ As Double, iDataU As Double)
         Select Case iKind
-            Case ParameteMode_KIND_Param.HomeSearch_Offset
+            Case ParameterMode_Kind.HomeSearch_Offset
                 DGV_Parameter.Rows(12).Cells(1).Value = iDataX
                 DGV_Parameter.Rows(12).Cells(2).Value = iDataY
                 DGV_Parameter.Rows(12).Cells(3).Value = iDataZ
@@ -508,7 +508,7 @@ Partial Public Class MR440AU_ParameterMode
 
         ' Only Limit_Stop_Mode (row 0) is written. Any other kind leaves the grid unchanged.
         Select Case iKind
-            Case ParameteMode_KIND_Mode.Limit_Stop_Mode
+            Case ParameterMode_Kind.Limit_Stop_Mode
                 DGV_Mode.Rows(0).Cells(ipos).Value = iData
         End Select
     End Sub
@@ -519,14 +519,14 @@ Partial Public Class MR440AU_ParameterMode
     Private Sub GetDgv_ModeData(iKind As Integer, ByRef oDataX As Integer, ByRef oDataY As Integer, ByRef oDataZ As Integer, ByRef oDataU As Integer)
 
         Select Case iKind
-            Case ParameteMode_KIND_Mode.Limit_Stop_Mode
+            Case ParameterMode_Kind.Limit_Stop_Mode
                 ' Implicit conversion from the cell Value: an empty cell gives 0, and non-numeric
                 ' content throws.
                 oDataX = DGV_Mode.Rows(0).Cells(1).Value
                 oDataY = DGV_Mode.Rows(0).Cells(2).Value
                 oDataZ = DGV_Mode.Rows(0).Cells(3).Value
                 oDataU = DGV_Mode.Rows(0).Cells(4).Value
-            Case ParameteMode_KIND_Mode.Limit_Active_Level
+            Case ParameterMode_Kind.Limit_Active_Level
                 oDataX = DGV_Mode.Rows(1).Cells(1).Value
                 oDataY = DGV_Mode.Rows(1).Cells(2).Value
                 oDataZ = DGV_Mode.Rows(1).Cells(3).Value
@@ -562,19 +562,19 @@ Partial Public Class MR440AU_ParameterMode
         ' With Option Strict Off the cell Value is converted to Integer implicitly. An empty cell
         ' (Nothing) gives 0, and non-numeric content throws InvalidCastException.
         Select Case iKind
-            Case ParameteMode_KIND_Mode.Limit_Stop_Mode
+            Case ParameterMode_Kind.Limit_Stop_Mode
                 oDataSetPos = DGV_Mode.Rows(0).Cells(ipos).Value
-            Case ParameteMode_KIND_Mode.Limit_Active_Level
+            Case ParameterMode_Kind.Limit_Active_Level
                 oDataSetPos = DGV_Mode.Rows(1).Cells(ipos).Value
-            Case ParameteMode_KIND_Mode.Servo_Inposition_Enable
+            Case ParameterMode_Kind.Servo_Inposition_Enable
                 oDataSetPos = DGV_Mode.Rows(2).Cells(ipos).Value
-            Case ParameteMode_KIND_Mode.Servo_Inposition_Level
+            Case ParameterMode_Kind.Servo_Inposition_Level
                 oDataSetPos = DGV_Mode.Rows(3).Cells(ipos).Value
-            Case ParameteMode_KIND_Mode.Servo_Alarm_Enable
+            Case ParameterMode_Kind.Servo_Alarm_Enable
                 oDataSetPos = DGV_Mode.Rows(4).Cells(ipos).Value
-            Case ParameteMode_KIND_Mode.Servo_Alarm_Level
+            Case ParameterMode_Kind.Servo_Alarm_Level
                 oDataSetPos = DGV_Mode.Rows(5).Cells(ipos).Value
-            Case ParameteMode_KIND_Mode.End_Pulse
+            Case ParameterMode_Kind.End_Pulse
                 oDataSetPos = DGV_Mode.Rows(6).Cells(ipos).Value
         End Select
         ' -1 is returned when iKind is not one of the seven mode kinds.
@@ -606,29 +606,29 @@ Partial Public Class MR440AU_ParameterMode
         End Select
 
         Select Case iKind
-            Case ParameteMode_KIND_HomeSearchModel.Home_Model
+            Case ParameterMode_Kind.HomeSearch_Mode
                 oDataSetPos = DGV_Hsearch.Rows(0).Cells(ipos).Value
-            Case ParameteMode_KIND_HomeSearchModel.NHome_Single
+            Case ParameterMode_Kind.Near_Home_Signal_Level
                 oDataSetPos = DGV_Hsearch.Rows(1).Cells(ipos).Value
-            Case ParameteMode_KIND_HomeSearchModel.ML_Single
+            Case ParameterMode_Kind.Home_Signal_Level
                 oDataSetPos = DGV_Hsearch.Rows(2).Cells(ipos).Value
-            Case ParameteMode_KIND_HomeSearchModel.MR_Single
+            Case ParameterMode_Kind.Z_Signal_Level
                 oDataSetPos = DGV_Hsearch.Rows(3).Cells(ipos).Value
-            Case ParameteMode_KIND_HomeSearchModel.HomeMR_Double
+            Case ParameterMode_Kind.Step1_Enable
                 oDataSetPos = DGV_Hsearch.Rows(4).Cells(ipos).Value
-            Case ParameteMode_KIND_HomeSearchModel.NHomeMR_Double
+            Case ParameterMode_Kind.Step1_Speed
                 oDataSetPos = DGV_Hsearch.Rows(5).Cells(ipos).Value
-            Case ParameteMode_KIND_HomeSearchModel.NHomeNMR_Double
+            Case ParameterMode_Kind.Step2_Enable
                 oDataSetPos = DGV_Hsearch.Rows(6).Cells(ipos).Value
-            Case ParameteMode_KIND_HomeSearchModel.ELM_Double
+            Case ParameterMode_Kind.Step2_Speed
                 oDataSetPos = DGV_Hsearch.Rows(7).Cells(ipos).Value
-            Case ParameteMode_KIND_HomeSearchModel.EZ_Double
+            Case ParameterMode_Kind.Step3_Enable
                 oDataSetPos = DGV_Hsearch.Rows(8).Cells(ipos).Value
-            Case ParameteMode_KIND_HomeSearchModel.ELMR_Double
+            Case ParameterMode_Kind.Step3_Speed
                 oDataSetPos = DGV_Hsearch.Rows(9).Cells(ipos).Value
-            Case ParameteMode_KIND_HomeSearchModel.EZZ_Double
+            Case ParameterMode_Kind.Offset_Speed
                 oDataSetPos = DGV_Hsearch.Rows(10).Cells(ipos).Value
-            Case ParameteMode_KIND_HomeSearchModel.HomeNMREz_Double
+            Case ParameterMode_Kind.DevCounter_Clear
                 oDataSetPos = DGV_Hsearch.Rows(11).Cells(ipos).Value
 
         End Select

@@ -58,6 +58,13 @@ Partial Public Class MR440AU_ParameterMode
 
         Unknown = &HE0
     End Enum
+    ''' <summary>
+    ''' The mode argument of MR440AU_UpLoadDownLoad: 1 is UpLoad, 2 is DownLoad.
+    ''' </summary>
+    Enum eMR440AU_DownLoadUpLoad
+        UpLoad = 1
+        DownLoad
+    End Enum
     Enum Signal_Level
         Low = &H0
         High = &H1

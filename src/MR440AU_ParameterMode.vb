@@ -7,6 +7,7 @@ Partial Public Class MR440AU_ParameterMode
     Dim mCmdRcvErrRepNum As Integer
     Dim mSendMSg_Time As Integer
     Dim mDbg_MSg As Integer
+    Const mCmdRcvWaitCnt As Integer = 10
     '-------------------------------------------------------------------------------------------------------------------------------
     ' Axis_X_Column  Number Define
     '-------------------------------------------------------------------------------------------------------------------------------
@@ -126,6 +127,27 @@ Partial Public Class MR440AU_ParameterMode
     ''' Being Shared, the same object is seen by every instance of the form.
     ''' </summary>
     Public Shared lockParamFlag As New Object
+
+    Public Shared Sub Set_ParamFlag(ByVal iset_state As Boolean, ByVal iRcvStr As String)
+        SyncLock lockParamFlag
+            ParamSendMng_Flag = iset_state
+            ParamSendMng_Str = iRcvStr
+        End SyncLock
+    End Sub
+    ''' <summary>
+    ''' Flag and reply string are read under one lock so they always belong to the same reply.
+    ''' </summary>
+    Public Shared Function Get_ParamFlag(ByRef oRcvStr As String) As Boolean
+        Dim ret_flag As Boolean
+
+        SyncLock lockParamFlag
+            oRcvStr = ParamSendMng_Str
+            ret_flag = ParamSendMng_Flag
+        End SyncLock
+
+        Return ret_flag
+
+    End Function
 
     'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
     <System.Diagnostics.DebuggerNonUserCode()> _

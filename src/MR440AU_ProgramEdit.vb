@@ -104,6 +104,15 @@ Partial Public Class MR440AU_ProgramEdit
 
     Public Const PROGRAMMAX_MODE1 As Integer = 2000
     Public Const PROGRAMMAX_MODE2 As Integer = 4000
+    ''' <summary>
+    ''' Return values of Check_SelectCells.
+    ''' </summary>
+    Public Enum Enm_Select_Chk
+        SelChk_OK = 1
+        SelChk_ErrorNoSelect
+        SelChk_ErrorREGOnly
+        SelChk_ErrorNonRectangle
+    End Enum
     Public CommentFlag As Integer
 
     ''' <summary>

@@ -434,8 +434,8 @@ Public Class MR440AU_Select
         Set_Flag(True)
 
         SndCmd = "VER" + ControlChars.Cr 'VERコマンド
-        producer.Produce(SndCmd, gMR440AU_SlctList(iSlctIndex).gSerialPort)
-        Dim getstr As String = MR_VbStrings.Mid(producer.RcvWait(), 1, 3)
+        MR440AU_CommDef.producer.Produce(SndCmd, gMR440AU_SlctList(iSlctIndex).gSerialPort)
+        Dim getstr As String = MR_VbStrings.Mid(MR440AU_CommDef.producer.RcvWait(), 1, 3)
         If getstr = "VER" Then
         ElseIf getstr = "TOE" Then
             Console.WriteLine("VER NG")
@@ -522,7 +522,7 @@ Public Class MR440AU_Select
                         Dev1_AnalyzeReceivedCommand_SC0VER(str1)
 
                         If Get_Flag() = True Then
-                            consumer.Consume(str1)
+                            MR440AU_CommDef.consumer.Consume(str1)
                             Set_Flag(False)
                         End If
 
@@ -1079,8 +1079,8 @@ CHECK_END:
                                 Set_Flag(True)
 
                                 sndCmd = "VER" + ControlChars.Cr 'VERコマンド
-                                producer.Produce(sndCmd, ProvUnit(i).gSerialPort)
-                                RcvDat = producer.RcvWait()
+                                MR440AU_CommDef.producer.Produce(sndCmd, ProvUnit(i).gSerialPort)
+                                RcvDat = MR440AU_CommDef.producer.RcvWait()
 
                                 RetParam = AnalyzeVERCommand(RcvDat)
 
@@ -1114,8 +1114,8 @@ CHECK_END:
                                     Set_Flag(True)
 
                                     sndCmd = "SCI" + ControlChars.Cr 'SCI読み込みコマンド
-                                    producer.Produce(sndCmd, ProvUnit(i).gSerialPort)
-                                    RcvDat = producer.RcvWait()
+                                    MR440AU_CommDef.producer.Produce(sndCmd, ProvUnit(i).gSerialPort)
+                                    RcvDat = MR440AU_CommDef.producer.RcvWait()
 
                                     Dim rcvcmd As String
 
@@ -1309,8 +1309,8 @@ COM_CHECK_END:
                                 Set_Flag(True)
 
                                 sndCmd = "VER" + ControlChars.Cr 'VERコマンド
-                                producer.Produce(sndCmd, ProvUnit(i).gSerialPort)
-                                RcvDat = producer.RcvWait()
+                                MR440AU_CommDef.producer.Produce(sndCmd, ProvUnit(i).gSerialPort)
+                                RcvDat = MR440AU_CommDef.producer.RcvWait()
                                 Console.WriteLine("VER getstr = " + RcvDat)
 
                                 RetParam = AnalyzeVERCommand(RcvDat)
@@ -1343,8 +1343,8 @@ COM_CHECK_END:
                                     Set_Flag(True)
 
                                     sndCmd = "SCI" + ControlChars.Cr 'SCI読み込みコマンド
-                                    producer.Produce(sndCmd, ProvUnit(i).gSerialPort)
-                                    RcvDat = producer.RcvWait()
+                                    MR440AU_CommDef.producer.Produce(sndCmd, ProvUnit(i).gSerialPort)
+                                    RcvDat = MR440AU_CommDef.producer.RcvWait()
                                     Console.WriteLine("SCI getstr = " + RcvDat)
 
                                     Dim rcvcmd As String
@@ -1506,8 +1506,8 @@ COM_CHECK_END:
                                 Set_Flag(True)
 
                                 sndCmd = "VER" + ControlChars.Cr 'VERコマンド
-                                producer.Produce(sndCmd, ProvUnit(i).gSerialPort)
-                                RcvDat = producer.RcvWait()
+                                MR440AU_CommDef.producer.Produce(sndCmd, ProvUnit(i).gSerialPort)
+                                RcvDat = MR440AU_CommDef.producer.RcvWait()
 
                                 RetParam = AnalyzeVERCommand(RcvDat)
 
@@ -1541,8 +1541,8 @@ COM_CHECK_END:
                                     Set_Flag(True)
 
                                     sndCmd = "SC0" + ControlChars.Cr 'SC0読み込みコマンド
-                                    producer.Produce(sndCmd, ProvUnit(i).gSerialPort)
-                                    RcvDat = producer.RcvWait()
+                                    MR440AU_CommDef.producer.Produce(sndCmd, ProvUnit(i).gSerialPort)
+                                    RcvDat = MR440AU_CommDef.producer.RcvWait()
 
                                     Dim rcvcmd As String
 
@@ -1881,8 +1881,8 @@ COM_CHECK_END:
                                 Set_Flag(True)
 
                                 sndCmd = "VER" + ControlChars.Cr 'VERコマンド
-                                producer.Produce(sndCmd, ProvUnit(i).gSerialPort)
-                                RcvDat = producer.RcvWait_Slct()
+                                MR440AU_CommDef.producer.Produce(sndCmd, ProvUnit(i).gSerialPort)
+                                RcvDat = MR440AU_CommDef.producer.RcvWait_Slct()
 
                                 RetParam = AnalyzeVERCommand(RcvDat)
 
@@ -1947,8 +1947,8 @@ COM_CHECK_END:
                                     Set_Flag(True)
 
                                     sndCmd = "SC0" + ControlChars.Cr 'SC0読み込みコマンド
-                                    producer.Produce(sndCmd, ProvUnit(i).gSerialPort)
-                                    RcvDat = producer.RcvWait_Slct()
+                                    MR440AU_CommDef.producer.Produce(sndCmd, ProvUnit(i).gSerialPort)
+                                    RcvDat = MR440AU_CommDef.producer.RcvWait_Slct()
                                     ' Guards the three-character reply-code check below against
                                     ' short or empty replies.
                                     If RcvDat.Length < 3 Then
@@ -2308,7 +2308,7 @@ COM_CONTINUE:
                         Dev1_AnalyzeReceivedCommand(str1)
 
                         If Get_Flag() = True Then
-                            consumer.Consume(str1)
+                            MR440AU_CommDef.consumer.Consume(str1)
                             Set_Flag(False)
                         End If
 
@@ -2403,7 +2403,7 @@ COM_CONTINUE:
                             ' A line is passed to consumer only while a reply is awaited. Clearing
                             ' the flag keeps one reply per request and drops unsolicited lines.
                             If Get_Flag() = True Then
-                                consumer.Consume(str1)
+                                MR440AU_CommDef.consumer.Consume(str1)
                                 Set_Flag(False)
                             End If
 
@@ -2496,7 +2496,7 @@ COM_CONTINUE:
                         Dev1_AnalyzeReceivedCommand_SCIVER(str1)
 
                         If Get_Flag() = True Then
-                            consumer.Consume(str1)
+                            MR440AU_CommDef.consumer.Consume(str1)
                             Set_Flag(False)
                         End If
 

@@ -81,28 +81,28 @@ Public Class MR440AU_Splash
         Next i
 
         'スルーアップカウンタ非常停止中復帰後使用
-        Set_ParallelData("")
-        Set_ParallelFlag(0)
+        MR440AU_IO.Set_ParallelData("")
+        MR440AU_IO.Set_ParallelFlag(0)
 
         '軸入出力イメージ
         For i = 0 To 7 Step 1
 
             ' The axis is passed as the single-bit values 1, 2, 4 and 8, not 1 to 4; input signals
             ' 0 to 7 are cleared for each.
-            Set_AxisInSignal(1, i, 0)
-            Set_AxisInSignal(2, i, 0)
-            Set_AxisInSignal(4, i, 0)
-            Set_AxisInSignal(8, i, 0)
+            MR440AU_IO.Set_AxisInSignal(1, i, 0)
+            MR440AU_IO.Set_AxisInSignal(2, i, 0)
+            MR440AU_IO.Set_AxisInSignal(4, i, 0)
+            MR440AU_IO.Set_AxisInSignal(8, i, 0)
 
         Next i
 
         For i = 0 To 2 Step 1
 
             ' Only output signals 0 to 2 are cleared per axis.
-            Set_AxisOutSignal(1, i, 0)
-            Set_AxisOutSignal(2, i, 0)
-            Set_AxisOutSignal(4, i, 0)
-            Set_AxisOutSignal(8, i, 0)
+            MR440AU_IO.Set_AxisOutSignal(1, i, 0)
+            MR440AU_IO.Set_AxisOutSignal(2, i, 0)
+            MR440AU_IO.Set_AxisOutSignal(4, i, 0)
+            MR440AU_IO.Set_AxisOutSignal(8, i, 0)
 
         Next i
 
@@ -137,7 +137,7 @@ Public Class MR440AU_Splash
         'プログラムデータ編集画面呼出履歴情報
         For i = 1 To 4 Step 1
 
-            gPrgEditDULoadOpeHisInfo(i).Mode = PrgEditDULoadHisMode.Idle
+            gPrgEditDULoadOpeHisInfo(i).Mode = UpLoadDownLoad_Mode.None
             gPrgEditDULoadOpeHisInfo(i).StartREG = 0
             gPrgEditDULoadOpeHisInfo(i).EndREG = 0
             gPrgEditDULoadOpeHisInfo(i).CmmntMng = False
@@ -250,8 +250,8 @@ Public Class MR440AU_Splash
 
         'ミューテックス開放
         Call Set_Flag(False)
-        consumer = New Consumer(table)
-        producer = New Producer(table)
+        MR440AU_CommDef.consumer = New Consumer(MR440AU_CommDef.table)
+        MR440AU_CommDef.producer = New Producer(MR440AU_CommDef.table)
 
         Dim asm As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly()
         Dim ver As Version = asm.GetName().Version
