@@ -522,10 +522,13 @@ Partial Public Class MR440AU_Main
             Case 5
                 MessageBox.Show(mMain_UpLoadTimer_Error_Parameter_Message, mComm_Info_Error, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
-            ' Only result 6 leaves early and restarts the cycle timer. After the messages for
-            ' results 2 to 5, and for results 0 and 1, the steps below still run.
+            ' Only result 6 leaves early and restarts the cycle and display timers, whose first
+            ' tick reports the lost port. After the messages for results 2 to 5, and for results
+            ' 0 and 1, the steps below still run.
             Case 6
                 ' Main部定周期Timerを再起動
+                Set_UpLoadFlag(False)
+                RcvMng_Timer.Enabled = True
                 MainTimerMng_StartReq()
                 Exit Sub
         End Select

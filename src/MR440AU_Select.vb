@@ -601,7 +601,7 @@ Public Class MR440AU_Select
     End Sub
 
     'スピードリストの選択
-    Private Sub Slct_MR440AU_List_TextChanged(sender As Object, e As EventArgs) Handles Slct_MR440AU_List.TextChanged
+    Private Sub Slct_MR440AU_List_TextChanged(sender As Object, e As EventArgs) Handles Slct_MR440AU_List.TextChanged, Slct_MR440AU_List.SelectedIndexChanged
         Dim IntRetParam As Integer
 
         IntRetParam = Set_SpeedList(Slct_MR440AU_List.SelectedIndex)
@@ -677,8 +677,8 @@ Public Class MR440AU_Select
         Return (RetParam)
     End Function
     ''' <summary>
-    ''' Fills ProvUnit with one SerialPort per matching port and attaches StartOnDataReceivedDev_2
-    ''' to each. Returns 1 on success and -1 on an exception.
+    ''' Fills ProvUnit with one SerialPort per matching port; the scan attaches the reader to each.
+    ''' Returns 1 on success and -1 on an exception.
     ''' </summary>
     Private Function Make_ProvList() As Integer
         Dim Com_List() As String
@@ -724,7 +724,6 @@ Public Class MR440AU_Select
                         ProvUnit(i).ComNo = str1
 
                         ProvUnit(i).gSerialPort = New SerialPort(str1)
-                        AddHandler ProvUnit(i).gSerialPort.DataReceived, AddressOf Me.StartOnDataReceivedDev_2
 
                         i = i + 1
                     End If
@@ -1760,6 +1759,9 @@ COM_CHECK_END:
                         End If
                         '##########################################################################
 
+                        ' A reader detaches itself when it starts, so each open at a further rate needs it again.
+                        RemoveHandler ProvUnit(i).gSerialPort.DataReceived, AddressOf Me.StartOnDataReceivedDev_2
+                        AddHandler ProvUnit(i).gSerialPort.DataReceived, AddressOf Me.StartOnDataReceivedDev_2
                         If mCom.ConnectOpen_Slct(ProvUnit(i).gSerialPort, ProvUnit(i).ComNo, BRate_List(j)) Then
 
                             Console.WriteLine("ConnectOpen OK")
