@@ -98,11 +98,11 @@ Partial Public Class MR440AU_ParameterMode
             End If
         Next
         ' Runs after the loop so that the rounded offsets are part of what is handed on. The order
-        ' upload, then SetVariable_FwToAp, then Update_HomeSearch_Offset must be kept, because
+        ' upload, then SetVariable_FwToAp, then Update_Disp must be kept, because
         ' each call follows the one before it.
         SetVariable_UpLoadToFw(mPM_Mode, mPM_HomeSearch, mPM_Parameter, 15)
         SetVariable_FwToAp(15)
-        Update_HomeSearch_Offset()
+        Update_Disp()
     End Sub
 #End Region
 

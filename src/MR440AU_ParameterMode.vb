@@ -4,8 +4,8 @@ Option Explicit On
 Partial Public Class MR440AU_ParameterMode
     Inherits System.Windows.Forms.Form
 
-    Dim mCmdRcvErrRepNum As Integer
-    Dim mSendMSg_Time As Integer
+    Dim mCmdRcvErrRepNum As Integer = MR440AU_CommDef.gCmdRcvErrRepNum + 1
+    Dim mSendMSg_Time As Integer = 1
     Dim mDbg_MSg As Integer
     Const mCmdRcvWaitCnt As Integer = 10
     '-------------------------------------------------------------------------------------------------------------------------------
@@ -25,14 +25,55 @@ Partial Public Class MR440AU_ParameterMode
     Public gFw_ParameterMode As Parameter_Mode
     Public gAp_ParameterMode As Parameter_Mode
 
-    Private gMR440AU_Mode_RowsPosInfo() As ParameteMode_RoswInfoTBL '20200315
-    Private gMR440AU_HomeSearch_RowsPosInfo() As ParameteMode_RoswInfoTBL '20200315
-    Private gMR440AU_Parameter_RowsPosInfo() As ParameteMode_RoswInfoTBL '20200315
+    Private gMR440AU_Mode_RowsPosInfo() As ParameteMode_RoswInfoTBL = { '20200315
+        New ParameteMode_RoswInfoTBL(ParameterMode_Kind.Limit_Stop_Mode, 0), New ParameteMode_RoswInfoTBL(ParameterMode_Kind.Limit_Active_Level, 1),
+        New ParameteMode_RoswInfoTBL(ParameterMode_Kind.Servo_Inposition_Enable, 2), New ParameteMode_RoswInfoTBL(ParameterMode_Kind.Servo_Inposition_Level, 3),
+        New ParameteMode_RoswInfoTBL(ParameterMode_Kind.Servo_Alarm_Enable, 4), New ParameteMode_RoswInfoTBL(ParameterMode_Kind.Servo_Alarm_Level, 5),
+        New ParameteMode_RoswInfoTBL(ParameterMode_Kind.End_Pulse, 6), New ParameteMode_RoswInfoTBL(ParameterMode_Kind.None, -1)}
+    Private gMR440AU_HomeSearch_RowsPosInfo() As ParameteMode_RoswInfoTBL = { '20200315
+        New ParameteMode_RoswInfoTBL(ParameterMode_Kind.HomeSearch_Mode, 0), New ParameteMode_RoswInfoTBL(ParameterMode_Kind.Near_Home_Signal_Level, 1),
+        New ParameteMode_RoswInfoTBL(ParameterMode_Kind.Home_Signal_Level, 2), New ParameteMode_RoswInfoTBL(ParameterMode_Kind.Z_Signal_Level, 3),
+        New ParameteMode_RoswInfoTBL(ParameterMode_Kind.Step1_Enable, 4), New ParameteMode_RoswInfoTBL(ParameterMode_Kind.Step1_Speed, 5),
+        New ParameteMode_RoswInfoTBL(ParameterMode_Kind.Step2_Enable, 6), New ParameteMode_RoswInfoTBL(ParameterMode_Kind.Step2_Speed, 7),
+        New ParameteMode_RoswInfoTBL(ParameterMode_Kind.Step3_Enable, 8), New ParameteMode_RoswInfoTBL(ParameterMode_Kind.Step3_Speed, 9),
+        New ParameteMode_RoswInfoTBL(ParameterMode_Kind.Offset_Speed, 10), New ParameteMode_RoswInfoTBL(ParameterMode_Kind.DevCounter_Clear, 11),
+        New ParameteMode_RoswInfoTBL(ParameterMode_Kind.None, -1)}
+    Private gMR440AU_Parameter_RowsPosInfo() As ParameteMode_RoswInfoTBL = { '20200315
+        New ParameteMode_RoswInfoTBL(ParameterMode_Kind.Speed_Multiplier, 0), New ParameteMode_RoswInfoTBL(ParameterMode_Kind.Acceleration_Rate, 1),
+        New ParameteMode_RoswInfoTBL(ParameterMode_Kind.Start_Speed, 2), New ParameteMode_RoswInfoTBL(ParameterMode_Kind.Drive_Speed1, 3),
+        New ParameteMode_RoswInfoTBL(ParameterMode_Kind.Drive_Speed2, 4), New ParameteMode_RoswInfoTBL(ParameterMode_Kind.Drive_Speed3, 5),
+        New ParameteMode_RoswInfoTBL(ParameterMode_Kind.Drive_Speed4, 6), New ParameteMode_RoswInfoTBL(ParameterMode_Kind.Post_Timer1, 7),
+        New ParameteMode_RoswInfoTBL(ParameterMode_Kind.Post_Timer2, 8), New ParameteMode_RoswInfoTBL(ParameterMode_Kind.Post_Timer3, 9),
+        New ParameteMode_RoswInfoTBL(ParameterMode_Kind.HomeSearch_LowSpeed, 10), New ParameteMode_RoswInfoTBL(ParameterMode_Kind.HomeSearch_HighSpeed, 11),
+        New ParameteMode_RoswInfoTBL(ParameterMode_Kind.HomeSearch_Offset, 12), New ParameteMode_RoswInfoTBL(ParameterMode_Kind.None, -1)}
 
-    Private gMR440AU_MO1_DUInfo() As ParameteMode_DUInfoTBL '20200315
-    Private gMR440AU_MO2_DUInfo() As ParameteMode_DUInfoTBL '20200315
+    ' D/U bit layout of MO1, MO2 and HOS: (Kind, grid value/bits pairs (-1 unused), mask of the field)
+    Private gMR440AU_MO1_DUInfo() As ParameteMode_DUInfoTBL = { '20200315
+        New ParameteMode_DUInfoTBL(ParameterMode_Kind.Limit_Stop_Mode, 0, &H0, 1, &H1, -1, -1, -1, -1, -1, -1, &H1),
+        New ParameteMode_DUInfoTBL(ParameterMode_Kind.Limit_Active_Level, 0, &H0, 1, &H2, -1, -1, -1, -1, -1, -1, &H2),
+        New ParameteMode_DUInfoTBL(ParameterMode_Kind.Servo_Inposition_Enable, 0, &H0, 1, &H4, -1, -1, -1, -1, -1, -1, &H4),
+        New ParameteMode_DUInfoTBL(ParameterMode_Kind.Servo_Inposition_Level, 0, &H0, 1, &H8, -1, -1, -1, -1, -1, -1, &H8),
+        New ParameteMode_DUInfoTBL(ParameterMode_Kind.Servo_Alarm_Enable, 0, &H0, 1, &H10, -1, -1, -1, -1, -1, -1, &H10),
+        New ParameteMode_DUInfoTBL(ParameterMode_Kind.Servo_Alarm_Level, 0, &H0, 1, &H20, -1, -1, -1, -1, -1, -1, &H20),
+        New ParameteMode_DUInfoTBL(ParameterMode_Kind.DevCounter_Clear, 0, &H0, 1, &H40, -1, -1, -1, -1, -1, -1, &H40),
+        New ParameteMode_DUInfoTBL(ParameterMode_Kind.None, -1, -1, -1, -1, -1, -1, -1, -1, -1, -1, 0)}
+    Private gMR440AU_MO2_DUInfo() As ParameteMode_DUInfoTBL = { '20200315
+        New ParameteMode_DUInfoTBL(ParameterMode_Kind.Near_Home_Signal_Level, 0, &H0, 1, &H1, -1, -1, -1, -1, -1, -1, &H1),
+        New ParameteMode_DUInfoTBL(ParameterMode_Kind.Home_Signal_Level, 0, &H0, 1, &H2, -1, -1, -1, -1, -1, -1, &H2),
+        New ParameteMode_DUInfoTBL(ParameterMode_Kind.Z_Signal_Level, 0, &H0, 1, &H4, -1, -1, -1, -1, -1, -1, &H4),
+        New ParameteMode_DUInfoTBL(ParameterMode_Kind.End_Pulse, 0, &H0, 1, &H8, -1, -1, -1, -1, -1, -1, &H8),
+        New ParameteMode_DUInfoTBL(ParameterMode_Kind.None, -1, -1, -1, -1, -1, -1, -1, -1, -1, -1, 0)}
 
-    Private gMR440AU_HOS_DUInfo() As ParameteMode_DUInfoTBL '20200315
+    Private gMR440AU_HOS_DUInfo() As ParameteMode_DUInfoTBL = { '20200315
+        New ParameteMode_DUInfoTBL(ParameterMode_Kind.HomeSearch_Mode, 0, &H0, 1, &H1, 2, &H2, -1, -1, -1, -1, &H3),
+        New ParameteMode_DUInfoTBL(ParameterMode_Kind.Step1_Enable, 0, &H0, 1, &H4, 2, &H8, -1, -1, -1, -1, &HC),
+        New ParameteMode_DUInfoTBL(ParameterMode_Kind.Step1_Speed, 0, &H0, 1, &H10, -1, -1, -1, -1, -1, -1, &H10),
+        New ParameteMode_DUInfoTBL(ParameterMode_Kind.Step2_Enable, 0, &H0, 1, &H20, 2, &H40, -1, -1, -1, -1, &H60),
+        New ParameteMode_DUInfoTBL(ParameterMode_Kind.Step2_Speed, 0, &H0, 1, &H80, -1, -1, -1, -1, -1, -1, &H80),
+        New ParameteMode_DUInfoTBL(ParameterMode_Kind.Step3_Enable, 0, &H0, 1, &H100, 2, &H200, -1, -1, -1, -1, &H300),
+        New ParameteMode_DUInfoTBL(ParameterMode_Kind.Step3_Speed, 0, &H0, 1, &H400, -1, -1, -1, -1, -1, -1, &H400),
+        New ParameteMode_DUInfoTBL(ParameterMode_Kind.Offset_Speed, 0, &H0, 1, &H800, -1, -1, -1, -1, -1, -1, &H800),
+        New ParameteMode_DUInfoTBL(ParameterMode_Kind.None, -1, -1, -1, -1, -1, -1, -1, -1, -1, -1, 0)}
 
     ' Grid View  Control Define Value Set
     Public Const DGVModeItemWidth As Integer = 180
@@ -48,15 +89,25 @@ Partial Public Class MR440AU_ParameterMode
     Public Const DGVCMB_DDWidth As Integer = 33
     Public Const DGVCMB_DDItems As Integer = 2
     ' Grid View Combo Control Define Structure Instance Creation
-    Dim gMR440_DGVStopkind() As DGV_CMB_StructureTBL
-    Dim gMR440_DGVLevel() As DGV_CMB_StructureTBL
-    Dim gMR440_DGVEnable() As DGV_CMB_StructureTBL '20201002
-    Dim gMR440_DGVMode() As DGV_Label_StructureTBL
-    Dim gMR440_DGVHMode() As DGV_CMB_StructureTBL
-    Dim gMR440_DGVHEnable() As DGV_CMB_StructureTBL  '20201005
-    Dim gMR440_DGVHSpeedLevel() As DGV_CMB_StructureTBL  '20200327
-    Dim gMR440_DGVHSearch() As DGV_Label_StructureTBL
-    Dim gMR440_DGVParameter() As DGV_Label_StructureTBL
+    Dim gMR440_DGVStopkind() As DGV_CMB_StructureTBL = {New DGV_CMB_StructureTBL(Stop_Mode.Instant, "Instant"), New DGV_CMB_StructureTBL(Stop_Mode.Slow, "Slow"), New DGV_CMB_StructureTBL(0, "")}
+    Dim gMR440_DGVLevel() As DGV_CMB_StructureTBL = {New DGV_CMB_StructureTBL(Signal_Level.Low, "Low"), New DGV_CMB_StructureTBL(Signal_Level.High, "High"), New DGV_CMB_StructureTBL(0, "")}
+    Dim gMR440_DGVEnable() As DGV_CMB_StructureTBL = {New DGV_CMB_StructureTBL(Mng_Set.Disable, "Disable"), New DGV_CMB_StructureTBL(Mng_Set.Enable, "Enable"), New DGV_CMB_StructureTBL(0, "")} '20201002
+    Dim gMR440_DGVMode() As DGV_Label_StructureTBL = {New DGV_Label_StructureTBL("Limit Stop Mode"), New DGV_Label_StructureTBL("Limit Active Level"),
+        New DGV_Label_StructureTBL("Inposition Enable"), New DGV_Label_StructureTBL("Inposition Level"), New DGV_Label_StructureTBL("Servo Alarm Enable"),
+        New DGV_Label_StructureTBL("Servo Alarm Level"), New DGV_Label_StructureTBL("End Pulse"), New DGV_Label_StructureTBL("")}
+    Dim gMR440_DGVHMode() As DGV_CMB_StructureTBL = {New DGV_CMB_StructureTBL(HMode.HOM1, "HOM1"), New DGV_CMB_StructureTBL(HMode.HOM2, "HOM2"), New DGV_CMB_StructureTBL(HMode.HOM3, "HOM3"), New DGV_CMB_StructureTBL(0, "")}
+    Dim gMR440_DGVHEnable() As DGV_CMB_StructureTBL = {New DGV_CMB_StructureTBL(HMng_Set.Disable, "Disable"), New DGV_CMB_StructureTBL(HMng_Set.Dir_M, "Dir -"), New DGV_CMB_StructureTBL(HMng_Set.Dir_P, "Dir +"), New DGV_CMB_StructureTBL(0, "")}  '20201005
+    Dim gMR440_DGVHSpeedLevel() As DGV_CMB_StructureTBL = {New DGV_CMB_StructureTBL(HSpeed.Low, "Low"), New DGV_CMB_StructureTBL(HSpeed.High, "High"), New DGV_CMB_StructureTBL(0, "")}  '20200327
+    Dim gMR440_DGVHSearch() As DGV_Label_StructureTBL = {New DGV_Label_StructureTBL("Home Search Mode"), New DGV_Label_StructureTBL("Near Home Level"),
+        New DGV_Label_StructureTBL("Home Level"), New DGV_Label_StructureTBL("Z Phase Level"), New DGV_Label_StructureTBL("Step1 Enable"),
+        New DGV_Label_StructureTBL("Step1 Speed"), New DGV_Label_StructureTBL("Step2 Enable"), New DGV_Label_StructureTBL("Step2 Speed"),
+        New DGV_Label_StructureTBL("Step3 Enable"), New DGV_Label_StructureTBL("Step3 Speed"), New DGV_Label_StructureTBL("Offset Speed"),
+        New DGV_Label_StructureTBL("DevCounter Clear"), New DGV_Label_StructureTBL("")}
+    Dim gMR440_DGVParameter() As DGV_Label_StructureTBL = {New DGV_Label_StructureTBL("Speed Multiplier"), New DGV_Label_StructureTBL("Acceleration Rate"),
+        New DGV_Label_StructureTBL("Start Speed"), New DGV_Label_StructureTBL("Drive Speed1"), New DGV_Label_StructureTBL("Drive Speed2"),
+        New DGV_Label_StructureTBL("Drive Speed3"), New DGV_Label_StructureTBL("Drive Speed4"), New DGV_Label_StructureTBL("Post Timer1"),
+        New DGV_Label_StructureTBL("Post Timer2"), New DGV_Label_StructureTBL("Post Timer3"), New DGV_Label_StructureTBL("HSearch Low Speed"),
+        New DGV_Label_StructureTBL("HSearch High Speed"), New DGV_Label_StructureTBL("HSearch Offset"), New DGV_Label_StructureTBL("")}
     '20201009 start
     '------- Send Command Receive OK Never Receive  Manage ----------------------------------------
     '----Message Iuput Manage
@@ -68,21 +119,42 @@ Partial Public Class MR440AU_ParameterMode
     Public Shared ParamSendMng_Str As String
     '20201009 end
     '------- Send  Manage KeyValue Instance Create
-    Private EndCode As String
+    Private EndCode As String = vbCr
 
     '-----------------------------------------------------------
     '   Struct Instance Parameter Value Create
     '-----------------------------------------------------------
-    Public mPM_Mode() As Mode
-    Public mPM_HomeSearch() As HomeSearch
-    Public mPM_Parameter() As Parameter
+    Public mPM_Mode(4) As Mode
+    Public mPM_HomeSearch(4) As HomeSearch
+    Public mPM_Parameter(4) As Parameter
 
-    Private gMR440AU_Parameter_CmdInfo() As ParameteMode_ParamCmdTBL
-    Public gMR440AU_File_MODE() As Integer
-    Public gMR440AU_File_HOM() As Integer
-    Public gMR440AU_File_PARAM() As Integer
+    Private gMR440AU_Parameter_CmdInfo() As ParameteMode_ParamCmdTBL = {
+        New ParameteMode_ParamCmdTBL(ParameterMode_Kind.Speed_Multiplier, "RAT"), New ParameteMode_ParamCmdTBL(ParameterMode_Kind.Acceleration_Rate, "ACS"),
+        New ParameteMode_ParamCmdTBL(ParameterMode_Kind.Start_Speed, "DRS"), New ParameteMode_ParamCmdTBL(ParameterMode_Kind.Drive_Speed1, "DR1"),
+        New ParameteMode_ParamCmdTBL(ParameterMode_Kind.Drive_Speed2, "DR2"), New ParameteMode_ParamCmdTBL(ParameterMode_Kind.Drive_Speed3, "DR3"),
+        New ParameteMode_ParamCmdTBL(ParameterMode_Kind.Drive_Speed4, "DR4"), New ParameteMode_ParamCmdTBL(ParameterMode_Kind.Post_Timer1, "TM1"),
+        New ParameteMode_ParamCmdTBL(ParameterMode_Kind.Post_Timer2, "TM2"), New ParameteMode_ParamCmdTBL(ParameterMode_Kind.Post_Timer3, "TM3"),
+        New ParameteMode_ParamCmdTBL(ParameterMode_Kind.HomeSearch_LowSpeed, "OG1"), New ParameteMode_ParamCmdTBL(ParameterMode_Kind.HomeSearch_HighSpeed, "OG2"),
+        New ParameteMode_ParamCmdTBL(ParameterMode_Kind.HomeSearch_Offset, "OFS"), New ParameteMode_ParamCmdTBL(ParameterMode_Kind.None, "")}
+    Public gMR440AU_File_MODE() As Integer = {&H1, &H2, &H3, &H4, &H5, &H6, &HA1, &HA2, &HA3, &H7, &HE0, 0}
+    Public gMR440AU_File_HOM() As Integer = {&H8, &H9, &HA, &HB, &HC, &HD, &HE, &HF, &H10, &H11, &H12, &H13, &HE0, &HE0, &HE0, &HE0, 0}
+    Public gMR440AU_File_PARAM() As Integer = {&H14, &H15, &H16, &H17, &H18, &H19, &H1A, &H1B, &H1C, &H1D, &H1E, &H1F, &H20, 0}
 
-    Private gMR440AU_Parameter_ValueInfo() As Paramete_InputDescriptionTBL
+    Private gMR440AU_Parameter_ValueInfo() As Paramete_InputDescriptionTBL = {
+        New Paramete_InputDescriptionTBL(ParameterMode_Kind.Speed_Multiplier, 0, 1, 500, "1 ～ 500", "", "", ""),
+        New Paramete_InputDescriptionTBL(ParameterMode_Kind.Acceleration_Rate, 1, 1, 8000, "1 ～ 8000", "", "", ""),
+        New Paramete_InputDescriptionTBL(ParameterMode_Kind.Start_Speed, 2, 1, 8000, "1 ～ 8000", "", "", ""),
+        New Paramete_InputDescriptionTBL(ParameterMode_Kind.Drive_Speed1, 3, 1, 8000, "1 ～ 8000", "", "", ""),
+        New Paramete_InputDescriptionTBL(ParameterMode_Kind.Drive_Speed2, 4, 1, 8000, "1 ～ 8000", "", "", ""),
+        New Paramete_InputDescriptionTBL(ParameterMode_Kind.Drive_Speed3, 5, 1, 8000, "1 ～ 8000", "", "", ""),
+        New Paramete_InputDescriptionTBL(ParameterMode_Kind.Drive_Speed4, 6, 1, 8000, "1 ～ 8000", "", "", ""),
+        New Paramete_InputDescriptionTBL(ParameterMode_Kind.Post_Timer1, 7, 1, &HFFFF, "1 ～ 65535", "", "", ""),
+        New Paramete_InputDescriptionTBL(ParameterMode_Kind.Post_Timer2, 8, 1, &HFFFF, "1 ～ 65535", "", "", ""),
+        New Paramete_InputDescriptionTBL(ParameterMode_Kind.Post_Timer3, 9, 1, &HFFFF, "1 ～ 65535", "", "", ""),
+        New Paramete_InputDescriptionTBL(ParameterMode_Kind.HomeSearch_LowSpeed, 10, 1, 8000, "1 ～ 8000", "", "", ""),
+        New Paramete_InputDescriptionTBL(ParameterMode_Kind.HomeSearch_HighSpeed, 11, 1, 8000, "1 ～ 8000", "", "", ""),
+        New Paramete_InputDescriptionTBL(ParameterMode_Kind.HomeSearch_Offset, 12, -8388608, 8388607, "", "", "", ""),
+        New Paramete_InputDescriptionTBL(ParameterMode_Kind.None, -1, 0, 0, "", "", "", "")}
     ' Initial Value Set
     Public Shared mInitValue_Limit_Stop_Mode As Integer = 0
     ''' <summary>
@@ -127,6 +199,25 @@ Partial Public Class MR440AU_ParameterMode
     ''' Being Shared, the same object is seen by every instance of the form.
     ''' </summary>
     Public Shared lockParamFlag As New Object
+
+    ''' <summary>
+    ''' Builds the window and its grids at construction: Main writes the grids (offline init, upload)
+    ''' before the window is first shown.
+    ''' </summary>
+    Public Sub New()
+        InitializeComponent()
+        ReDim gFw_ParameterMode.Mode(4), gFw_ParameterMode.HomeSearch(4), gFw_ParameterMode.Parameter(4)
+        ReDim gAp_ParameterMode.Mode(4), gAp_ParameterMode.HomeSearch(4), gAp_ParameterMode.Parameter(4)
+        TabPage_Mode.Text = "Mode"
+        TabPage_HSearch.Text = "HSearch"
+        TabPage_Param.Text = "Parameter"
+        KR340AU_Make_ModeDisplay()
+        KR340AU_Make_HSearchDisplay()
+        KR340AU_Make_ParameterDisplay()
+        KR340AU_ModeDisplay_DGVSetting()
+        KR340AU_HSearchDisplay_DGVSetting()
+        KR340AU_ParameterDisplay_DGVSetting()
+    End Sub
 
     Public Shared Sub Set_ParamFlag(ByVal iset_state As Boolean, ByVal iRcvStr As String)
         SyncLock lockParamFlag
