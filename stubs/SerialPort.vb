@@ -21,7 +21,7 @@ Namespace Global.System.IO.Ports
         End Function
         <DllImport("libc")> Private Shared Function close(fd As Integer) As Integer
         End Function
-        <DllImport("libc")> Private Shared Function read(fd As Integer, buf As Byte(), n As IntPtr) As IntPtr
+        <DllImport("libc", SetLastError:=True)> Private Shared Function read(fd As Integer, buf As Byte(), n As IntPtr) As IntPtr
         End Function
         <DllImport("libc")> Private Shared Function write(fd As Integer, buf As Byte(), n As IntPtr) As IntPtr
         End Function
@@ -81,7 +81,11 @@ Namespace Global.System.IO.Ports
             While mFd = fd
                 If poll(pfd, 1, 50) <= 0 Then Continue While
                 Dim n = read(fd, buf, New IntPtr(buf.Length)).ToInt32()
-                If n <= 0 Then Thread.Sleep(20) : Continue While
+                If n = 0 OrElse (n < 0 AndAlso Marshal.GetLastWin32Error() = 5) Then ' hung up: the other end is gone, as a pulled cable
+                    If Interlocked.CompareExchange(mFd, -1, fd) = fd Then close(fd)
+                    Return
+                End If
+                If n < 0 Then Thread.Sleep(20) : Continue While
                 SyncLock mIn
                     mIn.AddRange(buf.Take(n))
                     Monitor.PulseAll(mIn)
@@ -92,8 +96,7 @@ Namespace Global.System.IO.Ports
         End Sub
 
         Public Sub Close()
-            Dim fd = mFd
-            mFd = -1
+            Dim fd = Interlocked.Exchange(mFd, -1)
             If fd >= 0 Then
                 If mReader IsNot Nothing AndAlso mReader IsNot Thread.CurrentThread Then mReader.Join(500)
                 close(fd)
