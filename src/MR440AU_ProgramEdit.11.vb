@@ -55,8 +55,9 @@ Partial Public Class MR440AU_ProgramEdit
         Dim iIntData As Integer
 
         ' Checks run in order, and the first failing check sets the result. A command not listed
-        ' here returns 1. iData must not be Nothing, because every branch calls ToString on it.
+        ' here returns 1. A cell never written holds Nothing, which is checked as empty text.
         ' All bounds are inclusive.
+        If iData Is Nothing Then iData = ""
         Select Case iCmd
             Case "ABS", "INC", "LN2", "LN3", "CW", "CCW", "CNT"
                 Select Case iCmd

@@ -177,11 +177,16 @@ Partial Public Class MR440AU_ProgramEdit
 
         Return (tCallBackVal)
     End Function
+    ' Mono raises CellValidated before it stores the edited value, and stores it afterwards over
+    ' anything written here, so the handling below runs once the value is in the cell.
+    Private Sub DGV_Program_CellValidated_Posted(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DGV_Program.CellValidated
+        BeginInvoke(New Action(Sub() DGV_Program_CellValidated(sender, e)))
+    End Sub
     ''' <summary>
     ''' Row ErrorText carries a flag such as "err", "err_cmddata", "uppercase" or "err_space" into
     ''' this handler. Each branch clears it so it does not stay on the row.
     ''' </summary>
-    Private Sub DGV_Program_CellValidated(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DGV_Program.CellValidated
+    Private Sub DGV_Program_CellValidated(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
 
         Dim dgv As DataGridView = CType(sender, DataGridView)
         Dim tPreVal As String

@@ -145,7 +145,7 @@ Partial Public Class MR440AU_ProgramEdit
                                 Continue For
                             End If
                         Case 4
-                            SP = DGV_Program.Rows(I).Cells(ColData).Value.ToString.Split(";")
+                            SP = (DGV_Program.Rows(I).Cells(ColData).Value & "").Split(";")
                             ' A trailing ";" still counts as a part. "10;" splits into "10" and
                             ' "", and the empty part then fails TryParse.
                             If SP.Length <> 2 Then
@@ -170,7 +170,7 @@ Partial Public Class MR440AU_ProgramEdit
                                 Continue For
                             End If
                         Case 5
-                            SP = DGV_Program.Rows(I).Cells(ColData).Value.ToString.Split(";")
+                            SP = (DGV_Program.Rows(I).Cells(ColData).Value & "").Split(";")
                             If SP.Length <> 2 Then
                                 mCheckError(IX, CheckErrorLevel(IX)).Row = I
                                 mCheckError(IX, CheckErrorLevel(IX)).Col = ColData
@@ -193,7 +193,7 @@ Partial Public Class MR440AU_ProgramEdit
                                 Continue For
                             End If
                         Case 6
-                            SP = DGV_Program.Rows(I).Cells(ColData).Value.ToString.Split(";")
+                            SP = (DGV_Program.Rows(I).Cells(ColData).Value & "").Split(";")
                             If SP.Length <> 3 Then
                                 mCheckError(IX, CheckErrorLevel(IX)).Row = I
                                 mCheckError(IX, CheckErrorLevel(IX)).Col = ColData
@@ -223,7 +223,7 @@ Partial Public Class MR440AU_ProgramEdit
                                 Continue For
                             End If
                         Case 7
-                            SP = DGV_Program.Rows(I).Cells(ColData).Value.ToString.Split(";")
+                            SP = (DGV_Program.Rows(I).Cells(ColData).Value & "").Split(";")
                             If SP.Length <> 2 Then
                                 mCheckError(IX, CheckErrorLevel(IX)).Row = I
                                 mCheckError(IX, CheckErrorLevel(IX)).Col = ColData
@@ -246,7 +246,7 @@ Partial Public Class MR440AU_ProgramEdit
                                 Continue For
                             End If
                         Case 8
-                            SP = DGV_Program.Rows(I).Cells(ColData).Value.ToString.Split(";")
+                            SP = (DGV_Program.Rows(I).Cells(ColData).Value & "").Split(";")
                             If SP.Length <> 2 Then
                                 mCheckError(IX, CheckErrorLevel(IX)).Row = I
                                 mCheckError(IX, CheckErrorLevel(IX)).Col = ColData
@@ -269,7 +269,7 @@ Partial Public Class MR440AU_ProgramEdit
                                 Continue For
                             End If
                         Case 9
-                            SP = DGV_Program.Rows(I).Cells(ColData).Value.ToString.Split(";")
+                            SP = (DGV_Program.Rows(I).Cells(ColData).Value & "").Split(";")
                             ' The second part is optional for this format. "5" and "5;7" pass, but
                             ' "5;" fails on its empty second part.
                             If SP.Length <> 1 AndAlso SP.Length <> 2 Then

@@ -106,7 +106,7 @@ Partial Public Class MR440AU_ProgramEdit
                         GoTo CHKJMPURN_END
                     End If
                 Case 4
-                    s_vDataTem = DGV_Program.Rows(iReg).Cells(iCol_DtTm1).Value.ToString().Split(";")
+                    s_vDataTem = (DGV_Program.Rows(iReg).Cells(iCol_DtTm1).Value & "").Split(";")
                     If s_vDataTem.Length <> 2 Then
                         dretn = -1
                         GoTo CHKJMPURN_END
@@ -122,7 +122,7 @@ Partial Public Class MR440AU_ProgramEdit
                         End If
                     End If
                 Case 5
-                    s_vDataTem = DGV_Program.Rows(iReg).Cells(iCol_DtTm1).Value.ToString().Split(";")
+                    s_vDataTem = (DGV_Program.Rows(iReg).Cells(iCol_DtTm1).Value & "").Split(";")
                     If s_vDataTem.Length <> 2 Then
                         dretn = -1
                         GoTo CHKJMPURN_END
@@ -138,7 +138,7 @@ Partial Public Class MR440AU_ProgramEdit
                         End If
                     End If
                 Case 6
-                    s_vDataTem = DGV_Program.Rows(iReg).Cells(iCol_DtTm1).Value.ToString().Split(";")
+                    s_vDataTem = (DGV_Program.Rows(iReg).Cells(iCol_DtTm1).Value & "").Split(";")
                     If s_vDataTem.Length <> 3 Then
                         dretn = -1
                         GoTo CHKJMPURN_END
@@ -159,7 +159,7 @@ Partial Public Class MR440AU_ProgramEdit
                         End If
                     End If
                 Case 7
-                    s_vDataTem = DGV_Program.Rows(iReg).Cells(iCol_DtTm1).Value.ToString().Split(";")
+                    s_vDataTem = (DGV_Program.Rows(iReg).Cells(iCol_DtTm1).Value & "").Split(";")
                     If s_vDataTem.Length <> 2 Then
                         dretn = -1
                         GoTo CHKJMPURN_END
@@ -175,7 +175,7 @@ Partial Public Class MR440AU_ProgramEdit
                         End If
                     End If
                 Case 8
-                    s_vDataTem = DGV_Program.Rows(iReg).Cells(iCol_DtTm1).Value.ToString().Split(";")
+                    s_vDataTem = (DGV_Program.Rows(iReg).Cells(iCol_DtTm1).Value & "").Split(";")
                     If s_vDataTem.Length <> 2 Then
                         dretn = -1
                         GoTo CHKJMPURN_END
@@ -191,7 +191,7 @@ Partial Public Class MR440AU_ProgramEdit
                         End If
                     End If
                 Case 9
-                    s_vDataTem = DGV_Program.Rows(iReg).Cells(iCol_DtTm1).Value.ToString().Split(";")
+                    s_vDataTem = (DGV_Program.Rows(iReg).Cells(iCol_DtTm1).Value & "").Split(";")
                     If s_vDataTem.Length <> 1 AndAlso s_vDataTem.Length <> 2 Then
                         dretn = -1
                         GoTo CHKJMPURN_END
