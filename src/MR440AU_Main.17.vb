@@ -391,6 +391,9 @@ Exit_While:
         mMR440AU_Select.Dispose()
 
         Me.CommInfo_Disp()
+        ' Mono raises no second Activated for a window that comes back from a modal dialog, so the
+        ' reconnect starts here as well; where Show has raised it already, the port is found open.
+        Call MR_Main_Activated(Me, EventArgs.Empty)
 
     End Sub
 

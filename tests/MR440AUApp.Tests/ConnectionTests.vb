@@ -50,8 +50,8 @@ Public Class ConnectionTests
     ''' Waits, after the selection dialog, for the connect that Activated starts (raised here, as
     ''' the window manager would), the parameter upload and the program-upload question (No).
     ''' </summary>
-    Private Shared Sub Connect(main As MR440AU_Main)
-        Call_(main, "MR_Main_Activated", main, EventArgs.Empty)
+    Private Shared Sub Connect(main As MR440AU_Main, Optional activate As Boolean = True)
+        If activate Then Call_(main, "MR_Main_Activated", main, EventArgs.Empty)
         Dim upload = DirectCast(Member(main, "UpLoad_Timer"), Timer)
         Dim question = DirectCast(Member(main, "PrgUpLoad_Timer"), Timer)
         Dim rcv = DirectCast(Member(main, "RcvMng_Timer"), Timer)
@@ -113,9 +113,8 @@ Public Class ConnectionTests
                                Connect(main)
                                Dim before = gMR440AU_Select.gSerialPort
                                Ctl(Of Button)(main, "Chg_MR").PerformClick()
-                               Assert.Null(gMR440AU_Select.gSerialPort)
                                Ctl(Of TextBox)(main, "Set_Pos_X").Text = ""
-                               Connect(main)
+                               Connect(main, activate:=False)
                                Assert.Equal(7, a.Seen.Count)
                                Assert.False(before.IsOpen)
                                Assert.Equal(Unit, Ctl(Of Label)(main, "Disp_SelectMR").Text)
