@@ -257,6 +257,17 @@ Partial Public Class MR440AU_ParameterMode
         Me.Hide()
     End Sub
 
+    ''' <summary>
+    ''' The close box hides the window as Exit does, so the main window's reference stays usable
+    ''' (the main window disposes it at its end).
+    ''' </summary>
+    Private Sub MR440AU_ParameterMode_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        If e.CloseReason = CloseReason.UserClosing Then
+            e.Cancel = True
+            Me.Hide()
+        End If
+    End Sub
+
     '****************************************************************************************************************************
     '* [機能]           メインフォームモード表示 ダウンロードボタンイベント
     '* [戻り値]         なし

@@ -329,8 +329,8 @@ Partial Public Class MR440AU_ParameterMode
                 End If
                 If gMR440AU_Parameter_RowsPosInfo(wRowsPosition).RowsPos = DGV_Parameter.CurrentCell.RowIndex Then
                     ' Writes the value held in gAp_ParameterMode back into the cell, discarding
-                    ' the rejected entry.
-                    SetDgv_BefParamData_Axis(gMR440AU_Parameter_RowsPosInfo(wRowsPosition).Kind, e.ColumnIndex)
+                    ' the rejected entry. Posted, so it lands after the grid has stored the edit.
+                    BeginInvoke(New Action(Of Integer, Integer)(AddressOf SetDgv_BefParamData_Axis), gMR440AU_Parameter_RowsPosInfo(wRowsPosition).Kind, e.ColumnIndex)
                     Exit Do
                 Else
                     wRowsPosition = wRowsPosition + 1

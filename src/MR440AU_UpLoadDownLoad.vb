@@ -244,8 +244,16 @@ Public Class MR440AU_UpLoadDownLoad
     '*	備考		: 処理が完了してもRunWorkerCompletedイベントは発生します。
     '*******************************************************************************************************
     Private Sub BackgroundWorkerUpLoad_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorkerUpLoad.RunWorkerCompleted
-        ' When DoWork throws, the timer is not enabled, so this handler does not close the form.
         If e.Error IsNot Nothing Then '例外が発生した場合
+            ' The step that threw fails as DoWork reports a failed step (3, 4, 5 by the progress
+            ' reached, 6 when the port is closed), and the form closes as after any run.
+            Console.WriteLine("Parameter UpLoad/DownLoad Exception " & e.Error.Message)
+            If (MR440AU_CommDef.gMR440AU_Select.gSerialPort IsNot Nothing) AndAlso (MR440AU_CommDef.gMR440AU_Select.gSerialPort.IsOpen = False) Then
+                Call MR440AU_CommDef.Set_UpLoadDownLoad_Result(UpLoadDownLoad_Result.Disconnect)
+            Else
+                Call MR440AU_CommDef.Set_UpLoadDownLoad_Result(If(ProgressBar_UpLoad.Value < 3, UpLoadDownLoad_Result.ModeError, If(ProgressBar_UpLoad.Value < 5, UpLoadDownLoad_Result.HSearchError, UpLoadDownLoad_Result.ParamError)))
+            End If
+            UpLoad_Timer.Enabled = True
         Else
             Dim result As Integer  'RunWorkerのリターン受信変数
             ' DoWork never assigns e.Result, so CInt(Nothing) gives 0. The transfer outcome is
