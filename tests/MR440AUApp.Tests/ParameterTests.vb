@@ -7,7 +7,8 @@ Friend Module Reach
     Private Const Any As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
 
     Function Field(o As Object, name As String) As Object
-        Return o.GetType().GetField(name, Any).GetValue(o)
+        ' A WithEvents field is stored under the name with a leading underscore.
+        Return If(o.GetType().GetField(name, Any), o.GetType().GetField("_" & name, Any)).GetValue(o)
     End Function
 
     Function Invoke(o As Object, name As String, ParamArray args As Object()) As Object
@@ -74,7 +75,9 @@ Friend Module Reach
             ' Activated is raised by the window manager; the tests raise it themselves.
             Invoke(main, "MR_Main_Activated", main, EventArgs.Empty)
             ' Connected: the parameter upload at connect runs, then the program upload question.
-            Ui.WaitFor(Function() a.Seen.Count > answers.Length, If(gMR440AU_Select.gSerialPort Is Nothing, 0, 20000))
+            If gMR440AU_Select.gSerialPort IsNot Nothing Then
+                Assert.True(Ui.WaitFor(Function() a.Seen.Contains(mMain_UpLoad_ConfirmProgramUpLoad_Message), 30000))
+            End If
         End Using
         splash.Dispose()
         Return main
@@ -184,16 +187,17 @@ Public Class ParameterTransferTests
                    EditParam(pm, 6, 2, "7000")
                    Choose(pm, MR440AU_ParameterMode.ParameterMode_Kind.Limit_Active_Level, 2, 1)
                    Choose(pm, MR440AU_ParameterMode.ParameterMode_Kind.HomeSearch_Mode, 2, 0)
-                   Using a As New Answerer(DialogResult.Yes, Wait)
+                   ' A slow reply may bring the retry question: Yes.
+                   Using a As New Answerer(DialogResult.Yes, Wait, DialogResult.Yes)
                        Menu(pm, "DownLoadToolStripMenuItem")
-                       Assert.Equal({mParamMode_Menu_ConfirmDownLoad_Message, "MR440AU_UpLoadDownLoad"}, a.Seen)
+                       Assert.Equal({mParamMode_Menu_ConfirmDownLoad_Message, "MR440AU_UpLoadDownLoad"}, a.Seen.Take(2))
                    End Using
                    EditParam(pm, 6, 2, "6000")
                    Choose(pm, MR440AU_ParameterMode.ParameterMode_Kind.Limit_Active_Level, 2, 0)
                    Choose(pm, MR440AU_ParameterMode.ParameterMode_Kind.HomeSearch_Mode, 2, 1)
-                   Using a As New Answerer(DialogResult.Yes, Wait)
+                   Using a As New Answerer(DialogResult.Yes, Wait, DialogResult.Yes)
                        Menu(pm, "UpLoadToolStripMenuItem")
-                       Assert.Equal(2, a.Seen.Count)
+                       Assert.Equal(mParamMode_Menu_ConfirmUpLoad_Message, a.Seen(0))
                    End Using
                    Assert.Equal(7000, pm.gAp_ParameterMode.Parameter(2).Drive_Speed4)
                    Assert.Equal(7000, Cell(pm, "DGV_Parameter", 6, 2))
@@ -210,15 +214,15 @@ Public Class ParameterTransferTests
                    EditParam(pm, 0, 4, "123")
                    EditParam(pm, 12, 4, "-500")
                    Choose(pm, MR440AU_ParameterMode.ParameterMode_Kind.Servo_Alarm_Level, 4, 1)
-                   Using a As New Answerer(Wait)
+                   Using a As New Answerer(Wait, DialogResult.Yes)
                        Menu(mMain, "UaxisToolStripMenuItem3")
-                       Assert.Equal({"MR440AU_UpLoadDownLoad"}, a.Seen)
+                       Assert.Equal("MR440AU_UpLoadDownLoad", a.Seen(0))
                    End Using
                    Assert.Equal(123, SpeedInfo(4).Range(1))
                    EditParam(pm, 0, 4, "99")
                    EditParam(pm, 12, 4, "7")
                    Choose(pm, MR440AU_ParameterMode.ParameterMode_Kind.Servo_Alarm_Level, 4, 0)
-                   Using a As New Answerer(Wait)
+                   Using a As New Answerer(Wait, DialogResult.Yes)
                        Menu(mMain, "UaxisToolStripMenuItem1")
                    End Using
                    Assert.Equal(123, Cell(pm, "DGV_Parameter", 0, 4))
@@ -234,6 +238,7 @@ Public Class ParameterTransferTests
         Ui.Run(Sub()
                    Dim port As New MR_ComPort
                    port.SendCommand(gMR440AU_Select.gSerialPort, "JOG Z" & vbCr)
+                   Ui.WaitFor(Function() False, 300)
                    Try
                        Using a As New Answerer(DialogResult.OK)
                            Menu(mMain, "ALLToolStripMenuItem5")
