@@ -206,7 +206,8 @@ Module ControllerStandIn
                     Dim r = CInt(parts(0))
                     If r < 0 OrElse r >= RegMax Then Return "Command ERROR!"
                     If parts.Length = 1 Then Return cmd & "," & If(name(1) = "R"c, ProgWord(a, r).ToString("X8"), ProgComment(a, r))
-                    If name(1) = "R"c Then ProgWord(a, r) = Convert.ToUInt32(parts(1), 16) Else ProgComment(a, r) = parts(1)
+                    ' A register holds a comment of at most 12 bytes (the program's mCmmntSndRcvByte).
+                    If name(1) = "R"c Then ProgWord(a, r) = Convert.ToUInt32(parts(1), 16) Else ProgComment(a, r) = Left(parts(1), 12)
                 Case Else
                     Return "Command ERROR!"
             End Select
