@@ -410,7 +410,7 @@ Public Class MR440AU_DULoadMng
                             If (snd_rcv_error_cnt <> 10) Then
                                 Set_PrgDULoadErr(nAxis, 0)
                                 Set_PrgDULoadNum(nAxis, 0)
-                                Dim snum_spare As Integer = (snum - (waiti - 1))
+                                Dim snum_spare As Integer = (snum - MR440AU_CommDef.gPrgEditDULoadInfo(cntAxis).StartREG - (waiti - 1))
                                 If (snum_spare < 0) Then
                                     snum_spare = 0
                                 End If
@@ -521,7 +521,7 @@ Public Class MR440AU_DULoadMng
                                 If (snd_rcv_error_cnt <> 10) Then
                                     Set_PrgDULoadErr(nAxis, 0)
                                     Set_PrgDULoadNum(nAxis, 0)
-                                    Dim snum_spare As Integer = (snum - (waiti - 1))
+                                    Dim snum_spare As Integer = (snum - MR440AU_CommDef.gPrgEditDULoadInfo(cntAxis).StartREG - (waiti - 1))
                                     If (snum_spare < 0) Then
                                         snum_spare = 0
                                     End If
@@ -969,8 +969,8 @@ Public Class MR440AU_DULoadMng
         Stop_DULoadMng.Enabled = False
         Cancel_DULoadMng.Enabled = False
 
-        ' An error takes priority over the final state.
-        If (mErrorFlag = True) Then
+        ' An error, or an exception that ended the worker, takes priority over the final state.
+        If (mErrorFlag = True OrElse e.Error IsNot Nothing) Then
             MessageBox.Show(MR440AU_Message.mDULoadMng_Error_Run_Message,
                             MR440AU_Message.mComm_Info_Error,
                             MessageBoxButtons.OK,
