@@ -1,3 +1,4 @@
+Imports System.Linq
 Imports System.Windows.Forms
 
 ''' <summary>Program transfers: the register range dialog and the transfer window (J31, J21, J22).</summary>
@@ -68,5 +69,119 @@ Public Class ProgramTransferTests
                        pe.Close()
                    End Try
                End Sub)
+    End Sub
+    Private Shared ReadOnly Leave As Action(Of Form) = Sub(f) Return
+
+    ''' <summary>
+    ''' Starts the program against the controller stand-in as J1 does (selection OK, parameter
+    ''' upload, then the program-upload question), gives the body the main window and its program
+    ''' editor, and disconnects. The answers after the first two are the question's and the body's.
+    ''' </summary>
+    Private Shared Sub Connected(body As Action(Of MR440AU_Main, MR440AU_ProgramEdit, Answerer), ParamArray answers As Object())
+        Using c As New ControllerStandIn()
+            Ui.Run(Sub()
+                       gMR440AU_Select.gSerialPort = Nothing
+                       Dim splash As New MR440AU_Splash
+                       Dim pick = Click("Ret_Slct_OK", Sub(f) Ui.WaitFor(Function() Ctl(Of ComboBox)(f, "Slct_MR440AU_List").Items.Count > 0, 10000))
+                       Using a As New Answerer(New Object() {pick, Leave}.Concat(answers).ToArray())
+                           splash.Show()
+                           Assert.True(Ui.WaitFor(Function() Application.OpenForms.OfType(Of MR440AU_Main).Any(Function(m) m.Visible), 15000))
+                           Dim main = Application.OpenForms.OfType(Of MR440AU_Main).First()
+                           Try
+                               Invoke(main, "MR_Main_Activated", main, EventArgs.Empty)
+                               Dim question = DirectCast(Field(main, "_PrgUpLoad_Timer"), Timer)
+                               Assert.True(Ui.WaitFor(Function() Not MR440AU_Main.Get_UpLoadFlag() AndAlso Not question.Enabled AndAlso gMR440AU_Running_Mng = 0, 20000))
+                               body(main, DirectCast(Field(main, "mMR440AU_ProgramEdit"), MR440AU_ProgramEdit), a)
+                           Finally
+                               DirectCast(Field(main, "_ReadReq_Timer"), Timer).Enabled = False
+                               DirectCast(Field(main, "_RcvMng_Timer"), Timer).Enabled = False
+                               Invoke(main, "Clear_MngSerialPort", True)
+                               main.Dispose()
+                               splash.Dispose()
+                           End Try
+                       End Using
+                   End Sub)
+        End Using
+    End Sub
+
+    ''' <summary>A small program: X lines 0-3 with comments, U lines 0-1.</summary>
+    Private Shared ReadOnly Lines As String()() = {
+        New String() {"ABS", "1000", "2", "1", "START", "OUT", "1;1", "", "", "U1"},
+        New String() {"INC", "-250", "4", "3", "back", "END", "", "", "", ""},
+        New String() {"REP", "3;5", "", "", "loop"},
+        New String() {"END", "", "", "", "fin"}}
+
+    Private Shared Sub Fill(pe As MR440AU_ProgramEdit)
+        Dim g = ProgramEditTests.Grid(pe)
+        For r = 0 To Lines.Length - 1
+            For i = 0 To Lines(r).Length - 1
+                g(If(i < 5, 1, 15) + i, r).Value = Lines(r)(i)
+            Next
+        Next
+        Assert.Equal(1, pe.Check_Program(False))   ' as after File > Open: pulses worked out
+    End Sub
+
+    Private Shared Function Program(pe As MR440AU_ProgramEdit) As String()()
+        Dim g = ProgramEditTests.Grid(pe)
+        Return Lines.Select(Function(l, r) l.Select(Function(v, i) CStr(g(If(i < 5, 1, 15) + i, r).Value)).ToArray()).ToArray()
+    End Function
+
+    Private Shared Sub Blank(pe As MR440AU_ProgramEdit)
+        Dim g = ProgramEditTests.Grid(pe)
+        For r = 0 To Lines.Length - 1
+            For c = 1 To 25
+                If c <> 13 Then g(c, r).Value = ""
+            Next
+        Next
+    End Sub
+
+    ' J31: the editor's DownLoad, then its UpLoad of the same ranges, bring back the same lines and comments.
+    <Fact>
+    Public Sub J31_EditorDownloadThenUploadBringsBackTheProgram()
+        Dim ranges = Range({"X", 0, 3, True, "U", 0, 1, True})
+        Connected(Sub(main, pe, a)
+                      pe.Show()
+                      Fill(pe)
+                      ProgramEditTests.Menu(pe, "DownLoadToolStripMenuItem")
+                      Blank(pe)
+                      ProgramEditTests.Menu(pe, "UpLoadToolStripMenuItem")
+                      Assert.Equal(Lines, Program(pe))
+                      Assert.Equal({"MR440AU_DULoadSlct", "MR440AU_DULoadMng", mDULoadMng_Success_Message}, a.Seen.Skip(3).Take(3))
+                      Assert.Equal(9, a.Seen.Count)
+                  End Sub, DialogResult.No, ranges, Leave, DialogResult.OK, ranges, Leave, DialogResult.OK)
+    End Sub
+
+    ' J21: the program-upload question after connecting (Yes: range dialog, upload), then
+    ' DownLoad > Program > X and > U, and UpLoad > Program > ALL of the same ranges.
+    <Fact>
+    Public Sub J21_MenuProgramDownloadAndUpload_AndTheQuestionAfterConnecting()
+        Dim done As Object() = {Leave, DialogResult.OK}
+        Connected(Sub(main, pe, a)
+                      Assert.Equal({mMain_UpLoad_ConfirmProgramUpLoad_Message, "MR440AU_DULoadSlct", "MR440AU_DULoadMng", mDULoadMng_Success_Message}, a.Seen.Skip(2))
+                      Fill(pe)
+                      ProgramEditTests.Menu(main, "XaxisToolStripMenuItem2")
+                      ProgramEditTests.Menu(main, "UaxisToolStripMenuItem2")
+                      Blank(pe)
+                      ProgramEditTests.Menu(main, "ALLToolStripMenuItem1")
+                      Assert.Equal(Lines, Program(pe))
+                      Assert.Equal(15, a.Seen.Count)
+                  End Sub, DialogResult.Yes, Range({"X", 0, 1, False}), Leave, DialogResult.OK,
+                  Range({"X", 0, 3, True}), Leave, DialogResult.OK, Range({"U", 0, 1, True}), Leave, DialogResult.OK,
+                  Range({"X", 0, 3, True, "U", 0, 1, True}), Leave, DialogResult.OK)
+    End Sub
+
+    ' J22: DownLoad > ALL and UpLoad > ALL send or fetch the parameters, then the program.
+    <Fact>
+    Public Sub J22_AllDownloadAndUpload_ParametersThenProgram()
+        Dim ranges = Range({"X", 0, 3, True, "U", 0, 1, True})
+        Connected(Sub(main, pe, a)
+                      Fill(pe)
+                      ProgramEditTests.Menu(main, "ALLToolStripMenuItem3")
+                      Blank(pe)
+                      ProgramEditTests.Menu(main, "ALLToolStripMenuItem")
+                      Assert.Equal(Lines, Program(pe))
+                      Dim parametersThenProgram = {"MR440AU_UpLoadDownLoad", "MR440AU_DULoadSlct", "MR440AU_DULoadMng", mDULoadMng_Success_Message}
+                      Assert.Equal(parametersThenProgram.Concat(parametersThenProgram), a.Seen.Skip(3))
+                  End Sub, DialogResult.No, Leave, ranges, Leave, DialogResult.OK, Leave, ranges, Leave, DialogResult.OK)
     End Sub
 End Class
