@@ -429,16 +429,16 @@ Partial Public Class MR440AU_Main
             ' Current and previous selection are set alike; any unknown unit kind falls back to
             ' pulse.
             Select Case gOpeHisInfo_ScaleUnitKind.Slct(rwmode)
-                Case UnitInfo.Pulse
+                Case DEF_UNIT_KIND_PULSE
                     gMR440AU_ScaleInfo(rwmode).Slct = UnitInfo.Pulse
                     gMR440AU_ScaleInfo(rwmode).BefSlct = UnitInfo.Pulse
-                Case UnitInfo.mm
+                Case DEF_UNIT_KIND_MM
                     gMR440AU_ScaleInfo(rwmode).Slct = UnitInfo.mm
                     gMR440AU_ScaleInfo(rwmode).BefSlct = UnitInfo.mm
-                Case UnitInfo.um
+                Case DEF_UNIT_KIND_UM
                     gMR440AU_ScaleInfo(rwmode).Slct = UnitInfo.um
                     gMR440AU_ScaleInfo(rwmode).BefSlct = UnitInfo.um
-                Case UnitInfo.inch
+                Case DEF_UNIT_KIND_INCH
                     gMR440AU_ScaleInfo(rwmode).Slct = UnitInfo.inch
                     gMR440AU_ScaleInfo(rwmode).BefSlct = UnitInfo.inch
                 Case Else

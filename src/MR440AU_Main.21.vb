@@ -16,6 +16,11 @@ Partial Public Class MR440AU_Main
     Private Const DEF_SUCCEED As Integer = 1
     Private Const DEF_SERACH_TAG_NONE As Integer = -1
     Private Const DEF_OPEHIS_TAG_END As Integer = -1
+    ' Unit codes of the history's [Scale Unit] line (0 pulse to 3 inch, Slct - 1 as written).
+    Private Const DEF_UNIT_KIND_PULSE As Integer = 0
+    Private Const DEF_UNIT_KIND_MM As Integer = 1
+    Private Const DEF_UNIT_KIND_UM As Integer = 2
+    Private Const DEF_UNIT_KIND_INCH As Integer = 3
 #End Region
 
 #Region "構造体定義"

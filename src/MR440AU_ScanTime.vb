@@ -89,11 +89,14 @@ Public Class MR440AU_ScanTime
         End If
 
         ' Hide rather than Close keeps this instance alive for reuse.
+        ' DialogResult ends ShowDialog where Hide alone does not (Mono).
+        Me.DialogResult = DialogResult.OK
         Me.Hide()
 
     End Sub
 
     Private Sub Cancel_Mng_Scale_Click(sender As Object, e As EventArgs) Handles Cancel_Mng_Scale.Click
+        Me.DialogResult = DialogResult.Cancel
         Me.Hide()
 
     End Sub
