@@ -110,12 +110,6 @@ Partial Public Class MR440AU_Main
 
         Select Case Select_PrgMode
             Case 1
-                ' All four toggles are set before the axis checks, so every marked axis in this
-                ' mode goes through the confirmation and EDI branch.
-                PegStopState(1) = 1
-                PegStopState(2) = 1
-                PegStopState(3) = 1
-                PegStopState(4) = 1
 
                 'PROGRAM INDEX
 
