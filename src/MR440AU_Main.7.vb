@@ -8,7 +8,7 @@ Partial Public Class MR440AU_Main
     'プリセット値の変換数
     '****************************************************************************
 
-    Private Sub Slct_SpeedUpDown_Rate_TextChanged(sender As Object, e As System.EventArgs) Handles Slct_SpeedUpDown_Rate.TextChanged
+    Private Sub Slct_SpeedUpDown_Rate_TextChanged(sender As Object, e As System.EventArgs) Handles Slct_SpeedUpDown_Rate.TextChanged, Slct_SpeedUpDown_Rate.SelectedIndexChanged
         '***********************************************************************************
         '   機能        : Updown(RATE) TextChangeイベント
         '   機能説明    : 速度変更のUpDown値を変更する
