@@ -347,16 +347,17 @@ Partial Public Class MR440AU_Main
                 'デバック用リストボックス表示        
                 Label18.Show()
                 Disp_DebugError.Show()
-                Me.Width = 895
-                Me.Height = 837
+                ' Sizes for the design font cell 6 x 12 (AutoScaleDimensions), scaled to the font in use.
+                Me.Width = 895 * CurrentAutoScaleDimensions.Width / 6
+                Me.Height = 837 * CurrentAutoScaleDimensions.Height / 12
                 ' Records whether the debug display is currently shown.
                 dbgListMng = True
             ElseIf e.KeyCode = Keys.F3 Then
                 'デバック用リストボックス非表示
                 Label18.Hide()
                 Disp_DebugError.Hide()
-                Me.Width = 895
-                Me.Height = 687
+                Me.Width = 895 * CurrentAutoScaleDimensions.Width / 6
+                Me.Height = 687 * CurrentAutoScaleDimensions.Height / 12
                 dbgListMng = False
             End If
         End If
