@@ -35,7 +35,7 @@ Public Class PanelMain
                            Ui.WaitFor(Function() Application.OpenForms.OfType(Of MR440AU_Main).Any(Function(m) m.Visible), 20000)
                            Main = Application.OpenForms.OfType(Of MR440AU_Main).First()
                            Invoke(Main, "MR_Main_Activated", Main, EventArgs.Empty)
-                           Assert.True(Ui.WaitFor(Function() CType(Field(Main, "_RcvMng_Timer"), Timer).Enabled, 30000), String.Join("/", a.Seen))
+                           Assert.True(Ui.WaitFor(Function() Ctl(Of TextBox)(Main, "Set_CSpeed_U").Text <> "", 30000), String.Join("/", a.Seen))
                        End Using
                    End Sub)
         Catch
@@ -389,7 +389,7 @@ Public Class PanelTests
                    Idle()
                    Dim pm = DirectCast(Field(M, "mMR440AU_ParameterMode"), MR440AU_ParameterMode)
                    pm.gFw_ParameterMode.Mode(4).Servo_Alarm_Enable = 1
-                   CType(Field(M, "_ReadReq_Timer"), Timer).Enabled = False
+                   CType(Field(M, "ReadReq_Timer"), Timer).Enabled = False
                    Invoke(M, "Wait_CycleRead_Rcv")
                    Invoke(M, "Dev1_AnalyzeReceivedCommand", "INR X41, Y42, Z40, U80, 00000000")
                    Handler("ReadReq_Timer_Tick")
