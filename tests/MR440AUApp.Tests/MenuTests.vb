@@ -13,7 +13,8 @@ Public Class MenuTests
 
     Public Sub New()
         Directory.CreateDirectory(mDir)
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", mDir)
+        ' Without MONO_IOMAP the program's "\Melroria\MR440AU\" makes one name inside "cfg"'s folder.
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(mDir, "cfg"))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -40,8 +41,8 @@ Public Class MenuTests
         Return DirectCast(main.GetType().GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(main), ToolStripMenuItem)
     End Function
 
-    Private Shared Function Timer(main As MR440AU_Main) As Timer
-        Return DirectCast(main.GetType().GetProperty("ReadReq_Timer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(main), Timer)
+    Private Shared Function Timer(main As MR440AU_Main, Optional name As String = "ReadReq_Timer") As Timer
+        Return DirectCast(main.GetType().GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(main), Timer)
     End Function
 
     ''' <summary>Runs a menu item, each modal window answered in turn; returns what was seen.</summary>
@@ -111,6 +112,47 @@ Public Class MenuTests
                        main.Dispose()
                    End Try
                End Sub)
+    End Sub
+
+    ' J19 online: after Open the download is offered; Yes to the parameters sends them to the
+    ' controller (stand-in), No to the program sends none.
+    <Fact>
+    Public Sub OpenOnlineOffersTheDownload()
+        Using c As New ControllerStandIn()
+            Ui.Run(Sub()
+                       gMR440AU_Select.gSerialPort = Nothing
+                       Dim splash As New MR440AU_Splash
+                       Dim main As MR440AU_Main
+                       Using a As New Answerer(Click("Ret_Slct_OK", Sub(f) Ui.WaitFor(Function() Ctl(Of ComboBox)(f, "Slct_MR440AU_List").Items.Count > 0, 10000)),
+                                               New Action(Of Form)(Sub(f) Return), DialogResult.No)
+                           splash.Show()
+                           Assert.True(Ui.WaitFor(Function() Application.OpenForms.OfType(Of MR440AU_Main).Any(Function(m) m.Visible), 15000))
+                           main = Application.OpenForms.OfType(Of MR440AU_Main).First()
+                           Invoke(main, "MR_Main_Activated", main, EventArgs.Empty)
+                           Assert.True(Ui.WaitFor(Function() Not Timer(main, "UpLoad_Timer").Enabled AndAlso Not Timer(main, "PrgUpLoad_Timer").Enabled AndAlso
+                                                      Timer(main, "RcvMng_Timer").Enabled, 15000))
+                       End Using
+                       Try
+                           gCSVFilePath = mDir & Path.DirectorySeparatorChar
+                           gCSVFileName = "online.csv"
+                           DirectCast(Field(main, "mMR440AU_ParameterMode"), MR440AU_ParameterMode).gAp_ParameterMode.Parameter(1).Acceleration_Rate = 555
+                           Menu(main, "SaveSToolStripMenuItem", FileOk)
+                           Assert.Equal({"DialogForm", mMain_Open_ConfirmDownLoad_Message, mMain_Open_ConfirmDownLoadParameter_Message, "MR440AU_UpLoadDownLoad", mMain_Open_ConfirmDownLoadProgram_Message},
+                                        Menu(main, "OpenOToolStripMenuItem", FileOk, DialogResult.Yes, DialogResult.Yes, New Action(Of Form)(Sub(f) Return), DialogResult.No))
+                       Finally
+                           Timer(main).Enabled = False
+                           Timer(main, "RcvMng_Timer").Enabled = False
+                           Invoke(main, "Clear_MngSerialPort", True)
+                           main.Dispose()
+                           splash.Dispose()
+                       End Try
+                   End Sub)
+            Dim sp = Activator.CreateInstance(GetType(MR_ComPort).Assembly.GetType("System.IO.Ports.SerialPort"), "COM3")
+            sp.Open()
+            sp.Write("ACS X" & vbCr)
+            Assert.Equal("ACS X022B", sp.ReadTo(vbCrLf))
+            sp.Close()
+        End Using
     End Sub
 
     ' J19's checks: a section out of order and a value out of range each stop the read with the
@@ -277,6 +319,19 @@ Public Class MenuTests
                    Finally
                        main.Dispose()
                    End Try
+               End Sub)
+    End Sub
+
+    ' J5 when the history cannot be written (a folder stands in its place): the program still closes.
+    <Fact>
+    Public Sub ExitClosesEvenWhenTheHistoryCannotBeWritten()
+        Ui.Run(Sub()
+                   Dim main = StartOffline()
+                   Dim his = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Melroria\MR440AU\MR440AU_OpeHisXMode1.txt"
+                   File.Delete(his)
+                   Directory.CreateDirectory(his)
+                   Menu(main, "ExitXToolStripMenuItem")
+                   Assert.True(main.IsDisposed)
                End Sub)
     End Sub
 
