@@ -66,6 +66,7 @@ Module ControllerStandIn
                 If ch = vbCr Then
                     Dim reply = Answer(line.ToString())
                     line.Clear()
+                    If reply Is Nothing Then Continue For
                     Dim b = Latin1.GetBytes(reply & vbCrLf)
                     output.Write(b, 0, b.Length)
                     output.Flush()
@@ -110,8 +111,11 @@ Module ControllerStandIn
                 Case "VER"
                     Return "VER 1.00-00-0"
                 Case "SC0"
-                    If arg <> "" Then Rate = CInt(arg.Split(","c)(0))
-                    Return If(arg = "", "SC0 " & Rate & ",8,1,0", cmd)
+                    If arg = "" Then Return "SC0 " & Rate & ",8,1,0"
+                    Dim old = Rate
+                    Rate = CInt(arg.Split(","c)(0))
+                    ' The echo goes out at the old rate: a port that has moved to the new one cannot read it.
+                    Return If(Rate = old, cmd, Nothing)
                 Case "POS"
                     For a = 0 To 3
                         Advance(a)

@@ -165,7 +165,7 @@ Public Class ConnectionTests
     <Fact>
     Public Sub ScanSkipsRateThatSC0DoesNotReport()
         Using c As New ControllerStandIn()
-            Raw("SC0 38400,8,1,0,1")
+            Assert.Equal("SC0 38400,8,1,0", Raw("SC0 38400,8,1,0,1" & vbCr & "SC0")) ' the new rate's echo is not readable
             Ui.Run(Sub() RunSelect())
             Assert.Equal(38400, gMR440AU_Select.BaudRate)
             Assert.Equal("38400bps", gMR440AU_Select.Speed)

@@ -22,18 +22,17 @@ Public Module Ui
             mThread.Start()
         End If
         Dim failure As Exception = Nothing
-        Using done As New ManualResetEventSlim()
-            mWork.Add(Sub()
-                          Try
-                              body()
-                          Catch ex As Exception
-                              failure = ex
-                          Finally
-                              done.Set()
-                          End Try
-                      End Sub)
-            done.Wait()
-        End Using
+        Dim done As New ManualResetEventSlim()
+        mWork.Add(Sub()
+                      Try
+                          body()
+                      Catch ex As Exception
+                          failure = ex
+                      Finally
+                          done.Set()
+                      End Try
+                  End Sub)
+        If Not done.Wait(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("The UI thread did not finish the test body in 3 minutes.")
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
