@@ -1,26 +1,11 @@
 Imports System.Linq
-Imports System.Reflection
 Imports System.Windows.Forms
 
 ''' <summary>J1, J2, J4 and the checks they rest on, against the controller stand-in.</summary>
 Public Class ConnectionTests
-    Private Const Any As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
     Private Const Unit As String = "00(COM3) : MR440AU 4axis Motion Controller"
     ''' <summary>The answer for a dialog that closes itself (the parameter upload).</summary>
     Private Shared ReadOnly Leave As Action(Of Form) = Sub(f) Return
-
-    Private Shared Function Member(o As Object, name As String) As Object
-        Dim p = o.GetType().GetProperty(name, Any)
-        Return If(p IsNot Nothing, p.GetValue(o), o.GetType().GetField(name, Any).GetValue(o))
-    End Function
-
-    Private Shared Function Call_(o As Object, name As String, ParamArray args As Object()) As Object
-        Return o.GetType().GetMethod(name, Any).Invoke(o, args)
-    End Function
-
-    Private Shared Function Ctl(Of T As Control)(f As Control, name As String) As T
-        Return DirectCast(f.Controls.Find(name, True)(0), T)
-    End Function
 
     ''' <summary>Works the selection dialog: waits for its scan, runs the steps, then clicks OK.</summary>
     Private Shared Function Pick(Optional steps As Action(Of Form) = Nothing) As Action(Of Form)
@@ -51,19 +36,12 @@ Public Class ConnectionTests
     ''' the window manager would), the parameter upload and the program-upload question (No).
     ''' </summary>
     Private Shared Sub Connect(main As MR440AU_Main, Optional activate As Boolean = True)
-        If activate Then Call_(main, "MR_Main_Activated", main, EventArgs.Empty)
-        Dim upload = DirectCast(Member(main, "UpLoad_Timer"), Timer)
-        Dim question = DirectCast(Member(main, "PrgUpLoad_Timer"), Timer)
-        Dim rcv = DirectCast(Member(main, "RcvMng_Timer"), Timer)
+        If activate Then Invoke(main, "MR_Main_Activated", main, EventArgs.Empty)
+        Dim upload = DirectCast(Field(main, "UpLoad_Timer"), Timer)
+        Dim question = DirectCast(Field(main, "PrgUpLoad_Timer"), Timer)
+        Dim rcv = DirectCast(Field(main, "RcvMng_Timer"), Timer)
         Assert.True(Ui.WaitFor(Function() Not upload.Enabled AndAlso Not question.Enabled AndAlso Not MR440AU_Main.Get_UpLoadFlag() AndAlso
                                    rcv.Enabled AndAlso Ctl(Of TextBox)(main, "Set_Pos_X").Text <> "", 15000))
-    End Sub
-
-    Private Shared Sub Disconnect(main As MR440AU_Main)
-        DirectCast(Member(main, "ReadReq_Timer"), Timer).Enabled = False
-        DirectCast(Member(main, "RcvMng_Timer"), Timer).Enabled = False
-        Call_(main, "Clear_MngSerialPort", True)
-        main.Dispose()
     End Sub
 
     ''' <summary>J1: splash, selection lists the controller, OK, parameters uploaded, main window polls.</summary>
@@ -90,7 +68,7 @@ Public Class ConnectionTests
                                com.SendCommand(gMR440AU_Select.gSerialPort, "PIC 500" & vbCr)
                                Assert.True(Ui.WaitFor(Function() Ctl(Of TextBox)(main, "Set_Pos_X").Text = "500"))
                            Finally
-                               Disconnect(main)
+                               EndMain(main)
                                splash.Dispose()
                            End Try
                        End Using
@@ -122,7 +100,7 @@ Public Class ConnectionTests
                                com.SendCommand(gMR440AU_Select.gSerialPort, "PIC 200" & vbCr)
                                Assert.True(Ui.WaitFor(Function() Ctl(Of TextBox)(main, "Set_Pos_X").Text = "200"))
                            Finally
-                               Disconnect(main)
+                               EndMain(main)
                                splash.Dispose()
                            End Try
                        End Using
@@ -177,11 +155,11 @@ Public Class ConnectionTests
     Public Sub VerReplyNeedsThreeParts()
         Ui.Run(Sub()
                    Using dlg As New MR440AU_Select()
-                       Assert.Equal(-1, Call_(dlg, "AnalyzeVERCommand", "VER 1.00-00"))
-                       Assert.Equal(-1, Call_(dlg, "AnalyzeVERCommand", "VER 1.00-00-0-1"))
-                       Assert.Equal(1, Call_(dlg, "AnalyzeVERCommand", "VER 1.00-02-5"))
-                       Assert.Equal("02", Member(dlg, "RcvRel"))
-                       Assert.Equal(2, Member(dlg, "RcvMode"))
+                       Assert.Equal(-1, Invoke(dlg, "AnalyzeVERCommand", "VER 1.00-00"))
+                       Assert.Equal(-1, Invoke(dlg, "AnalyzeVERCommand", "VER 1.00-00-0-1"))
+                       Assert.Equal(1, Invoke(dlg, "AnalyzeVERCommand", "VER 1.00-02-5"))
+                       Assert.Equal("02", Field(dlg, "RcvRel"))
+                       Assert.Equal(2, Field(dlg, "RcvMode"))
                    End Using
                End Sub)
     End Sub

@@ -11,7 +11,6 @@ Public Class IOTests
     End Function
 
     Private Shared Sub Disconnect(main As MR440AU_Main)
-        DirectCast(Field(main, "ReadReq_Timer"), Timer).Enabled = False
         DirectCast(Field(main, "mMR440AU_IO"), Form).Dispose()
         EndMain(main)
     End Sub

@@ -140,10 +140,7 @@ Public Class MenuTests
                            Assert.Equal({"DialogForm", mMain_Open_ConfirmDownLoad_Message, mMain_Open_ConfirmDownLoadParameter_Message, "MR440AU_UpLoadDownLoad", mMain_Open_ConfirmDownLoadProgram_Message},
                                         Menu(main, "OpenOToolStripMenuItem", FileOk, DialogResult.Yes, DialogResult.Yes, New Action(Of Form)(Sub(f) Return), DialogResult.No))
                        Finally
-                           Timer(main).Enabled = False
-                           Timer(main, "RcvMng_Timer").Enabled = False
-                           Invoke(main, "Clear_MngSerialPort", True)
-                           main.Dispose()
+                           EndMain(main)
                            splash.Dispose()
                        End Try
                    End Sub)

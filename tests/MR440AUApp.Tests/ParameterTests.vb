@@ -84,6 +84,8 @@ Friend Module Reach
     End Function
 
     Sub EndMain(main As MR440AU_Main)
+        DirectCast(Field(main, "ReadReq_Timer"), Timer).Enabled = False
+        DirectCast(Field(main, "RcvMng_Timer"), Timer).Enabled = False
         Invoke(main, "Clear_MngSerialPort", True)
         main.Dispose()
     End Sub

@@ -93,10 +93,7 @@ Public Class ProgramTransferTests
                                Assert.True(Ui.WaitFor(Function() Not MR440AU_Main.Get_UpLoadFlag() AndAlso Not question.Enabled AndAlso gMR440AU_Running_Mng = 0, 20000))
                                body(main, DirectCast(Field(main, "mMR440AU_ProgramEdit"), MR440AU_ProgramEdit), a)
                            Finally
-                               DirectCast(Field(main, "_ReadReq_Timer"), Timer).Enabled = False
-                               DirectCast(Field(main, "_RcvMng_Timer"), Timer).Enabled = False
-                               Invoke(main, "Clear_MngSerialPort", True)
-                               main.Dispose()
+                               EndMain(main)
                                splash.Dispose()
                            End Try
                        End Using
