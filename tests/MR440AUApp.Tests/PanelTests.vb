@@ -93,7 +93,10 @@ Public Class PanelTests
         Ui.WaitFor(Function() MR440AU_Main.Get_PrgIndxReg(1) <> 0)
         Return MR440AU_Main.Get_PrgIndxReg(1)
     End Function
-    ''' <summary>Everything stopped and ended (EMG STOP), positions cleared, axes and unit reset.</summary>
+    ''' <summary>
+    ''' Everything stopped and ended (EMG STOP), positions cleared, axes and unit reset. It ends
+    ''' after a pause as a user's next click would, so the replies to those commands have come.
+    ''' </summary>
     Private Sub Idle()
         C(Of Button)("Stop_EMG").PerformClick()
         For Each a In "XYZU"
@@ -106,6 +109,7 @@ Public Class PanelTests
         For i = 1 To 4
             gMR440AU_ScaleInfo(i).Slct = 1
         Next
+        Ui.WaitFor(Function() False, 300)
     End Sub
     Private Sub JogMode(name As String)
         C(Of RadioButton)("Slct_JogMode_" & name).PerformClick()
