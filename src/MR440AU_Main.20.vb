@@ -166,7 +166,6 @@ Partial Public Class MR440AU_Main
         ' Passing False overwrites any existing file, so stopping part-way leaves a shortened file
         ' in place of the previous one. The folder must already exist, or the constructor throws.
         ' The Using block closes the file on every Exit Do.
-        Try
         Using sWriter As New StreamWriter(FilePath, False, Encoding.GetEncoding("Shift_JIS"))
             Idx = 0
 
@@ -214,10 +213,6 @@ Partial Public Class MR440AU_Main
                 Idx = Idx + 1
             Loop
         End Using
-        Catch ex As Exception
-            ' Unwritable history: -1, and the close or reconnect that called this goes on.
-            Ret = -1
-        End Try
 
         Save_OperationHistory = Ret
 

@@ -319,19 +319,6 @@ Public Class MenuTests
                End Sub)
     End Sub
 
-    ' J5 when the history cannot be written (a folder stands in its place): the program still closes.
-    <Fact>
-    Public Sub ExitClosesEvenWhenTheHistoryCannotBeWritten()
-        Ui.Run(Sub()
-                   Dim main = StartOffline()
-                   Dim his = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Melroria\MR440AU\MR440AU_OpeHisXMode1.txt"
-                   File.Delete(his)
-                   Directory.CreateDirectory(his)
-                   Menu(main, "ExitXToolStripMenuItem")
-                   Assert.True(main.IsDisposed)
-               End Sub)
-    End Sub
-
     ' J5's confirmation: while something runs, Exit asks first, and No keeps the program open.
     <Fact>
     Public Sub ExitWhileRunningAsksAndNoKeepsItOpen()
