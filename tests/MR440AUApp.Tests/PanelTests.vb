@@ -420,16 +420,17 @@ Public Class PanelTests
                    C(Of CheckBox)("Slct_ProgIndxAxis_Z").Checked = True
                    C(Of NumericUpDown)("Set_ProgIndx_REG").Value = 7
                    MR440AU_Main.Set_ABSQuestionMng(True)
+                   Dim pe = DirectCast(Field(M, "mMR440AU_ProgramEdit"), MR440AU_ProgramEdit)
+                   Dim row = ProgramEditTests.Grid(pe).Rows(7)
+                   Dim y = row.Cells(7).Value
                    Using a As New Answerer(Click("Slct_ABSSet_Yes"))
                        C(Of Button)("Disp_ABSPositionSet").PerformClick()
                        Assert.Equal({"MR440AU_ABSQuestion"}, a.Seen)
                    End Using
-                   Dim pe = DirectCast(Field(M, "mMR440AU_ProgramEdit"), MR440AU_ProgramEdit)
-                   Dim row = ProgramEditTests.Grid(pe).Rows(7)
                    Assert.True(pe.Visible)
                    Assert.Equal({"ABS", "300", SpeedInfo(1).Mode.ToString(), "0"}, {1, 2, 3, 4}.Select(Function(i) CStr(row.Cells(i).Value)))
                    Assert.Equal("ABS", CStr(row.Cells(14).Value))
-                   Assert.Equal("", CStr(row.Cells(7).Value))
+                   Assert.Equal(y, row.Cells(7).Value)   ' Y unchecked: untouched
                    Assert.Equal(8D, C(Of NumericUpDown)("Set_ProgIndx_REG").Value)
                End Sub)
     End Sub

@@ -8,13 +8,15 @@ Imports System.Windows.Forms
 ''' Runs test code on one long-lived UI thread, as the program runs on one, and pumps its messages.
 ''' </summary>
 Public Module Ui
-    Private ReadOnly mWork As New System.Collections.Concurrent.BlockingCollection(Of Action)
+    Private mWork As System.Collections.Concurrent.BlockingCollection(Of Action)
     Private mThread As Thread
 
     Public Sub Run(body As Action)
         If mThread Is Nothing Then
+            Dim work As New System.Collections.Concurrent.BlockingCollection(Of Action)
+            mWork = work
             mThread = New Thread(Sub()
-                                     For Each a In mWork.GetConsumingEnumerable()
+                                     For Each a In work.GetConsumingEnumerable()
                                          a()
                                      Next
                                  End Sub) With {.IsBackground = True}
@@ -32,7 +34,16 @@ Public Module Ui
                           done.Set()
                       End Try
                   End Sub)
-        If Not done.Wait(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("The UI thread did not finish the test body in 3 minutes.")
+        If Not done.Wait(TimeSpan.FromMinutes(3)) Then
+            ' The stuck thread keeps its body; the next test gets a new UI thread, and the stuck
+            ' thread's windows are closed where it still pumps messages.
+            mWork.CompleteAdding()
+            mThread = Nothing
+            For Each f In Application.OpenForms.Cast(Of Form)().ToList()
+                f.BeginInvoke(New Action(AddressOf f.Dispose))
+            Next
+            Throw New TimeoutException("The UI thread did not finish the test body in 3 minutes.")
+        End If
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
