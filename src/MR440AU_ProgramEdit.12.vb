@@ -406,6 +406,10 @@ Partial Public Class MR440AU_ProgramEdit
                 ' DropDown lets the user type a command instead of only picking from the list, so
                 ' typed text must be checked against the command table.
                 comb.DropDownStyle = ComboBoxStyle.DropDown
+                ' Under Mono the editor shared by the cells keeps the last cell's command: start from
+                ' this cell's own, selected so that typing replaces it.
+                comb.SelectedIndex = comb.FindStringExact(dgv.CurrentCell.FormattedValue)
+                comb.SelectAll()
             End If
         End If
     End Sub

@@ -118,4 +118,25 @@ Public Class ProgramEditTests
                    pe.Close()
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub J28_EnterAndLeaveCmdCell_KeepsItsCommand()
+        Ui.Run(Sub()
+                   Dim pe = NewEditor()
+                   Dim g = Grid(pe)
+                   g(1, 9).Value = "INC" : g(2, 9).Value = "100"
+                   ' WTU picked from the list in another line, then the INC cell entered and left.
+                   g.CurrentCell = g(1, 0)
+                   g.BeginEdit(True)
+                   Dim cb = CType(g.EditingControl, ComboBox)
+                   cb.SelectedIndex = cb.FindStringExact("WTU")
+                   g.CurrentCell = g(1, 9)
+                   g.BeginEdit(True)
+                   Assert.Equal("INC", g.EditingControl.Text)
+                   g.CurrentCell = g(1, 10)
+                   Ui.WaitFor(Function() False, 100)
+                   Assert.Equal({"WTU", "INC", "100"}, {g(1, 0).Value, g(1, 9).Value, g(2, 9).Value})
+                   pe.Close()
+               End Sub)
+    End Sub
 End Class
