@@ -490,6 +490,12 @@ EndRtn:
     ''' Chk_Disp_DataPulse, so pulse columns that are already shown stay visible.
     ''' </summary>
     Private Sub MR440AU_ProgramEdit_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+        ' Mono's grid starts a cell edit on Ctrl+C/V/X and types the key there: its shortcuts run
+        ' here, before the grid sees the key.
+        If DGV_Program.Focused AndAlso e.Control AndAlso (e.KeyCode = Keys.C OrElse e.KeyCode = Keys.V OrElse e.KeyCode = Keys.X) Then
+            DGV_Program_KeyDown(DGV_Program, e)
+            e.Handled = True
+        End If
         If e.Control = True And e.Shift = True Then '2020.12.2 INSERT
             If e.KeyCode = Keys.F1 Then
                 Chk_Disp_DataPulse.Visible = True '2020.12.2 INSERT

@@ -30,6 +30,11 @@ Public Class ProgramEditTests
         g.CurrentCell = g(col, row + 1)
         Ui.WaitFor(Function() False, 100)
     End Sub
+    ''' <summary>Presses keys on the window through the X server, as a user does (xdotool).</summary>
+    Private Shared Sub Press(f As Form, keys As String)
+        Diagnostics.Process.Start("xdotool", "key --window " & f.Handle.ToString() & " " & keys).WaitForExit()
+        Ui.WaitFor(Function() False, 300)
+    End Sub
     Private Shared Sub Sel(g As DataGridView, c1 As Integer, r1 As Integer, c2 As Integer, r2 As Integer)
         g.ClearSelection()
         For r = r1 To r2
@@ -136,6 +141,27 @@ Public Class ProgramEditTests
                    g.CurrentCell = g(1, 10)
                    Ui.WaitFor(Function() False, 100)
                    Assert.Equal({"WTU", "INC", "100"}, {g(1, 0).Value, g(1, 9).Value, g(2, 9).Value})
+                   pe.Close()
+               End Sub)
+    End Sub
+
+    ' J30 by keyboard: Ctrl+C on a line and Ctrl+V on another run the grid's copy and paste, and
+    ' no cell takes the keys as typed text.
+    <Fact>
+    Public Sub J30_CtrlCCtrlV_CopiesTheLine()
+        Ui.Run(Sub()
+                   Dim pe = NewEditor()
+                   Dim g = Grid(pe)
+                   g(1, 0).Value = "ABS" : g(2, 0).Value = "500" : g(5, 0).Value = "OFFLINE"
+                   g.Focus()
+                   g.CurrentCell = g(5, 0)
+                   Sel(g, 1, 0, 5, 0)
+                   Press(pe, "ctrl+c")
+                   g.CurrentCell = g(1, 5)
+                   Press(pe, "ctrl+v")
+                   g.CurrentCell = g(1, 6)
+                   Ui.WaitFor(Function() False, 100)
+                   Assert.Equal({"ABS", "500", "OFFLINE"}, {g(1, 5).Value, g(2, 5).Value, g(5, 5).Value})
                    pe.Close()
                End Sub)
     End Sub
