@@ -56,10 +56,11 @@ Public Class MR440AU_IOTitleEdit
 
     Private Sub Edit_IOEdit_New_Validating(sender As Object, e As CancelEventArgs) Handles Edit_IOEdit_New.Validating
         ' Runs as focus leaves the box, so an empty name is replaced by the current one instead of
-        ' being kept.
+        ' being kept; the box keeps the focus, so the name typed next goes into it.
         If Edit_IOEdit_New.Text = "" Then
             Call MessageBox.Show(MR440AU_Message.mIO_Edit_SpaceError_Message, MR440AU_Message.mComm_Info_Error)
             Edit_IOEdit_New.Text = mNowSignal_Name
+            e.Cancel = True
         End If
     End Sub
 

@@ -125,4 +125,37 @@ Public Class IOTests
                    main.Close()
                End Sub)
     End Sub
+
+    ' J34: after the empty-name message the box keeps the focus, so what the user types next goes
+    ' into it.
+    <Fact>
+    Public Sub J34_BoxKeepsTheFocusAfterTheEmptyNameMessage()
+        Ui.Run(Sub()
+                   Dim main = StartMain(Click("Btn_OK"), DialogResult.OK)
+                   Dim io = OpenIO(main)
+                   Dim focusAfter As String = Nothing
+                   Dim emptyTheBox As Action(Of Form) =
+                       Sub(f)
+                           Dim box = Ctl(Of TextBox)(f, "Edit_IOEdit_New")
+                           f.BeginInvoke(New Action(Sub()
+                                                        ' The user empties the box and goes to OK: the box's check shows the message.
+                                                        box.Select()
+                                                        box.Text = ""
+                                                        Ctl(Of Button)(f, "OK_IOEdit").Select()
+                                                        focusAfter = If(box.Focused, box.Name, f.ActiveControl?.Name)
+                                                        Ctl(Of Button)(f, "Cancel_IOEdit").PerformClick()
+                                                    End Sub))
+                       End Sub
+                   Using a As New Answerer(emptyTheBox, DialogResult.OK)
+                       Try
+                           Ctl(Of CheckBox)(io, "Chk_NameChange").Checked = True
+                           Invoke(io, "EX_OUTP0_DoubleClick", io, EventArgs.Empty)
+                           Assert.Equal({"MR440AU_IOTitleEdit", mIO_Edit_SpaceError_Message}, a.Seen)
+                           Assert.Equal("Edit_IOEdit_New", focusAfter)
+                       Finally
+                           Disconnect(main)
+                       End Try
+                   End Using
+               End Sub)
+    End Sub
 End Class
