@@ -545,11 +545,26 @@ Partial Public Class MR440AU_ParameterMode
         ' the menu used while a cell holds an uncommitted value.
         MenuStrip1.Enabled = False
         Btn_Exit.Enabled = False
+        ' Mono reads the typed text back as the type of the value the cell holds before it raises
+        ' CellValidating; a non-number fails there as a number and the edit cannot end. Held as
+        ' text, the entry reaches CellValidating as it does on Windows.
+        DGV_Parameter(e.ColumnIndex, e.RowIndex).Value = CStr(DGV_Parameter(e.ColumnIndex, e.RowIndex).Value)
     End Sub
     Private Sub DGV_Parameter_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles DGV_Parameter.CellEndEdit
-        ' CellEndEdit also fires when an edit is cancelled, so the controls always come back.
+        ' On Windows CellEndEdit also fires when an edit is cancelled; under Mono ControlRemoved
+        ' below brings the controls back then.
         MenuStrip1.Enabled = True
         Btn_Exit.Enabled = True
+    End Sub
+    Private Sub DGV_Parameter_ControlRemoved(sender As Object, e As ControlEventArgs) Handles DGV_Parameter.ControlRemoved
+        ' Mono takes the editing box out of the grid when an edit ends. When Esc cancels it, Mono
+        ' raises no CellEndEdit and passes the box's focus to the tab control, where typing no
+        ' longer reaches the grid.
+        Dim wDgv As DataGridView = CType(sender, DataGridView)
+        If wDgv.IsCurrentCellInEditMode Then Exit Sub
+        MenuStrip1.Enabled = True
+        Btn_Exit.Enabled = True
+        If e.Control.Focused Then wDgv.Focus()
     End Sub
     Private Sub Tab_ParameterMode_Selecting(ByVal sender As Object, ByVal e As System.Windows.Forms.TabControlCancelEventArgs) Handles Tab_ParameterMode.Selecting
     End Sub

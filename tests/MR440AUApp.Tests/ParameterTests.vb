@@ -152,6 +152,33 @@ Public Class ParameterTests
                    End Try
                End Sub)
     End Sub
+
+    ' J26: a non-number gets the same message and old value as a value out of range, and the
+    ' window's menus and Exit, off while a cell is edited, come back; also after Esc.
+    <Fact>
+    Public Sub NonNumberIsRefusedAndTheWindowStaysUsable()
+        Ui.Run(Sub()
+                   Dim pm As New MR440AU_ParameterMode
+                   Dim p = Ctl(Of DataGridView)(pm, "DGV_Parameter")
+                   Dim usable = Function() DirectCast(Field(pm, "MenuStrip1"), MenuStrip).Enabled AndAlso Ctl(Of Button)(pm, "Btn_Exit").Enabled
+                   Try
+                       pm.ParameterMode_NonConnectInit()
+                       pm.Show()
+                       Using a As New Answerer(DialogResult.OK)
+                           EditParam(pm, 5, 2, "abc")
+                           Assert.Equal({mParamMode_ParameterInput_Error_Message}, a.Seen)
+                       End Using
+                       Assert.Equal(pm.gAp_ParameterMode.Parameter(2).Drive_Speed3, Cell(pm, "DGV_Parameter", 5, 2))
+                       Assert.True(usable())
+                       p.BeginEdit(False)
+                       p.EditingControl.Text = "7"
+                       p.CancelEdit()
+                       Assert.True(usable())
+                   Finally
+                       pm.Dispose()
+                   End Try
+               End Sub)
+    End Sub
 End Class
 
 ''' <summary>The program started against the controller stand-in once for the transfer tests.</summary>
