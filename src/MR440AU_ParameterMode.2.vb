@@ -330,6 +330,8 @@ Partial Public Class MR440AU_ParameterMode
 
         'DataGridViewの設定
         DGV_Hsearch.ColumnCount = 5
+        ' Without this the twelfth row (DevCounter Clear) is the grid's blank new-row line.
+        DGV_Hsearch.AllowUserToAddRows = False
         DGV_Hsearch.RowCount = 12
 
         DGV_Hsearch.Columns(0).HeaderText = ""
