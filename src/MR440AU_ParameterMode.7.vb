@@ -690,6 +690,60 @@ Partial Public Class MR440AU_ParameterMode
         End If
 
     End Sub
+
+    Private Sub DGV_Mode_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles DGV_Mode.CellFormatting, DGV_Hsearch.CellFormatting
+        ' Mono's combo cell shows its number; the text for it comes from the cell's table.
+        If e.RowIndex < 0 OrElse Not TypeOf e.Value Is Integer Then Exit Sub
+        Dim wCell As DataGridViewComboBoxCell = TryCast(CType(sender, DataGridView)(e.ColumnIndex, e.RowIndex), DataGridViewComboBoxCell)
+        If wCell Is Nothing Then Exit Sub
+        For Each wRow As DataRow In CType(wCell.DataSource, DataTable).Rows
+            If wRow("Num") = e.Value Then
+                e.Value = wRow("Value")
+                e.FormattingApplied = True
+                Exit For
+            End If
+        Next
+    End Sub
+
+    Private Sub DGV_Mode_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles DGV_Mode.EditingControlShowing, DGV_Hsearch.EditingControlShowing
+        ' Mono's combo editor starts on its first entry and raises no CurrentCellDirtyStateChanged:
+        ' it starts on the cell's number here, and a choice ends the edit as the dirty-state
+        ' handlers do.
+        Dim wCmb As ComboBox = TryCast(e.Control, ComboBox)
+        If wCmb Is Nothing Then Exit Sub
+        wCmb.SelectedValue = CType(sender, DataGridView).CurrentCell.Value
+        RemoveHandler wCmb.SelectedIndexChanged, AddressOf DGV_Combo_SelectedIndexChanged
+        AddHandler wCmb.SelectedIndexChanged, AddressOf DGV_Combo_SelectedIndexChanged
+    End Sub
+
+    Private Sub DGV_Combo_SelectedIndexChanged(sender As Object, e As EventArgs)
+        ' Posted, so it finds the edit still open only where the dirty-state handlers did not run.
+        BeginInvoke(New Action(Sub()
+                                   Dim wDgv As DataGridView = CType(sender, IDataGridViewEditingControl).EditingControlDataGridView
+                                   Dim wCmb As ComboBox = CType(sender, ComboBox)
+                                   If wDgv IsNot Nothing AndAlso wDgv.EditingControl Is wCmb AndAlso wCmb.SelectedIndex <> -1 AndAlso Not Equals(wDgv.CurrentCell.Value, wCmb.SelectedValue) Then
+                                       wDgv.EndEdit()
+                                   End If
+                               End Sub))
+    End Sub
+
+    Private Sub DGV_Mode_DataError(sender As Object, e As DataGridViewDataErrorEventArgs) Handles DGV_Mode.DataError, DGV_Hsearch.DataError
+        ' Mono reads the combo editor's text back as the number it stands for, which fails: the
+        ' editor's SelectedValue (ValueMember) is stored instead, the edit left without reading the
+        ' text, and the choice recorded as the dirty-state handlers record it. A commit while the
+        ' editor is still being filled (no ValueMember yet) is left as it was.
+        Dim wDgv As DataGridView = CType(sender, DataGridView)
+        Dim wCmb As ComboBox = TryCast(wDgv.EditingControl, ComboBox)
+        If (e.Context And DataGridViewDataErrorContexts.Commit) = 0 OrElse wCmb Is Nothing OrElse wCmb.ValueMember = "" Then Exit Sub
+        wDgv.CancelEdit()
+        If wCmb.SelectedIndex = -1 Then Exit Sub
+        wDgv.CurrentCell.Value = wCmb.SelectedValue
+        If wDgv Is DGV_Mode Then
+            Set_Mode_ApInfo(gMR440AU_Mode_RowsPosInfo(e.RowIndex).Kind, e.ColumnIndex)
+        Else
+            Set_HomeSearch_ApInfo(gMR440AU_HomeSearch_RowsPosInfo(e.RowIndex).Kind, e.ColumnIndex)
+        End If
+    End Sub
 #End Region
 
 End Class

@@ -556,10 +556,10 @@ Partial Public Class MR440AU_ParameterMode
         MenuStrip1.Enabled = True
         Btn_Exit.Enabled = True
     End Sub
-    Private Sub DGV_Parameter_ControlRemoved(sender As Object, e As ControlEventArgs) Handles DGV_Parameter.ControlRemoved
-        ' Mono takes the editing box out of the grid when an edit ends. When Esc cancels it, Mono
-        ' raises no CellEndEdit and passes the box's focus to the tab control, where typing no
-        ' longer reaches the grid.
+    Private Sub DGV_Parameter_ControlRemoved(sender As Object, e As ControlEventArgs) Handles DGV_Parameter.ControlRemoved, DGV_Mode.ControlRemoved, DGV_Hsearch.ControlRemoved
+        ' Mono takes the editing box out of the grid when an edit ends. When Esc cancels it (or a
+        ' Mode/HSearch choice is stored), Mono raises no CellEndEdit and passes the box's focus to
+        ' the tab control, where typing no longer reaches the grid.
         Dim wDgv As DataGridView = CType(sender, DataGridView)
         If wDgv.IsCurrentCellInEditMode Then Exit Sub
         MenuStrip1.Enabled = True

@@ -211,6 +211,9 @@ Partial Public Class MR440AU_ParameterMode
         TabPage_Mode.Text = "Mode"
         TabPage_HSearch.Text = "HSearch"
         TabPage_Param.Text = "Parameter"
+        ' Made now: Mono makes it at the first combo editor and then re-binds the grids, which
+        ' drops the cell being edited.
+        BindingContext = New BindingContext()
         KR340AU_Make_ModeDisplay()
         KR340AU_Make_HSearchDisplay()
         KR340AU_Make_ParameterDisplay()

@@ -58,6 +58,19 @@ Friend Module Reach
         Invoke(pm, If(kind < 8, "Set_Mode_ApInfo", "Set_HomeSearch_ApInfo"), kind, col)
     End Sub
 
+    ''' <summary>Chooses by its text in a combo cell of the Mode or HSearch tab through the cell's
+    ''' own editor, as a user does.</summary>
+    Sub Pick(pm As MR440AU_ParameterMode, grid As String, row As Integer, col As Integer, text As String)
+        Dim g = Ctl(Of DataGridView)(pm, grid)
+        Ctl(Of TabControl)(pm, "Tab_ParameterMode").SelectedIndex = If(grid = "DGV_Mode", 0, 1)
+        g.Focus()
+        g.CurrentCell = g(col, row)
+        g.BeginEdit(False)
+        Dim c = DirectCast(g.EditingControl, ComboBox)
+        c.SelectedIndex = c.FindStringExact(text)
+        Ui.WaitFor(Function() Not g.IsCurrentCellInEditMode, 1000)
+    End Sub
+
     Function Cell(pm As MR440AU_ParameterMode, grid As String, row As Integer, col As Integer) As Double
         Return CDbl(Ctl(Of DataGridView)(pm, grid)(col, row).Value)
     End Function
@@ -232,6 +245,31 @@ Public Class ParameterTransferTests
                    Assert.Equal(7000, Cell(pm, "DGV_Parameter", 6, 2))
                    Assert.Equal(1, Cell(pm, "DGV_Mode", 1, 2))
                    Assert.Equal(0, Cell(pm, "DGV_Hsearch", 0, 2))
+               End Sub)
+    End Sub
+
+    ' J26/J27: in the window opened from the main window, a Mode and a HSearch value chosen in the
+    ' cell's own editor are kept, shown by their text and downloaded: changed back and uploaded,
+    ' they return.
+    <Fact>
+    Public Sub ValuesChosenInTheCellEditorAreDownloaded()
+        Ui.Run(Sub()
+                   mMain.Disp_ParameterMode.PerformClick()
+                   Dim pm = ParamWindow(mMain)
+                   Pick(pm, "DGV_Mode", 0, 3, "Slow")
+                   Pick(pm, "DGV_Hsearch", 0, 3, "HOM3")
+                   Assert.Equal(1, pm.gAp_ParameterMode.Mode(3).Limit_Stop_Mode)
+                   Using a As New Answerer(DialogResult.Yes, Wait, DialogResult.Yes)
+                       Menu(pm, "DownLoadToolStripMenuItem")
+                   End Using
+                   Choose(pm, MR440AU_ParameterMode.ParameterMode_Kind.Limit_Stop_Mode, 3, 0)
+                   Choose(pm, MR440AU_ParameterMode.ParameterMode_Kind.HomeSearch_Mode, 3, 0)
+                   Using a As New Answerer(DialogResult.Yes, Wait, DialogResult.Yes)
+                       Menu(pm, "UpLoadToolStripMenuItem")
+                   End Using
+                   Assert.Equal("Slow", Ctl(Of DataGridView)(pm, "DGV_Mode")(3, 0).FormattedValue)
+                   Assert.Equal("HOM3", Ctl(Of DataGridView)(pm, "DGV_Hsearch")(3, 0).FormattedValue)
+                   Assert.Equal(2, pm.gAp_ParameterMode.HomeSearch(3).HomeSearch_Mode)
                End Sub)
     End Sub
 
