@@ -146,6 +146,12 @@ Partial Public Class MR440AU_DULoadSlct
 
         End If
 
+        ' An axis whose group Load disabled lies outside the menu's axis and is not transferred.
+        If Not GroupBox1.Enabled Then gPrgEditDULoadInfo(1).Run = False
+        If Not GroupBox2.Enabled Then gPrgEditDULoadInfo(2).Run = False
+        If Not GroupBox3.Enabled Then gPrgEditDULoadInfo(3).Run = False
+        If Not GroupBox4.Enabled Then gPrgEditDULoadInfo(4).Run = False
+
         ' A register count that is not an integer falls back to 10. TryParse leaves 0 on failure,
         ' so the assignment below is what sets the default. Negative or very large integers are
         ' passed through unchanged.

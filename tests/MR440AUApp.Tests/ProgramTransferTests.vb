@@ -123,10 +123,10 @@ Public Class ProgramTransferTests
         Return Lines.Select(Function(l, r) l.Select(Function(v, i) CStr(g(If(i < 5, 1, 15) + i, r).Value)).ToArray()).ToArray()
     End Function
 
-    Private Shared Sub Blank(pe As MR440AU_ProgramEdit)
+    Private Shared Sub Blank(pe As MR440AU_ProgramEdit, Optional lastColumn As Integer = 25)
         Dim g = ProgramEditTests.Grid(pe)
         For r = 0 To Lines.Length - 1
-            For c = 1 To 25
+            For c = 1 To lastColumn
                 If c <> 13 Then g(c, r).Value = ""
             Next
         Next
@@ -149,7 +149,8 @@ Public Class ProgramTransferTests
     End Sub
 
     ' J21: the program-upload question after connecting (Yes: range dialog, upload), then
-    ' DownLoad > Program > X and > U, and UpLoad > Program > ALL of the same ranges.
+    ' DownLoad > Program > X and > U, and UpLoad > Program > ALL of the same ranges. X's lines are
+    ' blanked in the editor before the U download: a one-axis transfer sends nothing for the others.
     <Fact>
     Public Sub J21_MenuProgramDownloadAndUpload_AndTheQuestionAfterConnecting()
         Dim done As Object() = {Leave, DialogResult.OK}
@@ -157,6 +158,7 @@ Public Class ProgramTransferTests
                       Assert.Equal({mMain_UpLoad_ConfirmProgramUpLoad_Message, "MR440AU_DULoadSlct", "MR440AU_DULoadMng", mDULoadMng_Success_Message}, a.Seen.Skip(2))
                       Fill(pe)
                       ProgramEditTests.Menu(main, "XaxisToolStripMenuItem2")
+                      Blank(pe, 6)
                       ProgramEditTests.Menu(main, "UaxisToolStripMenuItem2")
                       Blank(pe)
                       ProgramEditTests.Menu(main, "ALLToolStripMenuItem1")
