@@ -121,12 +121,12 @@ Public Class MR440AU_DULoadMng
             ProgressBar_PrgDULoad.Maximum = mTransAllNum
             ProgressBar_PrgDULoad.Value = 0
             BackgroundWorker_PrgDULoad.WorkerReportsProgress = True 'BGWの進捗状況報告を有効にする
+            mMngEndFlag = False
             'DoWorkイベントハンドラを呼び出し、非同期操作を開始する
             BackgroundWorker_PrgDULoad.RunWorkerAsync(mTransAllNum)
             ReStart_DULoadMng.Enabled = False
             Stop_DULoadMng.Enabled = True
             Cancel_DULoadMng.Enabled = False
-            mMngEndFlag = False
         End If
     End Sub
 

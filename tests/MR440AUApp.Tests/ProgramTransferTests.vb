@@ -169,6 +169,24 @@ Public Class ProgramTransferTests
                   Range({"X", 0, 3, True, "U", 0, 1, True}), Leave, DialogResult.OK)
     End Sub
 
+    ' J31: a transfer that has ended before its window's Load is through (held here at its last
+    ' button change until the worker ends) closes without the question.
+    <Fact>
+    Public Sub J31_TransferEndedDuringItsWindowsLoad_ClosesWithoutTheQuestion()
+        Ui.Run(Sub()
+                   For i = 1 To 4
+                       gPrgEditDULoadInfo(i).Run = False
+                   Next
+                   Dim m As New MR440AU_DULoadMng(Nothing, 1)
+                   AddHandler Ctl(Of Button)(m, "Cancel_DULoadMng").EnabledChanged,
+                       Sub() Threading.SpinWait.SpinUntil(Function() CBool(Field(m, "mMngEndFlag")), 5000)
+                   Using a As New Answerer(Leave, DialogResult.OK, DialogResult.Yes)
+                       m.ShowDialog()
+                       Assert.Equal({"MR440AU_DULoadMng", mDULoadMng_Success_Message}, a.Seen)
+                   End Using
+               End Sub)
+    End Sub
+
     ' J22: DownLoad > ALL and UpLoad > ALL send or fetch the parameters, then the program.
     <Fact>
     Public Sub J22_AllDownloadAndUpload_ParametersThenProgram()
