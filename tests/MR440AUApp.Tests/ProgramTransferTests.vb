@@ -123,10 +123,10 @@ Public Class ProgramTransferTests
         Return Lines.Select(Function(l, r) l.Select(Function(v, i) CStr(g(If(i < 5, 1, 15) + i, r).Value)).ToArray()).ToArray()
     End Function
 
-    Private Shared Sub Blank(pe As MR440AU_ProgramEdit)
+    Private Shared Sub Blank(pe As MR440AU_ProgramEdit, Optional lastColumn As Integer = 25)
         Dim g = ProgramEditTests.Grid(pe)
         For r = 0 To Lines.Length - 1
-            For c = 1 To 25
+            For c = 1 To lastColumn
                 If c <> 13 Then g(c, r).Value = ""
             Next
         Next
@@ -149,7 +149,8 @@ Public Class ProgramTransferTests
     End Sub
 
     ' J21: the program-upload question after connecting (Yes: range dialog, upload), then
-    ' DownLoad > Program > X and > U, and UpLoad > Program > ALL of the same ranges.
+    ' DownLoad > Program > X and > U, and UpLoad > Program > ALL of the same ranges. X's lines are
+    ' blanked in the editor before the U download: a one-axis transfer sends nothing for the others.
     <Fact>
     Public Sub J21_MenuProgramDownloadAndUpload_AndTheQuestionAfterConnecting()
         Dim done As Object() = {Leave, DialogResult.OK}
@@ -157,6 +158,7 @@ Public Class ProgramTransferTests
                       Assert.Equal({mMain_UpLoad_ConfirmProgramUpLoad_Message, "MR440AU_DULoadSlct", "MR440AU_DULoadMng", mDULoadMng_Success_Message}, a.Seen.Skip(2))
                       Fill(pe)
                       ProgramEditTests.Menu(main, "XaxisToolStripMenuItem2")
+                      Blank(pe, 6)
                       ProgramEditTests.Menu(main, "UaxisToolStripMenuItem2")
                       Blank(pe)
                       ProgramEditTests.Menu(main, "ALLToolStripMenuItem1")
@@ -165,6 +167,24 @@ Public Class ProgramTransferTests
                   End Sub, DialogResult.Yes, Range({"X", 0, 1, False}), Leave, DialogResult.OK,
                   Range({"X", 0, 3, True}), Leave, DialogResult.OK, Range({"U", 0, 1, True}), Leave, DialogResult.OK,
                   Range({"X", 0, 3, True, "U", 0, 1, True}), Leave, DialogResult.OK)
+    End Sub
+
+    ' J31: a transfer that has ended before its window's Load is through (held here at its last
+    ' button change until the worker ends) closes without the question.
+    <Fact>
+    Public Sub J31_TransferEndedDuringItsWindowsLoad_ClosesWithoutTheQuestion()
+        Ui.Run(Sub()
+                   For i = 1 To 4
+                       gPrgEditDULoadInfo(i).Run = False
+                   Next
+                   Dim m As New MR440AU_DULoadMng(Nothing, 1)
+                   AddHandler Ctl(Of Button)(m, "Cancel_DULoadMng").EnabledChanged,
+                       Sub() Threading.SpinWait.SpinUntil(Function() CBool(Field(m, "mMngEndFlag")), 5000)
+                   Using a As New Answerer(Leave, DialogResult.OK, DialogResult.Yes)
+                       m.ShowDialog()
+                       Assert.Equal({"MR440AU_DULoadMng", mDULoadMng_Success_Message}, a.Seen)
+                   End Using
+               End Sub)
     End Sub
 
     ' J22: DownLoad > ALL and UpLoad > ALL send or fetch the parameters, then the program.
