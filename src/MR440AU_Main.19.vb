@@ -590,11 +590,9 @@ Partial Public Class MR440AU_Main
 
         '設定画面を見えなくする
         If mMR440AU_ProgramEdit.Visible = True Then
-            ' Activate brings an already visible form forward, and Show displays it in either
-            ' case.
+            ' Activate brings an already visible form forward; a hidden form is filled unshown.
             mMR440AU_ProgramEdit.Activate()
         End If
-        mMR440AU_ProgramEdit.Show()
         intCount = 0
         strRead = iFile.ReadLine()
 
@@ -645,8 +643,8 @@ NEXT_FOR:
             strRead = iFile.ReadLine()
         Loop
 END_FOR:
-        ' The edit form is shown while the grid is filled and hidden here on both the normal path
-        ' and the -1 path. An exception while parsing skips this step and leaves the form shown.
+        ' The edit form is hidden here on both the normal path and the -1 path. An exception while
+        ' parsing skips this step and leaves a visible form shown.
         mMR440AU_ProgramEdit.Hide()
         Me.Activate()
     End Function
@@ -672,7 +670,6 @@ END_FOR:
         If mMR440AU_ProgramEdit.Visible = True Then
             mMR440AU_ProgramEdit.Activate()
         End If
-        mMR440AU_ProgramEdit.Show()
         intCount = 0
         strRead = iFile.ReadLine()
 

@@ -288,7 +288,7 @@ Public Class MenuTests
     End Sub
 
     ' J5: File > Exit saves the operation history; the next start restores speed mode, jog mode,
-    ' preset, scan time, scale and the I/O titles.
+    ' preset, scan time, scale, the I/O titles and the program lines, without putting Program Edit up.
     <Fact>
     Public Sub ExitThenStartRestoresTheHistory()
         Ui.Run(Sub()
@@ -301,11 +301,16 @@ Public Class MenuTests
                    Invoke(main, "CalPresetInfo_Scale")
                    Invoke(main, "DispPresetInfo_PresetData")
                    Ctl(Of Label)(DirectCast(Field(main, "mMR440AU_IO"), Form), "LMTP_X").Text = "Door"
+                   Grid(DirectCast(Field(main, "mMR440AU_ProgramEdit"), Form), "DGV_Program").Rows(0).Cells(2).Value = "500"
                    Menu(main, "ExitXToolStripMenuItem")
                    Assert.True(main.IsDisposed)
 
                    main = StartOffline()
+                   Dim pe = DirectCast(Field(main, "mMR440AU_ProgramEdit"), Form)
                    Try
+                       Assert.DoesNotContain(pe, Application.OpenForms.Cast(Of Form)())
+                       Ctl(Of Button)(main, "Disp_ProgramEdit").PerformClick()
+                       Assert.Equal("500", Grid(pe, "DGV_Program").Rows(0).Cells(2).Value)
                        Assert.Equal(2, CInt(Field(main, "Select_JogMode")))
                        Assert.True(Ctl(Of CheckBox)(main, "Slct_SpeedAxis_Y").Checked)
                        Assert.Equal(50, Timer(main).Interval)
@@ -314,6 +319,7 @@ Public Class MenuTests
                        Assert.Equal("5", Ctl(Of TextBox)(main, "Set_Preset_Y").Text)
                        Assert.Equal("Door", Ctl(Of Label)(DirectCast(Field(main, "mMR440AU_IO"), Form), "LMTP_X").Text)
                    Finally
+                       pe.Close()
                        main.Dispose()
                    End Try
                End Sub)
