@@ -690,6 +690,14 @@ Partial Public Class MR440AU_ProgramEdit
         Me.Hide()
     End Sub
 
+    ' The close box hides the window as Exit does; the main window disposes it at its end.
+    Private Sub MR440AU_ProgramEdit_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        If e.CloseReason = CloseReason.UserClosing Then
+            e.Cancel = True
+            Me.Hide()
+        End If
+    End Sub
+
 #Region "Coppy,Cut,Paste,Delete,Undo,LineINS,LineDEL"
     ' EDITボタン群
     ' Copy処理 

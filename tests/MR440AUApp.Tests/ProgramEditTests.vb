@@ -68,7 +68,12 @@ Public Class ProgramEditTests
                        Type(g, 1, 2, "END")
                        Assert.Equal("", g(2, 2).Value)
                    End Using
+                   ' The close box (WM_CLOSE, as Close sends it) hides the window as Exit does.
                    pe.Close()
+                   Assert.False(pe.IsDisposed OrElse pe.Visible)
+                   pe.Show()
+                   Assert.Equal("END", g(1, 2).Value)
+                   pe.Dispose()
                End Sub)
     End Sub
 
