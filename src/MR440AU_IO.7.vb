@@ -92,7 +92,7 @@ Partial Public Class MR440AU_IO
                 ' Masking off the low 16 bits keeps bits 16 and up. For example, &H12345 gives
                 ' &H12345 - &H2345 = &H10000.
                 ParaOutBitORG = tmp_long - (tmp_long And CType(&HFFFF, Long))
-                ParaOutBitORG = ParaOutBitORG / 65535
+                ParaOutBitORG = ParaOutBitORG / 65536
             Else
                 ParaOutBitORG = 0
             End If
