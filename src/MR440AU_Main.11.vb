@@ -85,6 +85,7 @@ Partial Public Class MR440AU_Main
 
                     '取り出した文字列を変換する（日本語対応）
                     mReceivedData = mReceivedData & System.Text.Encoding.GetEncoding(932).GetString(mReadBuf)
+checkLine:
                     Dim bakStr As String = mReceivedData
                     If (mReceivedData.IndexOf(vbLf) = -1) AndAlso (mReceivedData.IndexOf(vbCr) = -1) Then
                         intReadCnt = intReadCnt + (mReadBufLen + 1)
@@ -105,7 +106,19 @@ Partial Public Class MR440AU_Main
                         GoTo loopEnd
                     ElseIf (mReceivedData.IndexOf(vbLf) <> -1) AndAlso (mReceivedData.IndexOf(vbCr) = -1) Then
                         intReadCnt = intReadCnt + (mReadBufLen + 1)
-                        Continue Do
+                        Dim lfPos As Integer = mReceivedData.IndexOf(vbLf, mReceivedData.Length - mReceivedData.TrimStart(ControlChars.Lf).Length)
+                        If lfPos = -1 Then
+                            Continue Do
+                        End If
+                        mSendCommad = mSendCommad & mReceivedData.Substring(0, lfPos)
+
+                        mReceivedData = mSendCommad
+                        If (bakStr.Substring(lfPos)).Length > 1 Then
+                            mSendCommad = bakStr.Substring(lfPos)
+                        Else
+                            mSendCommad = ""
+                        End If
+                        GoTo loopEnd
 
                     ElseIf (mReceivedData.IndexOf(vbLf) <> -1) AndAlso (mReceivedData.IndexOf(vbCr) <> -1) Then
                         intReadCnt = intReadCnt + (mReadBufLen + 1)
@@ -126,7 +139,7 @@ Partial Public Class MR440AU_Main
                         Continue Do
                     End If
 loopEnd:
-                    ' The carried tail begins with CR (and maybe LF), so both are removed before
+                    ' The carried tail begins with CR and/or LF, so both are removed before
                     ' the line is parsed.
                     mReceivedData = Replace(mReceivedData, vbCr, "")
                     mReceivedData = Replace(mReceivedData, vbLf, "")
@@ -143,6 +156,11 @@ loopEnd:
                     End If
                     mReceivedData = ""
                     intReadCnt = 0
+                    If mSendCommad.TrimStart(ControlChars.Cr, ControlChars.Lf).IndexOfAny(New Char() {ControlChars.Cr, ControlChars.Lf}) <> -1 Then
+                        mReceivedData = mSendCommad.TrimStart(ControlChars.Cr, ControlChars.Lf)
+                        mSendCommad = ""
+                        GoTo checkLine
+                    End If
                 End If
             Loop
 
@@ -172,6 +190,7 @@ loopEnd:
         Dim intReadCnt As Integer = 0   '受信回数
 
         Dim MngStr As String = ""
+        Dim mDecoder As Decoder = System.Text.Encoding.GetEncoding(932).GetDecoder()
 
         Try
             sp = CType(sender, System.IO.Ports.SerialPort)
@@ -221,8 +240,11 @@ loopEnd:
                     sp.Read(mReadBuf, 0, mReadBufLen)
 
                     '取り出した文字列を変換する（日本語対応）
-                    mReceivedData = mReceivedData & System.Text.Encoding.GetEncoding(932).GetString(mReadBuf)
+                    Dim mChars(mDecoder.GetCharCount(mReadBuf, 0, mReadBufLen) - 1) As Char
+                    mDecoder.GetChars(mReadBuf, 0, mReadBufLen, mChars, 0)
+                    mReceivedData = mReceivedData & New String(mChars)
 
+checkLine:
                     Dim bakStr As String = mReceivedData
 
                     ' With no terminator yet, mReceivedData is not cleared, so the next read is
@@ -269,6 +291,11 @@ loopEnd:
                         End If
                         mReceivedData = ""
                         intReadCnt = 0
+                        If MngStr <> "" AndAlso MngStr.Substring(Len(MR440AU_CommDef.mMR440AU_EOL)).IndexOf(MR440AU_CommDef.mMR440AU_EOL) <> -1 Then
+                            mReceivedData = MngStr.Substring(Len(MR440AU_CommDef.mMR440AU_EOL))
+                            MngStr = ""
+                            GoTo checkLine
+                        End If
                     End If
                 End If
             Loop
@@ -383,9 +410,9 @@ loopEnd:
         'コントローラから返ってきた速度を各テキストボックスに表示する
         'For Input form
         Set_CSpeed_X.Text = XStr
-        Set_CSpeed_Y.Text = XStr
-        Set_CSpeed_Z.Text = XStr
-        Set_CSpeed_U.Text = XStr
+        Set_CSpeed_Y.Text = YStr.ToString
+        Set_CSpeed_Z.Text = ZStr.ToString
+        Set_CSpeed_U.Text = UStr.ToString
 
     End Sub
 
