@@ -28,9 +28,13 @@ Partial Public Class MR440AU_Main
 			If Not gMR440AU_Select.gSerialPort Is Nothing Then
 				If gMR440AU_Select.gSerialPort.IsOpen Then
 					'Bufferに残っているデータをみんな捨てる
-					For i = 0 To 10
-						iMR_ComPort.ReadExisting(gMR440AU_Select.gSerialPort)
-					Next i
+					Try
+						For i = 0 To 10
+							iMR_ComPort.ReadExisting(gMR440AU_Select.gSerialPort)
+						Next i
+					Catch ex As Exception
+						Console.WriteLine(ex.Message + " " + Me.GetType().Name + "::" + System.Reflection.MethodBase.GetCurrentMethod().Name)
+					End Try
 					gMR440AU_Select.gSerialPort.Close()
 					gMR440AU_Select.gSerialPort = Nothing
 				Else
