@@ -263,9 +263,9 @@ Partial Public Class MR440AU_Main
     ''' "1".
     ''' </summary>
     Private Function Set_FileParameterMode_Mode(ByVal iAxisPos As Integer, ByVal iStr() As String) As Long 'Ver8.1.0.0  mode/home/parameter
-        ' A row is rejected only when its field count both differs from 11 and exceeds
-        ' mCSVCommaMaxNum.
-        If iStr.Length <> 11 AndAlso iStr.Length > mCSVCommaMaxNum Then Return 0
+        ' A row is rejected when it has fewer than 10 fields, or when its field count both differs
+        ' from 11 and exceeds mCSVCommaMaxNum.
+        If iStr.Length < 10 OrElse (iStr.Length <> 11 AndAlso iStr.Length > mCSVCommaMaxNum) Then Return 0
         ' Fields are compared as exact strings, so " 0" or "00" is an error.
         If iStr(0) = "0" Then
             mMR440AU_ParameterMode.gAp_ParameterMode.Mode(iAxisPos).Limit_Stop_Mode = 0
@@ -339,9 +339,9 @@ Partial Public Class MR440AU_Main
     'ホームサーチタブ
     '-------------------------------------------------------
     Private Function Set_FileParameterMode_HomeSearch(ByVal iAxisPos As Integer, ByVal iStr() As String) As Long 'Ver8.1.0.0  mode/home/parameter
-        ' A row is rejected only when its field count both differs from 16 and exceeds
-        ' mCSVCommaMaxNum. Fields 12 to 15 are not read.
-        If iStr.Length <> 16 AndAlso iStr.Length > mCSVCommaMaxNum Then Return 0
+        ' A row is rejected when it has fewer than 12 fields, or when its field count both differs
+        ' from 16 and exceeds mCSVCommaMaxNum. Fields 12 to 15 are not read.
+        If iStr.Length < 12 OrElse (iStr.Length <> 16 AndAlso iStr.Length > mCSVCommaMaxNum) Then Return 0
         ' The search mode and the three step enables accept 0, 1 or 2. Every other field accepts
         ' only 0 or 1.
         If iStr(0) = "0" Then
@@ -465,9 +465,9 @@ Partial Public Class MR440AU_Main
     'パラメータタブ
     '-------------------------------------------------------
     Private Function Set_FileParameterMode_Parameter(ByVal iAxisPos As Integer, ByVal iStr() As String) As Long 'Ver8.1.0.0   'Ver8.2.0.0
-        ' A row is rejected only when its field count both differs from 13 and exceeds
-        ' mCSVCommaMaxNum.
-        If iStr.Length <> 13 AndAlso iStr.Length > mCSVCommaMaxNum Then Return 0
+        ' A row is rejected when it has fewer than 13 fields, or when its field count both differs
+        ' from 13 and exceeds mCSVCommaMaxNum.
+        If iStr.Length < 13 OrElse (iStr.Length <> 13 AndAlso iStr.Length > mCSVCommaMaxNum) Then Return 0
         Dim lValue As Integer
         ' Every integer field must be at least 1, so 0 or a negative value fails the row.
         If Integer.TryParse(iStr(0), lValue) = True Then
@@ -616,12 +616,13 @@ Partial Public Class MR440AU_Main
             End Select
             ' The pulse count is rounded half away from zero, so 2.5 becomes 3 and -2.5 becomes
             ' -3.
-            lValue3 = CInt(Math.Round(lPulseValue, MidpointRounding.AwayFromZero))
+            lPulseValue = Math.Round(lPulseValue, MidpointRounding.AwayFromZero)
             ' -8388608 to 8388607 is the signed 24-bit range, and the check applies to the pulse
-            ' count, not to the unit value.
-            If lValue3 < -8388608 OrElse lValue3 > 8388607 Then
+            ' count, not to the unit value. It comes before the conversion, which would overflow.
+            If lPulseValue < -8388608 OrElse lPulseValue > 8388607 Then
                 Return -1
             End If
+            lValue3 = CInt(lPulseValue)
             mMR440AU_ParameterMode.gAp_ParameterMode.Parameter(iAxisPos).HomeSearch_Offset_Pulse = lValue3
             ' The display value is rebuilt from the rounded pulse count, so it is always a whole
             ' number of pulses. With ValueOf1Pulse 0.01, an input of 1.234 gives 123.4, which

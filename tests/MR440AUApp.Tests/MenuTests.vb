@@ -152,8 +152,8 @@ Public Class MenuTests
         End Using
     End Sub
 
-    ' J19's checks: a section out of order and a value out of range each stop the read with the
-    ' error message.
+    ' J19's checks: a section out of order, a value out of range and a row short of fields each
+    ' stop the read with the error message.
     <Fact>
     Public Sub OpenRefusesSectionOutOfOrderAndValueOutOfRange()
         Ui.Run(Sub()
@@ -165,7 +165,8 @@ Public Class MenuTests
                        Dim nl = Environment.NewLine
                        File.WriteAllText(Path.Combine(mDir, "order.csv"), good.Replace("# X axis" & nl & "# MODE", "# X axis" & nl & "# PARAMETER"))
                        File.WriteAllText(Path.Combine(mDir, "range.csv"), good.Replace(nl & "10,400,", nl & "501,400,"))
-                       For Each name In {"order.csv", "range.csv"}
+                       File.WriteAllText(Path.Combine(mDir, "short.csv"), Text.RegularExpressions.Regex.Replace(good, "(?m)^10,400,.*$", "10,400"))
+                       For Each name In {"order.csv", "range.csv", "short.csv"}
                            gCSVFileName = name
                            Assert.Equal({"DialogForm", mMain_Open_Error_NoRun_Message}, Menu(main, "OpenOToolStripMenuItem", FileOk, DialogResult.OK))
                        Next
