@@ -41,10 +41,10 @@ Partial Public Class MR440AU_Main
                     mTmp = replaceColon(mStr)
 
                     mBuf = mTmp.ToString.Split(":"c)
-                    ' A line whose field count differs from 20 is rejected only when it also
-                    ' exceeds mCSVCommaMaxNum; shorter lines pass, and the fourth block (fields 15
-                    ' to 19) is then left blank.
-                    If (mBuf.Length <> 20) AndAlso (mBuf.Length > Me.mCSVCommaMaxNum) Then
+                    ' A line with fewer than 15 fields is rejected, as is one whose field count
+                    ' differs from 20 and exceeds mCSVCommaMaxNum; lines of 15 to 19 fields pass,
+                    ' and the missing fields of the fourth block (fields 15 to 19) are left blank.
+                    If (mBuf.Length < 15) OrElse ((mBuf.Length <> 20) AndAlso (mBuf.Length > Me.mCSVCommaMaxNum)) Then
                         ' Rows written before the rejected line stay in the grid.
                         retVal = -1
                         Exit While
@@ -209,7 +209,7 @@ Partial Public Class MR440AU_Main
                     End If
                 Case 1
                     mBuf = mStr.ToString.Split(","c)
-                    If (mBuf.Length <> 4) AndAlso (mBuf.Length > Me.mCSVCommaMaxNum) Then
+                    If (mBuf.Length < 4) OrElse ((mBuf.Length <> 4) AndAlso (mBuf.Length > Me.mCSVCommaMaxNum)) Then
                         retVal = -1
                         GoTo Exit_While
                     End If
@@ -241,7 +241,7 @@ Partial Public Class MR440AU_Main
                 Case 2, 3, 4, 5
                     Dim mTempVal As Double
                     mBuf = mStr.ToString.Split(","c)
-                    If (mBuf.Length <> 4) AndAlso (mBuf.Length > Me.mCSVCommaMaxNum) Then
+                    If (mBuf.Length < 4) OrElse ((mBuf.Length <> 4) AndAlso (mBuf.Length > Me.mCSVCommaMaxNum)) Then
                         retVal = -1
                         GoTo Exit_While
                     End If
