@@ -230,7 +230,7 @@ Partial Public Class MR440AU_Main
                     DispSpeedInfo_SpeedData(primeMode, 1)
                 End If
                 SpeedInfo(x).Mode = 1
-                set_val = 2
+                set_val = 1
         End Select
 
         ' The saved rate is used directly as a list index; ComboBox throws
