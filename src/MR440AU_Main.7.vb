@@ -335,7 +335,7 @@ Partial Public Class MR440AU_Main
 
 
         If KeyCode = Keys.Enter Then
-            ActiveControl = Rate_SpeedUpDown_U
+            ActiveControl = Rate_SpeedUpDown_Z
         Else
             e.IsInputKey = True
         End If
