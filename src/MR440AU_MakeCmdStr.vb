@@ -653,7 +653,7 @@ Public Class MR440AU_MakeCmdStr
             ' "10" and Y "20" alone give "SPD 10,20". Values are copied as given, with no numeric
             ' check.
             If iXValue = "" Then
-                wValueStr = wValueStr + ","
+                wValueStr = ""
             Else
                 wValueStr = wValueStr + iXValue
             End If
