@@ -75,7 +75,7 @@ Partial Public Class MR440AU_ParameterMode
                 ' A ValueOf1Pulse of zero gives Infinity, and a result outside the Integer range
                 ' makes this assignment throw OverflowException.
                 l_iHomeOffsetPulse = Math.Round(l_dHomeOffsetPulse, MidpointRounding.AwayFromZero)
-                mPM_Parameter(l_iAxis).HomeSearch_Offset_Pulse = l_dHomeOffsetPulse
+                mPM_Parameter(l_iAxis).HomeSearch_Offset_Pulse = l_iHomeOffsetPulse
                 '変換値のパルスを単位に戻して設定値としてパラメータに入れる
                 Select Case MR440AU_CommDef.gMR440AU_ScaleInfo(l_iAxis).Slct
                     ' Multiplies the whole-pulse count back into the unit, so the stored offset is
