@@ -615,15 +615,15 @@ Partial Public Class MR440AU_ParameterMode
             Case TabPage_Mode.Name
                 DGV_Mode.Item(DGV_Mode.CurrentCell.ColumnIndex + 1, _
                               DGV_Mode.CurrentCell.RowIndex).Selected = True
-                DGV_Mode.CurrentCell = DGV_Mode.Item(DGV_Mode.CurrentCell.ColumnIndex, DGV_Mode.CurrentCell.RowIndex)
+                DGV_Mode.CurrentCell = DGV_Mode.Item(DGV_Mode.CurrentCell.ColumnIndex + 1, DGV_Mode.CurrentCell.RowIndex)
             Case TabPage_HSearch.Name
                 DGV_Hsearch.Item(DGV_Hsearch.CurrentCell.ColumnIndex + 1, _
                                  DGV_Hsearch.CurrentCell.RowIndex).Selected = True
-                DGV_Hsearch.CurrentCell = DGV_Hsearch.Item(DGV_Hsearch.CurrentCell.ColumnIndex, DGV_Hsearch.CurrentCell.RowIndex)
+                DGV_Hsearch.CurrentCell = DGV_Hsearch.Item(DGV_Hsearch.CurrentCell.ColumnIndex + 1, DGV_Hsearch.CurrentCell.RowIndex)
             Case TabPage_Param.Name
                 DGV_Parameter.Item(DGV_Parameter.CurrentCell.ColumnIndex + 1, _
                                    DGV_Parameter.CurrentCell.RowIndex).Selected = True
-                DGV_Parameter.CurrentCell = DGV_Parameter.Item(DGV_Parameter.CurrentCell.ColumnIndex, DGV_Parameter.CurrentCell.RowIndex)
+                DGV_Parameter.CurrentCell = DGV_Parameter.Item(DGV_Parameter.CurrentCell.ColumnIndex + 1, DGV_Parameter.CurrentCell.RowIndex)
         End Select
 
     End Sub
