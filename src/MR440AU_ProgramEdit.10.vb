@@ -209,7 +209,7 @@ Partial Public Class MR440AU_ProgramEdit
         ' Row and column counts come from the last saved selection, not from imax_row and
         ' imax_col. This therefore needs Check_SelectCells to have run with iSaveInfo True first.
         For row = 0 To (SelectedCellRowNum - 1)                     '0から行数繰り返し
-            For col = 0 To (SelectedCellColNum - 1)                 '0から列数繰り返し
+            For col = 0 To (Cal_SpanCols(imin_col, SelectedCellColNum) - 1)                 '0から列数繰り返し
                 If (imin_col + col <> 0) And (imin_col + col <> DGVREG2Cells) Then          'リビジョン欄とREG２以外
                     If DGV_Program.Rows(imin_row + row).Cells(imin_col + col).Value <> Nothing Then
                         If DGV_Program.Rows(imin_row + row).Cells(imin_col + col).Value <> "" Then
@@ -244,7 +244,7 @@ Partial Public Class MR440AU_ProgramEdit
             lastrow = imin_row + (SelectedCellRowNum * (num - 1))
 
             For row = 0 To (SelectedCellRowNum - 1)                     '0から行数繰り返し
-                For col = 0 To (SelectedCellColNum - 1)                 '0から列数繰り返し
+                For col = 0 To (Cal_SpanCols(imin_col, SelectedCellColNum) - 1)                 '0から列数繰り返し
                     If (imin_col + col <> 0) And (imin_col + col <> DGVREG2Cells) Then          'リビジョン欄とREG２以外
                         If DGV_Program.Rows(lastrow + row).Cells(imin_col + col).Value <> Nothing Then
                             If DGV_Program.Rows(lastrow + row).Cells(imin_col + col).Value <> "" Then
@@ -263,6 +263,19 @@ Partial Public Class MR440AU_ProgramEdit
 
         Return olen
 
+    End Function
+
+    '開始列からデータ列数分を数えた列幅（0列目とREG列を含む）
+    Private Function Cal_SpanCols(ByVal istart_col As Integer, ByVal idata_cols As Integer) As Integer
+        Dim ocount As Integer = 0
+        Dim num As Integer = 0
+        Do While num < idata_cols
+            If (istart_col + ocount <> 0) And (istart_col + ocount <> DGVREG2Cells) Then
+                num += 1
+            End If
+            ocount += 1
+        Loop
+        Return ocount
     End Function
 
     'データありデータパルスありのセルを確認する
