@@ -725,7 +725,7 @@ Partial Public Class MR440AU_ProgramEdit
                 End If
             Case "X_TIM", "Y_TIM", "Z_TIM", "U_TIM"
                 '---------チェック関数 start---------
-                lRet = Check_TIMOfCMD(DGV_Program.Rows(e.RowIndex).Cells(e.ColumnIndex - 1).Value, e.FormattedValue, e.RowIndex, e.ColumnIndex)
+                lRet = Check_TIMOfCMD(DGV_Program.Rows(e.RowIndex).Cells(e.ColumnIndex - 3).Value, e.FormattedValue, e.RowIndex, e.ColumnIndex)
                 '---------チェック関数 end-----------
                 If lRet <> 1 Then
                     dgv.Rows(e.RowIndex).ErrorText = "err"

@@ -145,7 +145,7 @@ Partial Public Class MR440AU_ProgramEdit
                 tRet = -1
         End Select
 
-        Return (1)
+        Return (tRet)
     End Function
     ''' <summary>
     ''' Returns 0 when the text matches no command, 1 on an exact match, and 2 when it matches only
