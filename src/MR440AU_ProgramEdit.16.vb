@@ -715,7 +715,7 @@ EndRtn:
                             GoTo NextProc1
                         End If
                     Case 4 'ﾚｼﾞｽﾀ番号（７ビットと６５ビットのペア。　４８は除く）
-                        SplitVal = DGV_Program.Rows(i).Cells(iDataColumn).Value.ToString.Split(CType(";", Char))
+                        SplitVal = Convert.ToString(DGV_Program.Rows(i).Cells(iDataColumn).Value).Split(CType(";", Char))
                         If SplitVal.Length <> 2 Then '2つペアのデータでない？
                             GoTo NextProc1
                         End If
@@ -726,7 +726,7 @@ EndRtn:
                             GoTo NextProc1
                         End If
                     Case 5 'ﾚｼﾞｽﾀ番号（１ビットと６５ビットのペア）
-                        SplitVal = DGV_Program.Rows(i).Cells(iDataColumn).Value.ToString.Split(CType(";", Char))
+                        SplitVal = Convert.ToString(DGV_Program.Rows(i).Cells(iDataColumn).Value).Split(CType(";", Char))
                         If SplitVal.Length <> 2 Then '2つペアのデータでない？
                             GoTo NextProc1
                         End If
@@ -737,7 +737,7 @@ EndRtn:
                             GoTo NextProc1
                         End If
                     Case 6 'ﾚｼﾞｽﾀ番号（２ビットの並びと６４ビット）
-                        SplitVal = DGV_Program.Rows(i).Cells(iDataColumn).Value.ToString.Split(CType(";", Char))
+                        SplitVal = Convert.ToString(DGV_Program.Rows(i).Cells(iDataColumn).Value).Split(CType(";", Char))
                         If SplitVal.Length <> 3 Then '3つのデータでない？
                             GoTo NextProc1
                         End If
@@ -751,7 +751,7 @@ EndRtn:
                             GoTo NextProc1
                         End If
                     Case 7 'ﾚｼﾞｽﾀ番号（４ビットの並び9と48ビット）
-                        SplitVal = DGV_Program.Rows(i).Cells(iDataColumn).Value.ToString.Split(CType(";", Char))
+                        SplitVal = Convert.ToString(DGV_Program.Rows(i).Cells(iDataColumn).Value).Split(CType(";", Char))
                         If SplitVal.Length <> 2 Then '2つペアのデータでない？
                             GoTo NextProc1
                         End If
@@ -762,7 +762,7 @@ EndRtn:
                             GoTo NextProc1
                         End If
                     Case 8 'ﾚｼﾞｽﾀ番号（４ビットの並びと８ビット）
-                        SplitVal = DGV_Program.Rows(i).Cells(iDataColumn).Value.ToString.Split(CType(";", Char))
+                        SplitVal = Convert.ToString(DGV_Program.Rows(i).Cells(iDataColumn).Value).Split(CType(";", Char))
                         If SplitVal.Length <> 2 Then '2つペアのデータでない？
                             GoTo NextProc1
                         End If
@@ -773,7 +773,7 @@ EndRtn:
                             GoTo NextProc1
                         End If
                     Case 9 'AO X ; Y
-                        SplitVal = DGV_Program.Rows(i).Cells(iDataColumn).Value.ToString.Split(CType(";", Char)) '2020.11.16 UPDATE
+                        SplitVal = Convert.ToString(DGV_Program.Rows(i).Cells(iDataColumn).Value).Split(CType(";", Char)) '2020.11.16 UPDATE
                         ' Accepts one value, or two values separated by ";", for example "5" or
                         ' "5;7".
                         If SplitVal.Length <> 1 And SplitVal.Length <> 2 Then '2つ以上のデータ？
