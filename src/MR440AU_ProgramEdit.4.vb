@@ -582,6 +582,11 @@ Partial Public Class MR440AU_ProgramEdit
                     StringForm)
             End If
 
+            HeadBackBrush.Dispose()
+            ForeBrush.Dispose()
+            ForePen.Dispose()
+            StringForm.Dispose()
+
             e.Handled = True
         ElseIf (DGV_Program.Columns(e.ColumnIndex).Name = "X_COMMENT" AndAlso TypeOf e.Value Is String) OrElse _
                 (DGV_Program.Columns(e.ColumnIndex).Name = "Y_COMMENT" AndAlso TypeOf e.Value Is String) OrElse _
@@ -603,7 +608,7 @@ Partial Public Class MR440AU_ProgramEdit
                 e.Graphics.FillRectangle(SelBackBrush, e.CellBounds)
             End If
             '境界線の描画
-            e.Paint(e.ClipBounds, PaintParts)
+            e.Paint(e.ClipBounds, PaintParts And Not DataGridViewPaintParts.ContentForeground)
 
             '切り詰めないCell Style
             DGV_Program.Rows(e.RowIndex).Cells(e.ColumnIndex).Style.Alignment = DataGridViewContentAlignment.TopLeft
@@ -655,6 +660,8 @@ Partial Public Class MR440AU_ProgramEdit
         ' every path.
         Font.Dispose()
         StringFormat.Dispose()
+        BackBrush.Dispose()
+        SelBackBrush.Dispose()
     End Sub
     ' Strings cut function of Byte number
     Private Function CutStrByteLen(ByVal strInput As String, ByVal intLen As Integer) As String
