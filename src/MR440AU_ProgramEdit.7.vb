@@ -243,7 +243,7 @@ Partial Public Class MR440AU_ProgramEdit
 
         '--20191223'
         '--- 列の貼付可否チェック ------------------------------------------------------------------------
-        iCol_Lp = iColS + Me.SelectedCellColNum
+        iCol_Lp = iEndCol + Me.SelectedCellColNum
         ' Paste skips column 13, so a run that starts left of it and reaches it needs one more
         ' column. Example: start 7 with 8 columns gives 15, then 16.
         If iColS < DGVREG2Cells Then
@@ -264,10 +264,12 @@ Partial Public Class MR440AU_ProgramEdit
             '-- YesであればOKとする
             If Get_PasteQuestionMng() Then
                 '--- 貼り付ける場所にデータが入ている場合、貼り付けするデータで上書きするか、確認を行う
-                If New MR440AU_PasteQuestion().ShowDialog(Me) <> DialogResult.OK Then
-                    '--- 上書きしない場合は、処理を飛ばす
-                    Exit Sub
-                End If
+                Using dlgPaste As New MR440AU_PasteQuestion()
+                    If dlgPaste.ShowDialog(Me) <> DialogResult.OK Then
+                        '--- 上書きしない場合は、処理を飛ばす
+                        Exit Sub
+                    End If
+                End Using
             End If
         End If
 
@@ -303,7 +305,7 @@ Partial Public Class MR440AU_ProgramEdit
                         iTgCell_Axis = 1
                     Case 2
                         iTgCell_Axis = 2
-                    Case 4
+                    Case 4, 6
                         iTgCell_Axis = 3
                     Case Else
                         Exit Sub
@@ -354,7 +356,7 @@ Partial Public Class MR440AU_ProgramEdit
                         iSCol_lp = 1
                     Case 2
                         iSCol_lp = 2
-                    Case 4
+                    Case 4, 6
                         iSCol_lp = 3
                     Case Else
                         Exit Sub
@@ -639,9 +641,9 @@ Partial Public Class MR440AU_ProgramEdit
             MessageBox.Show("貼り付けした個数が不正になっています", "エラー")
             Exit Sub
         End If
-        ' iECol_lp comes from the last row. When column 13 was skipped, both column ends here are
+        ' iECol_lp comes from the last row. When column 13 was skipped, the end column here is
         ' one higher than iSCol.
-        Call Set_EditRow(iECol_lp, _
+        Call Set_EditRow(iSCol, _
                             iECol_lp + Me.SelectedCellColNum, _
                             iRow, _
                             iRow + Me.SelectedCellRowNum - 1)
