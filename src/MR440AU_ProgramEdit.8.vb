@@ -137,7 +137,9 @@ Partial Public Class MR440AU_ProgramEdit
         ' unchanged.
         If Check_SelectCells_DataExistEx(celln, cells, celle, celll, pastecellrownum) = 1 Then
             If Get_PasteQuestionMng() = True Then         '設定が質問モードならば確認を行う
-                If New MR440AU_PasteQuestion().ShowDialog(Me) <> DialogResult.OK Then GoTo Paste_MngEx_NG
+                Using dlgPasteQuestion As New MR440AU_PasteQuestion()
+                    If dlgPasteQuestion.ShowDialog(Me) <> DialogResult.OK Then GoTo Paste_MngEx_NG
+                End Using
             End If
         End If
 
@@ -176,7 +178,7 @@ Partial Public Class MR440AU_ProgramEdit
                         pcsa = 1
                     Case 2
                         pcsa = 2
-                    Case 4
+                    Case 4, 6
                         pcsa = 3
                     Case 1, 3
                         GoTo Paste_MngEx_NG
@@ -227,7 +229,7 @@ Partial Public Class MR440AU_ProgramEdit
                         copycsa = 1
                     Case 2
                         copycsa = 2
-                    Case 4
+                    Case 4, 6
                         copycsa = 3
                     Case 1, 3
                         GoTo Paste_MngEx_NG

@@ -108,6 +108,12 @@ Public Class ProgramEditTests
                    g(1, 1).Value = "JMP" : g(2, 1).Value = "5"
                    g(1, 11).Value = "END"
                    Using a As New Answerer(DialogResult.Cancel, DialogResult.OK, DialogResult.OK, DialogResult.Yes)
+                       ' A copy from Y through U pastes as a whole.
+                       g(7, 3).Value = "ABS" : g(8, 3).Value = "100" : g(12, 3).Value = "100" : g(20, 3).Value = "END"
+                       Sel(g, 7, 3, 24, 3) : Click(pe, "Btn_Edit_Copy")
+                       Sel(g, 7, 4, 7, 4) : Click(pe, "Btn_Edit_Paste")
+                       Assert.Equal({"ABS", "100", "END"}, {g(7, 4).Value, g(8, 4).Value, g(20, 4).Value})
+                       Assert.Empty(a.Seen)
                        Sel(g, 1, 0, 5, 1) : Click(pe, "Btn_Edit_Copy")
                        Sel(g, 1, 10, 1, 10) : Click(pe, "Btn_Edit_Paste")  ' row 11 holds data: No
                        Assert.Equal({Nothing, "END"}, {g(1, 10).Value, g(1, 11).Value})
