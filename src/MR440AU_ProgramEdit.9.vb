@@ -106,7 +106,7 @@ Partial Public Class MR440AU_ProgramEdit
                 ' LineDelete_Mng works from DGV_Program.SelectedCells, not from the selection
                 ' state saved above.
                 LineDelete_Mng()
-                Return
+                GoTo MngEx_Exit
             End If
         End If
 
