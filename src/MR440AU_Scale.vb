@@ -218,8 +218,8 @@ Public Class MR440AU_Scale
 
         ' The edited values reach the shared info only here. Cancel skips this copy, so the shared
         ' info keeps what it had before the dialog opened.
-        For iAxis = 0 To 4
-            For iKind = 0 To 6
+        For iAxis = 1 To 4
+            For iKind = 1 To 4
                 '1 pulse
                 MR440AU_CommDef.gMR440AU_ScaleInfo(iAxis).ValueOf1Pulse(iKind) = mValueOf1Pulse(iAxis, iKind)
             Next
