@@ -4,7 +4,7 @@ Public Class MR440AU_ScanTime
     Const mScanTime_MIN As Integer = 10 ' 最小値
     Const mScanTime_MAX As Integer = 65535 ' 最大値
 
-    Private Sub MR440AU_ScanTime_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub MR440AU_ScanTime_Load(sender As Object, e As EventArgs) Handles MyBase.Load, MyBase.VisibleChanged
         ' The stored value is shown here and is also what bad input is reset to.
         Value_ScanTime.Text = MR440AU_Main.gMR440AU_MainScanTime.ToString
 
