@@ -189,12 +189,14 @@ Public Class MR440AU_Select
     End Sub
 
     ''' <summary>
-    ''' DialogResult is set before OK_Click_SC0 runs, so it stays OK even when that method leaves
-    ''' early on an error.
+    ''' DialogResult is set to OK by OK_Click_SC0 only when it completes. When that method leaves
+    ''' early on an error, the controls are enabled again and the dialog stays open.
     ''' </summary>
     Private Sub Ret_Slct_OK_Click(sender As Object, e As EventArgs) Handles Ret_Slct_OK.Click
-        Me.DialogResult = DialogResult.OK
         OK_Click_SC0()
+        If Me.DialogResult <> DialogResult.OK Then
+            SetFocus4(True)
+        End If
     End Sub
     ''' <summary>
     ''' SCI counterpart of OK_Click_SC0. It asks for confirmation, sends SCI, closes the port and
@@ -397,6 +399,7 @@ Public Class MR440AU_Select
         Finish_CheckConnectThread()
         DisConnect_COM()
 
+        Me.DialogResult = DialogResult.OK
         Me.Hide()
         Me.Close()
     End Sub
@@ -619,7 +622,7 @@ Public Class MR440AU_Select
         Dim i As Integer
         Dim str1 As String
 
-        If i_mr440au_slct > UnitMax Then
+        If i_mr440au_slct < 0 OrElse i_mr440au_slct > UnitMax Then
             RetParam = -1
         Else
             RetParam = 0
@@ -1746,6 +1749,9 @@ COM_CHECK_END:
                         CheckConnect_RevFlag = 0
                         Exit For
                     End If
+
+                    ' A stop request left by a rate with no running reader is cleared.
+                    ThreadEnd_Slct = False
 
                     cmd_send_num = 0
                     Do
