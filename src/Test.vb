@@ -184,6 +184,8 @@ Public Class Test
             End If
         Else
             mPOSCmdErr += 1
+            ' An unanswered POS is given up after one tick so the next tick sends it again.
+            mPOSCmdMng = 0
         End If
         ' SPD uses the same one-outstanding gate but keeps no miss count.
         If mSPDCmdMng = 0 Then
@@ -219,9 +221,9 @@ Public Class Test
                         Call CommPort.ReadExisting(MR440AU_CommDef.gMR440AU_Select.gSerialPort)
                     Next
                     MR440AU_CommDef.gMR440AU_Select.gSerialPort.Close()
-                    ' Dropping the reference lets the next Activated open a fresh port.
-                    MR440AU_CommDef.gMR440AU_Select.gSerialPort = Nothing
                 End If
+                ' Dropping the reference lets the next Activated open a fresh port.
+                MR440AU_CommDef.gMR440AU_Select.gSerialPort = Nothing
             End If
             ' Only closing the screen forgets the chosen SW, COM and speed.
             If iAllClr Then
@@ -277,7 +279,11 @@ Public Class Test
                     ' Blocks until a CR arrives, so each reply line must end in CR; the CR itself
                     ' is not part of readText.
                     readText = CommPort.ReadTo(vbCr)
-                    Call Dev1_AnalyzeReceivedCommand(readText)
+                    Try
+                        Call Dev1_AnalyzeReceivedCommand(readText)
+                    Catch pex As Exception
+                        Console.WriteLine(pex.Message + " " + Me.GetType().Name + "::" + System.Reflection.MethodBase.GetCurrentMethod().Name)
+                    End Try
                     ' When Set_Flag(True) was called before a request, the next line is also
                     ' handed to the consumer once, and the flag is cleared so later lines are only
                     ' parsed.
@@ -319,7 +325,7 @@ Public Class Test
         Select Case Mid(Command, 1, 3)
             Case "POS"
                 PosPreData = Mid(Command, 5, 8)
-                result = Format(CLng("&H" & PosPreData), "########0")
+                result = Convert.ToInt32(PosPreData, 16)
                 BeginInvoke(New DispPosDelegate(AddressOf Disp_Pos_X), result)
                 ' Clearing the pending mark lets the next timer tick send another POS.
                 mPOSCmdMng = 0
@@ -353,10 +359,12 @@ Public Class Test
         Dim SndCmdStr As String
 
         Read_Timer.Enabled = False
-        ' Waits until both polled replies have been parsed so the replies to the jog commands do
-        ' not mix with them.
-        Do While (mPOSCmdMng <> 0 Or mSPDCmdMng <> 0)
+        ' Waits, for at most one timer interval, until both polled replies have been parsed so the
+        ' replies to the jog commands do not mix with them.
+        Dim waitMs As Integer = 0
+        Do While (mPOSCmdMng <> 0 Or mSPDCmdMng <> 0) AndAlso waitMs < Read_Timer.Interval
             Threading.Thread.Sleep(10)
+            waitMs += 10
         Loop
         ' Jogs only when Check_OperationExe returns 1 and Check_DriveState does not return 1;
         ' otherwise polling resumes untouched.
@@ -392,7 +400,7 @@ Public Class Test
 
         Read_Timer.Enabled = False
         SndCmdStr = "STO X" + vbCr
-        If MR440AU_CommDef.gMR440AU_Select.gSerialPort.IsOpen Then
+        If MR440AU_CommDef.gMR440AU_Select.gSerialPort IsNot Nothing AndAlso MR440AU_CommDef.gMR440AU_Select.gSerialPort.IsOpen Then
             CommPort.SendCommand(MR440AU_CommDef.gMR440AU_Select.gSerialPort, SndCmdStr)
         End If
         Read_Timer.Enabled = True
@@ -404,6 +412,9 @@ Public Class Test
         Dim PosData As String
         Dim result As Integer
 
+        If MR440AU_CommDef.gMR440AU_Select.gSerialPort Is Nothing OrElse Not MR440AU_CommDef.gMR440AU_Select.gSerialPort.IsOpen Then
+            Exit Sub
+        End If
         Read_Timer.Enabled = False
         ' Stale replies are dropped so the first wait below gets the answer to its own request.
         MR440AU_CommDef.gMR440AU_Select.gSerialPort.DiscardInBuffer()
@@ -421,7 +432,7 @@ Public Class Test
                 MR440AU_CommDef.Set_Flag(True)
                 MR440AU_CommDef.producer.Produce(SndCmdStr, MR440AU_CommDef.gMR440AU_Select.gSerialPort)
                 PosData = MR440AU_CommDef.producer.RcvWait
-                result = Format(CLng("&H" & Mid(PosData, 5, 8)), "########0")
+                result = Convert.ToInt32(Mid(PosData, 5, 8), 16)
                 ' Called directly because this handler already runs on the UI thread.
                 Call Disp_Pos_X(result)
 
