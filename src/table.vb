@@ -31,6 +31,10 @@ Public NotInheritable Class Table
             queue.Enqueue(dish)
             Monitor.PulseAll(lockObject)
         Catch
+            ' A failed send is answered as a time-out, so the waiting caller does not read an
+            ' earlier reply.
+            Set_Flag(False)
+            RcvStr = MR440AU_CommDef.gCmdRcvError
         Finally
             Monitor.Exit(lockObject)
         End Try
@@ -47,11 +51,13 @@ Public NotInheritable Class Table
         Else
             Monitor.Enter(lockObject)
             Try
-                While queue.Count = 0
+                While queue.Count = 0 AndAlso SndTimer_Flag = False
                     Monitor.Wait(lockObject)
                 End While
                 Dim strTmp As String
-                strTmp = queue.Dequeue()
+                If queue.Count > 0 Then
+                    strTmp = queue.Dequeue()
+                End If
                 Monitor.PulseAll(lockObject)
             Catch
             Finally
@@ -92,7 +98,9 @@ Public NotInheritable Class Table
         Catch
             Exit Function
         Finally
-            SndTimerMng_Thread.Abort()
+            If SndTimerMng_Thread IsNot Nothing Then
+                SndTimerMng_Thread.Abort()
+            End If
             Monitor.Exit(lockObject)
         End Try
 
@@ -158,11 +166,13 @@ Public NotInheritable Class Table
         Do 'データ受信処理が行われるのを待つ 
             If sw.ElapsedMilliseconds >= 2000 Then
                 sw.Stop()
-                SndTimer_Flag = True
-                '後処理（送信カウント削除） 
-                Dim Dq As String
-                Dq = queue.Dequeue()
                 Monitor.Enter(lockObject)
+                '後処理（送信カウント削除） 
+                If queue.Count > 0 Then
+                    SndTimer_Flag = True
+                    Dim Dq As String
+                    Dq = queue.Dequeue()
+                End If
                 Monitor.PulseAll(lockObject)
                 Monitor.Exit(lockObject)
                 Exit Sub
@@ -189,11 +199,13 @@ Public NotInheritable Class Table
             ' The error-check exchange allows only 80 ms.
             If sw.ElapsedMilliseconds >= 80 Then
                 sw.Stop()
-                SndTimer_Flag = True
-                '後処理（送信カウント削除） 
-                Dim Dq As String
-                Dq = queue.Dequeue()
                 Monitor.Enter(lockObject)
+                '後処理（送信カウント削除） 
+                If queue.Count > 0 Then
+                    SndTimer_Flag = True
+                    Dim Dq As String
+                    Dq = queue.Dequeue()
+                End If
                 Monitor.PulseAll(lockObject)
                 Monitor.Exit(lockObject)
                 Exit Sub
