@@ -184,7 +184,7 @@ Partial Public Class MR440AU_IO
 
             ' The output is toggled only when Check_OperationExe returns 1. Otherwise the
             ' double-click does nothing and polling keeps running.
-            If Check_OperationExe(&HB000) = 1 Then
+            If Check_OperationExe(RunningReq.Req_InputOutputAccess) = 1 Then
 
                 'ポーリング動作を止める
                 gMR440AU_Running_Mng = &H1000
@@ -344,7 +344,7 @@ DoubleClickEnd:
 
         If gMR440AU_Select.gSerialPort IsNot Nothing AndAlso gMR440AU_Select.gSerialPort.IsOpen Then
 
-            If Check_OperationExe(&HB000) = 1 Then
+            If Check_OperationExe(RunningReq.Req_InputOutputAccess) = 1 Then
 
                 'ポーリング動作を止める
                 gMR440AU_Running_Mng = &H1000

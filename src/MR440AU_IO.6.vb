@@ -38,7 +38,7 @@ Partial Public Class MR440AU_IO
 
         ' Only a result of 1 lets the output command proceed; any other result leaves the outputs
         ' untouched.
-        If Check_OperationExe(45056) <> 1 Then Exit Sub
+        If Check_OperationExe(RunningReq.Req_InputOutputAccess) <> 1 Then Exit Sub
 
         ' The running flag is set and both timers are stopped before the command is sent. They are
         ' restored only after SendCommand returns, so periodic polling is paused for the duration

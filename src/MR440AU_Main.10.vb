@@ -49,14 +49,14 @@ Partial Public Class MR440AU_Main
         'X軸
         If Slct_ProgIndxAxis_X.Checked = True Then
             ' X has no INR fallback and is marked only when this check returns 1.
-            If Check_OperationExe(53249) = 1 Then
+            If Check_OperationExe(RunningReq.Req_StopProgramX) = 1 Then
                 ibuf(1) = 1
             End If
         End If
 
         'Y軸
         If Slct_ProgIndxAxis_Y.Checked = True Then
-            If Check_OperationExe(53250) = 1 Then
+            If Check_OperationExe(RunningReq.Req_StopProgramY) = 1 Then
                 ibuf(2) = 1
             Else
                 ' Fallback for Y, Z and U: INR equal to 2 marks the axis even when the operation
@@ -78,7 +78,7 @@ Partial Public Class MR440AU_Main
 
         'Z軸
         If Slct_ProgIndxAxis_Z.Checked = True Then
-            If Check_OperationExe(864260) = 1 Then
+            If Check_OperationExe(RunningReq.Req_StopProgramZ) = 1 Then
                 ibuf(3) = 1
             Else
                 If iINRbuf(3) = 2 Then
@@ -94,7 +94,7 @@ Partial Public Class MR440AU_Main
 
         'U軸
         If Slct_ProgIndxAxis_U.Checked = True Then
-            If Check_OperationExe(53256) = 1 Then
+            If Check_OperationExe(RunningReq.Req_StopProgramU) = 1 Then
                 ibuf(4) = 1
             Else
                 If iINRbuf(4) = 2 Then
@@ -607,7 +607,7 @@ Partial Public Class MR440AU_Main
             End If
 
             ' Nothing is written unless this check returns 1.
-            If Check_OperationExe(512) = 1 Then
+            If Check_OperationExe(RunningReq.Req_ABSSet) = 1 Then
                 If gMR440AU_Select.gSerialPort Is Nothing = False Then
                     If gMR440AU_Select.gSerialPort.IsOpen = True Then
                         ' Polling is paused only when the port is open, and the same test decides

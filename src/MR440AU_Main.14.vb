@@ -576,7 +576,7 @@ Partial Public Class MR440AU_Main
         MainTimerMng_StopReq()
 
         ' スケールモード実行可能かチェック
-        If Check_OperationExe(61440) = 1 Then
+        If Check_OperationExe(RunningReq.Req_ScaleChange) = 1 Then
 
             ' スケールモードの現在値を保存しておく
             MR440AU_Scale.Get_ScaleInfo(iSaveScaleInfoData, iSavePresetInfoData)
@@ -666,7 +666,7 @@ Partial Public Class MR440AU_Main
         MainTimerMng_StopReq()
 
         '   スキャンタイムダイアログ
-        If Check_OperationExe(57344) = 1 Then
+        If Check_OperationExe(RunningReq.Req_ScanTime) = 1 Then
             If mMR440AU_ScanTime.Visible = True Then
                 mMR440AU_ScanTime.Activate()
             End If
@@ -710,7 +710,7 @@ Partial Public Class MR440AU_Main
         MainTimerMng_StopReq()
 
         '   （１） ファイル操作が可能か判定
-        If Check_OperationExe(4096) <> 1 Then
+        If Check_OperationExe(RunningReq.Req_FileAccess) <> 1 Then
             FileSaveError_Disp(16777487L)
             '   Main部定周期Timer開始
             MainTimerMng_StartReq()
@@ -784,7 +784,7 @@ Partial Public Class MR440AU_Main
         MainTimerMng_StopReq()
 
         '   （１） ファイル操作が可能か判定
-        If Check_OperationExe(4096) <> 1 Then
+        If Check_OperationExe(RunningReq.Req_FileAccess) <> 1 Then
             FileReadError_Disp(16777487L)
             '   Main部定周期Timer開始
             MainTimerMng_StartReq()
@@ -1038,7 +1038,7 @@ Partial Public Class MR440AU_Main
                 '   Main部定周期Timer停止
                 MainTimerMng_StopReq()
 
-                If Check_OperationExe(8192) <> 1 Then
+                If Check_OperationExe(RunningReq.Req_MR440AUAccess) <> 1 Then
                     MessageBox.Show(mMain_ProgramDownLoad_Error_OtherRun_Message, mComm_Info_Error)
                     '   Main部定周期Timer開始
                     MainTimerMng_StartReq()

@@ -22,7 +22,7 @@ Partial Public Class MR440AU_Main
         Call MainTimerMng_StopReq()
 
         '各軸の駆動状態を確認
-        If Check_OperationExe(&H2000) <> 1 Then
+        If Check_OperationExe(RunningReq.Req_MR440AUAccess) <> 1 Then
             MessageBox.Show(mMain_ParameterDownLoad_Error_OtherRun_Message, mComm_Info_Error)
             Call MainTimerMng_StartReq()
             Return
@@ -155,7 +155,7 @@ Partial Public Class MR440AU_Main
         Call MainTimerMng_StopReq()
 
         '駆動状態を確認
-        If Check_OperationExe(&H2000) <> 1 Then
+        If Check_OperationExe(RunningReq.Req_MR440AUAccess) <> 1 Then
             MessageBox.Show(mMain_ProgramUpLoad_Error_OtherRun_Message, mComm_Info_Error)
             Call MainTimerMng_StartReq()
             Activate()
@@ -222,7 +222,7 @@ Partial Public Class MR440AU_Main
         Call MainTimerMng_StopReq()
 
         '各軸の駆動状態を確認
-        If Check_OperationExe(&H2000) <> 1 Then
+        If Check_OperationExe(RunningReq.Req_MR440AUAccess) <> 1 Then
             MessageBox.Show(mMain_ParameterUpLoad_Error_OtherRun_Message, mComm_Info_Error)
             Call MainTimerMng_StartReq()
             Return

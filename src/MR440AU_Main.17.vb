@@ -309,7 +309,7 @@ Exit_While:
         ' reconnect re-enables it, but only when the serial port exists and is open.
         Me.ReadReq_Timer.Enabled = False
         Call Wait_CycleRead_Rcv()
-        If (MR440AU_CommDef.Check_OperationExe(256) <> 1) Then
+        If (MR440AU_CommDef.Check_OperationExe(RunningReq.Req_CommChange) <> 1) Then
             Call Debug_Disp("動作要求で不可とされたため、接続変更は出来ません")
 
             If (MR440AU_CommDef.gMR440AU_Select.gSerialPort IsNot Nothing) Then

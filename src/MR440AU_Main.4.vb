@@ -254,7 +254,7 @@ Partial Public Class MR440AU_Main
 		'終了処理の確認
 		Check_AppClose = 1
 		MainTimerMng_StopReq()
-		If Check_OperationExe(65535) <> 1 Then
+		If Check_OperationExe(RunningReq.Req_AppEnd) <> 1 Then
 			' The default button is No, so pressing Enter keeps the application running while an
 			' operation is in progress.
 			If MessageBox.Show(MR440AU_Message.mMain_Closing_EndConfirm_Message,

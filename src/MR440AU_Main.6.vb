@@ -314,7 +314,7 @@ Partial Public Class MR440AU_Main
 
                 '各軸が駆動中でない場合はコマンドを書き加える
                 'bit単位にして加算していく
-                If (Check_OperationExe(&H6001S) = 1) Then
+                If (Check_OperationExe(RunningReq.Req_HOMDriveX) = 1) Then
                     ' Accepted axes collect as bits and letters in X, Y, Z, U order. With X and Z
                     ' accepted, wCalAxis = 1 Or 4 = 5 and wAxis = "XZ".
                     wCalAxis = wCalAxis Or &H1S
@@ -337,7 +337,7 @@ Partial Public Class MR440AU_Main
 
             If (Slct_HomeSearchAxis_Y.Checked = True) Then
 
-                If (Check_OperationExe(&H6002S) = 1) Then
+                If (Check_OperationExe(RunningReq.Req_HOMDriveY) = 1) Then
                     wCalAxis = wCalAxis Or &H2S
                     wAxis = wAxis & "Y"
                     wTartgetAxis = wTartgetAxis Or &H6002S
@@ -353,7 +353,7 @@ Partial Public Class MR440AU_Main
 
             If (Slct_HomeSearchAxis_Z.Checked = True) Then
 
-                If (Check_OperationExe(&H6004S) = 1) Then
+                If (Check_OperationExe(RunningReq.Req_HOMDriveZ) = 1) Then
                     wCalAxis = wCalAxis Or &H4S
                     wAxis = wAxis & "Z"
                     wTartgetAxis = wTartgetAxis Or &H6004S
@@ -369,7 +369,7 @@ Partial Public Class MR440AU_Main
 
             If (Slct_HomeSearchAxis_U.Checked = True) Then
 
-                If (Check_OperationExe(&H6008S) = 1) Then
+                If (Check_OperationExe(RunningReq.Req_HOMDriveU) = 1) Then
                     wCalAxis = wCalAxis Or &H8S
                     wAxis = wAxis & "U"
                     wTartgetAxis = wTartgetAxis Or &H6008S
@@ -502,7 +502,7 @@ Partial Public Class MR440AU_Main
 
                 'コマンドを書き加える
                 'bit単位にしておく
-                If (Check_OperationExe(&H7001S) = 1) Then
+                If (Check_OperationExe(RunningReq.Req_StopHOMDriveX) = 1) Then
 
                     ' Bits and letters collect as in Run_HomeSearch_Click, here checked with the
                     ' &H7000 series codes.
@@ -521,7 +521,7 @@ Partial Public Class MR440AU_Main
 
             If (Slct_HomeSearchAxis_Y.Checked = True) Then
 
-                If (Check_OperationExe(&H7002S) = 1) Then
+                If (Check_OperationExe(RunningReq.Req_StopHOMDriveY) = 1) Then
 
                     wCalAxis = wCalAxis Or &H2S
                     wAxis = wAxis & "Y"
@@ -537,7 +537,7 @@ Partial Public Class MR440AU_Main
 
             If (Slct_HomeSearchAxis_Z.Checked = True) Then
 
-                If (Check_OperationExe(&H7004S) = 1) Then
+                If (Check_OperationExe(RunningReq.Req_StopHOMDriveZ) = 1) Then
 
                     wCalAxis = wCalAxis Or &H4S
                     wAxis = wAxis & "Z"
@@ -553,7 +553,7 @@ Partial Public Class MR440AU_Main
 
             If (Slct_HomeSearchAxis_U.Checked = True) Then
 
-                If (Check_OperationExe(&H7008S) = 1) Then
+                If (Check_OperationExe(RunningReq.Req_StopHOMDriveU) = 1) Then
 
 
                     wCalAxis = wCalAxis Or &H8S

@@ -40,7 +40,7 @@ Partial Public Class MR440AU_Main
                     ' stops the whole click, and no axis is started. The low bits of &H3001,
                     ' &H3002, &H3004 and &H3008 are 1, 2, 4 and 8, the same values passed to
                     ' Check_DriveState for X, Y, Z and U.
-                    If MR440AU_CommDef.Check_OperationExe(&H3001) <> 1 Then
+                    If MR440AU_CommDef.Check_OperationExe(RunningReq.Req_ProgramX) <> 1 Then
                         If MR440AU_CommDef.Check_DriveState(1) = 1 Then
                             Debug_Disp("ドライブ中のため、インデックス/プログラム実行は出来ません X軸")
                             ReStart_ReadReq_Timer(True)
@@ -55,7 +55,7 @@ Partial Public Class MR440AU_Main
                 End If
                 'Yè»¸
                 If Slct_ProgIndxAxis_Y.Checked = True Then
-                    If MR440AU_CommDef.Check_OperationExe(&H3002) <> 1 Then
+                    If MR440AU_CommDef.Check_OperationExe(RunningReq.Req_ProgramY) <> 1 Then
                         If MR440AU_CommDef.Check_DriveState(2) = 1 Then
                             Debug_Disp("ドライブ中のため、インデックス/プログラム実行は出来ません Y軸")
                             ReStart_ReadReq_Timer(True)
@@ -67,7 +67,7 @@ Partial Public Class MR440AU_Main
                 End If
                 'Zè»¸
                 If Slct_ProgIndxAxis_Z.Checked = True Then
-                    If MR440AU_CommDef.Check_OperationExe(&H3004) <> 1 Then
+                    If MR440AU_CommDef.Check_OperationExe(RunningReq.Req_ProgramZ) <> 1 Then
                         If MR440AU_CommDef.Check_DriveState(4) = 1 Then
                             Debug_Disp("ドライブ中のため、インデックス/プログラム実行は出来ません Z軸")
                             ReStart_ReadReq_Timer(True)
@@ -79,7 +79,7 @@ Partial Public Class MR440AU_Main
                 End If
                 'Uè»¸
                 If Slct_ProgIndxAxis_U.Checked = True Then
-                    If MR440AU_CommDef.Check_OperationExe(&H3008) <> 1 Then
+                    If MR440AU_CommDef.Check_OperationExe(RunningReq.Req_ProgramU) <> 1 Then
                         If MR440AU_CommDef.Check_DriveState(8) = 1 Then
                             Debug_Disp("ドライブ中のため、インデックス/プログラム実行は出来ません U軸")
                             ReStart_ReadReq_Timer(True)

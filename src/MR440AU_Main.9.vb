@@ -58,7 +58,7 @@ Partial Public Class MR440AU_Main
                     ' axis aborts the whole click and no axis starts. A result of 1 marks the axis
                     ' eligible. Any other result with Check_DriveState not 1 leaves DriveExe at 0,
                     ' so that axis is skipped later without a message.
-                    ret = MR440AU_CommDef.Check_OperationExe(12289)
+                    ret = MR440AU_CommDef.Check_OperationExe(RunningReq.Req_ProgramX)
                     If ret <> 1 Then
                         ret = MR440AU_CommDef.Check_DriveState(1)
                         ' Aborting here drops every axis, including ones already found eligible
@@ -75,7 +75,7 @@ Partial Public Class MR440AU_Main
                 End If
 
                 If Slct_ProgIndxAxis_Y.Checked = True Then
-                    ret = MR440AU_CommDef.Check_OperationExe(12290)
+                    ret = MR440AU_CommDef.Check_OperationExe(RunningReq.Req_ProgramY)
                     If ret <> 1 Then
                         ret = MR440AU_CommDef.Check_DriveState(2)
                         If ret = 1 Then
@@ -90,7 +90,7 @@ Partial Public Class MR440AU_Main
                 End If
 
                 If Slct_ProgIndxAxis_Z.Checked = True Then
-                    ret = MR440AU_CommDef.Check_OperationExe(12292)
+                    ret = MR440AU_CommDef.Check_OperationExe(RunningReq.Req_ProgramZ)
                     If ret <> 1 Then
                         ret = MR440AU_CommDef.Check_DriveState(4)
                         If ret = 1 Then
@@ -105,7 +105,7 @@ Partial Public Class MR440AU_Main
                 End If
 
                 If Slct_ProgIndxAxis_U.Checked = True Then
-                    ret = MR440AU_CommDef.Check_OperationExe(12296)
+                    ret = MR440AU_CommDef.Check_OperationExe(RunningReq.Req_ProgramU)
                     If ret <> 1 Then
                         ret = MR440AU_CommDef.Check_DriveState(8)
                         If ret = 1 Then

@@ -417,7 +417,7 @@ Partial Public Class MR440AU_ParameterMode
         ' it.
         MR440AU_Main.MainTimerMng_StopReq()
         ' The status text appears only when mDbg_MSg is 1; otherwise refusals are silent.
-        If (Check_OperationExe(8192) <> 1) Then
+        If (Check_OperationExe(RunningReq.Req_MR440AUAccess) <> 1) Then
             If (mDbg_MSg = 1) Then
                 Dbg_Msg.Text = "他が動作中のため、実行できません"
             End If
@@ -574,7 +574,7 @@ Partial Public Class MR440AU_ParameterMode
         ' The main timer stops before the checks and is restarted on every exit path below, so
         ' polling does not share the serial line with these reads.
         MR440AU_Main.MainTimerMng_StopReq()
-        If (Check_OperationExe(8192) <> 1) Then
+        If (Check_OperationExe(RunningReq.Req_MR440AUAccess) <> 1) Then
             MR440AU_Main.MainTimerMng_StartReq()
             Exit Function
         End If

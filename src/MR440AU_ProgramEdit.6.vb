@@ -598,7 +598,7 @@ SEARCH_EXE_END:
                 MR440AU_Main.MainTimerMng_StopReq()
 
                 'パラメーター設定中、他が動作中は実行せず
-                If Check_OperationExe(8192) <> 1 Then
+                If Check_OperationExe(RunningReq.Req_MR440AUAccess) <> 1 Then
                     If mDbg_MSg = 1 Then
                         Dbg_Msg.Text = "他が動作中のため、実行できません"
                     End If
@@ -676,7 +676,7 @@ PG_DOWNLOAD_END:
                 MR440AU_Main.MainTimerMng_StopReq()
 
                 'パラメーター設定中、他が動作中は実行せず
-                If Check_OperationExe(8192) <> 1 Then
+                If Check_OperationExe(RunningReq.Req_MR440AUAccess) <> 1 Then
                     If mDbg_MSg = 1 Then
                         Dbg_Msg.Text = "他が動作中のため、実行できません"
                     End If
