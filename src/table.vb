@@ -54,9 +54,8 @@ Public NotInheritable Class Table
                 While queue.Count = 0 AndAlso SndTimer_Flag = False
                     Monitor.Wait(lockObject)
                 End While
-                Dim strTmp As String
                 If queue.Count > 0 Then
-                    strTmp = queue.Dequeue()
+                    queue.Dequeue()
                 End If
                 Monitor.PulseAll(lockObject)
             Catch
@@ -72,8 +71,7 @@ Public NotInheritable Class Table
     End Function
 
     Public Sub Dequeue_Mng()
-        Dim Dq As String
-        Dq = queue.Dequeue()
+        queue.Dequeue()
     End Sub
 
     Public Function getstr() As String
@@ -170,8 +168,7 @@ Public NotInheritable Class Table
                 '後処理（送信カウント削除） 
                 If queue.Count > 0 Then
                     SndTimer_Flag = True
-                    Dim Dq As String
-                    Dq = queue.Dequeue()
+                    queue.Dequeue()
                 End If
                 Monitor.PulseAll(lockObject)
                 Monitor.Exit(lockObject)
@@ -203,8 +200,7 @@ Public NotInheritable Class Table
                 '後処理（送信カウント削除） 
                 If queue.Count > 0 Then
                     SndTimer_Flag = True
-                    Dim Dq As String
-                    Dq = queue.Dequeue()
+                    queue.Dequeue()
                 End If
                 Monitor.PulseAll(lockObject)
                 Monitor.Exit(lockObject)
