@@ -75,11 +75,7 @@ Partial Public Class MR440AU_Main
 
                     Application.DoEvents()
                 Else
-                    If mReadBuf Is Nothing Then
-                        ReDim mReadBuf(mReadBufLen - 1)
-                    Else
-                        ReDim mReadBuf(mReadBufLen - 1)
-                    End If
+                    ReDim mReadBuf(mReadBufLen - 1)
                     System.Array.Clear(mReadBuf, 0, mReadBufLen - 1)
                     sp.Read(mReadBuf, 0, mReadBufLen)
 
@@ -231,11 +227,7 @@ loopEnd:
 
                 If mReadBufLen <> 0 Then
 
-                    If mReadBuf Is Nothing Then
-                        ReDim mReadBuf(mReadBufLen - 1)
-                    Else
-                        ReDim mReadBuf(mReadBufLen - 1)
-                    End If
+                    ReDim mReadBuf(mReadBufLen - 1)
                     System.Array.Clear(mReadBuf, 0, mReadBufLen - 1)
                     sp.Read(mReadBuf, 0, mReadBufLen)
 
