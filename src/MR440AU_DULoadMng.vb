@@ -281,8 +281,14 @@ Public Class MR440AU_DULoadMng
             End If
             ' One pass per register. Stop and Cancel are only seen between registers, so a command
             ' already in its retry loop finishes first. CANCEL stays set, so every remaining axis
-            ' also leaves this loop at once.
+            ' also leaves this loop at once. A button that found the port closed has cancelled the
+            ' worker, which then ends here too, also while paused.
             Do While MR440AU_CommDef.gPrgEditDULoadInfo(cntAxis).Run = True
+                If bw.CancellationPending Then
+                    Set_Trans(MR440AU_DULoadMng.State.DISCONNECT)
+                    e.Cancel = True
+                    Exit Sub
+                End If
                 Select Case Get_Trans()
                     Case MR440AU_DULoadMng.State.STOPIT
                         ' Paused: poll the state every 100 ms until ReStart or Cancel.
@@ -414,6 +420,9 @@ Public Class MR440AU_DULoadMng
                                 If (snum_spare < 0) Then
                                     snum_spare = 0
                                 End If
+                                ' Progress rolls back by the registers stepped back, so resent
+                                ' registers are not counted twice.
+                                snd_snum = snd_snum - (snum - MR440AU_CommDef.gPrgEditDULoadInfo(cntAxis).StartREG - snum_spare)
                                 snum = MR440AU_CommDef.gPrgEditDULoadInfo(cntAxis).StartREG + snum_spare
                                 If (mMR440AU_ProgramEdit.Get_DownLoadDataEx(cntAxis, scolumn, snum, iAxisData, sound_spare) <> CommRet.Comm_Success) Then
                                     snd_rcv_error_cnt = mCmdRcvErrRepNum + 1
@@ -423,9 +432,6 @@ Public Class MR440AU_DULoadMng
                                         snd_rcv_error_cnt = mCmdRcvErrRepNum + 1
                                     End If
                                 End If
-                                ' Progress rolls back by the same number of commands, so resent
-                                ' registers are not counted twice.
-                                snd_snum = snd_snum - waiti
                                 ' 1 ms pause between attempts.
                                 System.Threading.Thread.Sleep(mSendMSg_Time)
                             End If
@@ -525,6 +531,7 @@ Public Class MR440AU_DULoadMng
                                     If (snum_spare < 0) Then
                                         snum_spare = 0
                                     End If
+                                    snd_snum = snd_snum - (snum - MR440AU_CommDef.gPrgEditDULoadInfo(cntAxis).StartREG - snum_spare)
                                     snum = MR440AU_CommDef.gPrgEditDULoadInfo(cntAxis).StartREG + snum_spare
                                     sdata = MR440AU_MakeCmdStr.Get_PRWriteCommand_SendStr(sAxis, snum, iAxisData)
                                     If (mMR440AU_ProgramEdit.Get_DownLoadDataEx(cntAxis, scolumn, snum, iAxisData, sound_spare) <> CommRet.Comm_Success) Then
@@ -532,7 +539,6 @@ Public Class MR440AU_DULoadMng
                                     End If
                                     sep_data = String.Format("{0:D4}", snum)
                                     CSendStr = CommandKind & " " & sep_data & "," & sound_spare & vbCr
-                                    snd_snum = snd_snum - waiti
                                     System.Threading.Thread.Sleep(mSendMSg_Time)
                                 End If
                             Loop While (snd_rcv_error_cnt < mCmdRcvErrRepNum)
@@ -673,6 +679,11 @@ Public Class MR440AU_DULoadMng
 
             MR440AU_CommDef.Set_Flag(False)
             Do While MR440AU_CommDef.gPrgEditDULoadInfo(cntAxis).Run = True
+                If bw.CancellationPending Then
+                    Set_Trans(MR440AU_DULoadMng.State.DISCONNECT)
+                    e.Cancel = True
+                    Exit Sub
+                End If
                 Select Case Get_Trans()
                     Case MR440AU_DULoadMng.State.STOPIT
                         System.Threading.Thread.Sleep(100)

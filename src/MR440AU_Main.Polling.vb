@@ -688,7 +688,7 @@ Partial Public Class MR440AU_Main
 	Private Function Read_IDC(ByVal iAxis As Integer) As Integer
 		Dim iVal As Integer
 
-		iVal = Get_DriveState(iAxis)
+		iVal = Get_PrgIndxReg(iAxis)
 
 		Return iVal
 	End Function

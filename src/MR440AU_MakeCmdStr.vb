@@ -350,11 +350,10 @@ Public Class MR440AU_MakeCmdStr
         ' With all four coordinates empty, the result stays "" and nothing is logged.
         If iXValue = "" And iYValue = "" And iZValue = "" And iUValue = "" Then
         Else
-            ' Only the first non-empty coordinate goes into the command, preceded by one comma for
-            ' each empty coordinate before it; every coordinate after it is left out. X "100" and
-            ' Y "200" give "PIC 100". X and Y empty with Z "150" and U "20" give "PIC ,,150". Only
-            ' U "20" gives "PIC ,,,20". Coordinate strings are copied as given, with no numeric
-            ' check.
+            ' Each coordinate keeps its place, one comma apart, and empty coordinates after the
+            ' last non-empty one are left out. X "100" and Y "200" give "PIC 100,200". X and Y
+            ' empty with Z "150" and U "20" give "PIC ,,150,20". Only U "20" gives "PIC ,,,20".
+            ' Coordinate strings are copied as given, with no numeric check.
             Dim wCmdHead As String = "PIC "
             Dim wValueStr As String = ""
             '戻り値
@@ -371,13 +370,13 @@ Public Class MR440AU_MakeCmdStr
                             wValueStr = wValueStr + iUValue
                         End If
                     Else
-                        wValueStr = wValueStr + iZValue
+                        wValueStr = wValueStr + String.Join(",", {iZValue, iUValue}).TrimEnd(","c)
                     End If
                 Else
-                    wValueStr = wValueStr + iYValue
+                    wValueStr = wValueStr + String.Join(",", {iYValue, iZValue, iUValue}).TrimEnd(","c)
                 End If
             Else
-                wValueStr = wValueStr + iXValue
+                wValueStr = wValueStr + String.Join(",", {iXValue, iYValue, iZValue, iUValue}).TrimEnd(","c)
             End If
             wCmdHead = wCmdHead + wValueStr
 

@@ -32,8 +32,12 @@ Public Class Producer
     'RCVデータ管理開始(PROGRAMコマンド送信)
     Public Function RcvWait_Prg() As String
         Dim strTmp As String
-        table.wait_prog()
-        strTmp = table.getstr()
+        table.ThreadStart() 'RCVデータ管理開始処理 
+        If table.wait_prog() = 1 Then
+            strTmp = table.getstr()
+        Else
+            strTmp = "TOE"
+        End If
         RcvWait_Prg = strTmp
 
     End Function

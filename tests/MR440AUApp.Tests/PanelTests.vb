@@ -190,6 +190,7 @@ Public Class PanelTests
                    Assert.True(Ui.WaitFor(Function() Num("Set_Pos_Z") = -250) AndAlso Stopped("Z"))
                    Jog("Run_DriveP_Z")
                    Assert.True(Ui.WaitFor(Function() Num("Set_Pos_Z") = 0) AndAlso Stopped("Z"))
+                   Assert.Equal("PIC 30,,-30" & vbCr, MR440AU_MakeCmdStr.Get_PICCommand_SendStr("30", "", "-30", ""))
                End Sub)
     End Sub
 

@@ -70,6 +70,64 @@ Public Class ProgramTransferTests
                    End Try
                End Sub)
     End Sub
+
+    ' A port found closed by ReStart while the transfer is paused ends the worker before the
+    ' window's closing question, for the download (1) and the upload (2; a thread here answers each
+    ' read as the main window's reply parser does).
+    <Fact>
+    Public Sub PortClosedWhilePaused_EndsTheTransferBeforeTheQuestion()
+        Using c As New ControllerStandIn()
+            Ui.Run(Sub()
+                       gMR440AU_Select.Model = 2
+                       Dim pe = ProgramEditTests.NewEditor()
+                       Dim replying = True
+                       Dim replies As New Threading.Thread(Sub()
+                                                               Dim rcv As String = ""
+                                                               While replying
+                                                                   If MR440AU_DULoadMng.Get_ProgFlag(rcv) Then MR440AU_DULoadMng.Set_ProgFlag(False, "PRX 0000,00000000")
+                                                                   Threading.Thread.Sleep(1)
+                                                               End While
+                                                           End Sub)
+                       replies.Start()
+                       Try
+                           For kind = 1 To 2
+                               For i = 1 To 4
+                                   gPrgEditDULoadInfo(i).Run = (i = 1)
+                               Next
+                               gPrgEditDULoadInfo(1).StartREG = 0
+                               gPrgEditDULoadInfo(1).EndREG = 1999
+                               gPrgEditDULoadInfo(1).CmmntMng = False
+                               gMR440AU_Select.gSerialPort = Activator.CreateInstance(If(GetType(MR440AU_Main).Assembly.GetType("System.IO.Ports.SerialPort"),
+                                                                                         Type.GetType("System.IO.Ports.SerialPort, System")), "COM3")
+                               gMR440AU_Select.gSerialPort.Open()
+                               Dim m As New MR440AU_DULoadMng(pe, kind)
+                               Dim worker = DirectCast(Field(m, "_BackgroundWorker_PrgDULoad"), System.ComponentModel.BackgroundWorker)
+                               Dim endedAtQuestion As Boolean
+                               Dim pauseCloseReStart As Action(Of Form) = Sub(f)
+                                                                              Ctl(Of Button)(f, "Stop_DULoadMng").PerformClick()
+                                                                              Ui.WaitFor(Function() False, 2000)
+                                                                              gMR440AU_Select.gSerialPort.Close()
+                                                                              Ctl(Of Button)(f, "ReStart_DULoadMng").PerformClick()
+                                                                          End Sub
+                               Dim question As Action(Of Form) = Sub(f)
+                                                                     endedAtQuestion = Not worker.IsBusy
+                                                                     f.DialogResult = DialogResult.Yes
+                                                                 End Sub
+                               Using a As New Answerer(pauseCloseReStart, question, DialogResult.OK)
+                                   m.ShowDialog()
+                                   Ui.WaitFor(Function() Not worker.IsBusy)
+                                   Assert.Equal({"MR440AU_DULoadMng", mDULoadMng_Close_Confirmation_Message}, a.Seen)
+                               End Using
+                               Assert.True(endedAtQuestion, "kind " & kind)
+                           Next
+                       Finally
+                           replying = False
+                           gMR440AU_Select.gSerialPort = Nothing
+                           pe.Close()
+                       End Try
+                   End Sub)
+        End Using
+    End Sub
     Private Shared ReadOnly Leave As Action(Of Form) = Sub(f) Return
 
     ''' <summary>
