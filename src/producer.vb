@@ -31,14 +31,8 @@ Public Class Producer
     End Function
     'RCVデータ管理開始(PROGRAMコマンド送信)
     Public Function RcvWait_Prg() As String
-        Dim strTmp As String
-        table.ThreadStart() 'RCVデータ管理開始処理 
-        If table.wait_prog() = 1 Then
-            strTmp = table.getstr()
-        Else
-            strTmp = "TOE"
-        End If
-        RcvWait_Prg = strTmp
+        ' The same timed wait as RcvWait, so an unanswered program command gives "TOE".
+        RcvWait_Prg = RcvWait()
 
     End Function
     'RCVデータ管理開始(SELECTコマンド送信)

@@ -137,12 +137,6 @@ Public NotInheritable Class Table
             While queue.Count >= max
                 Monitor.Wait(lockObject)
             End While
-            ' As in wait, a reply that did not come within the watchdog's time gives -1.
-            If SndTimer_Flag = True Then
-                wait_prog = -1
-                SndTimer_Flag = False
-                Set_Flag(False) 'データなしの状態にする 
-            End If
 
             Monitor.PulseAll(lockObject)
 
